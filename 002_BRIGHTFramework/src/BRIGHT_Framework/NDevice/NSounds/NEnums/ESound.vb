@@ -1,0 +1,7 @@
+Namespace BRIGHT_Framework.NDevice.NSounds.NEnums
+  Public Enum ESound
+    OK
+    WARNING
+    FAILED
+  End Enum
+End Namespace

@@ -1,0 +1,6 @@
+Namespace BRIGHT_Framework.NWeb.NControls.NChartview.NEnums
+  Public Enum EOrderByDirection
+    ASCENDING
+    DESCENDING
+  End Enum
+End Namespace

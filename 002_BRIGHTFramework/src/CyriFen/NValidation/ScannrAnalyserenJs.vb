@@ -1,0 +1,60 @@
+Imports System.IO
+Imports Jint
+
+Namespace CyriFen.NValidation
+
+  Public Class ScannrAnalyserenJs
+    ''' <summary>
+    ''' Built once from the embedded script and reused by all later calls.
+    ''' </summary>
+    Private Shared _jsEngine As JintEngine = Nothing
+
+    Public Shared Function mAnalyse(ByVal iReportCountry As Integer?, ByVal iAnimalType As Integer, ByVal iInputType As Integer, ByVal iInputMethod As Integer, ByVal iTagCountry As String, ByVal iTagNumber As String) As ScannrAnalyseren.SResponse
+      Dim lR As New ScannrAnalyseren.SResponse()
+
+      Try
+        If _jsEngine Is Nothing Then
+          Dim lLines As String = Nothing
+          ' A missing resource makes the reader throw. The catch reports it and the engine stays
+          ' Nothing, so the next call tries again.
+          Using lStream As New StreamReader(GetType(ScannrAnalyserenJs).Assembly.GetManifestResourceStream("CyriFen.ScannrAnalyseren.js"))
+            lLines = lStream.ReadToEnd()
+          End Using
+
+          ' This is a plain text replace, so the sequence is also removed inside strings or
+          ' comments of the script.
+          lLines = lLines.Replace("debugger;", "")
+
+          _jsEngine = New Jint.JintEngine()
+          _jsEngine.Run(lLines)
+        End If
+
+        ' Report country 1 is used when none is given.
+        Dim lReportCountry As Integer = 1
+        If iReportCountry.HasValue Then
+          lReportCountry = iReportCountry.Value
+        End If
+
+        Dim lAnalyse As Object = _jsEngine.CallFunction("mAnalyse", lReportCountry, iAnimalType, iInputType, iInputMethod, iTagCountry, iTagNumber)
+        If lAnalyse Is Nothing Then
+          Throw New Exception("No result from mAnalyse function")
+        End If
+
+        ' Each property is read by name. A missing one throws, and the catch then sets only
+        ' Remark.
+        lR.TagCountry = lAnalyse("TagCountry").Value
+        lR.TagNumber = lAnalyse("TagNumber").Value
+        lR.TagWorkNumber = lAnalyse("TagWorkNumber").Value
+        lR.IsValid = lAnalyse("IsValid").Value
+        lR.Remark = lAnalyse("Remark").Value
+      Catch lEx As Exception
+        ' Errors are never rethrown, so callers must read Remark to see a failure.
+        lR.Remark = String.Format("Failed -> ScannrAnalyseren :: mAnalyse {0}", lEx.Message)
+      End Try
+
+      Return lR
+    End Function
+
+  End Class
+
+End Namespace

@@ -1,0 +1,8 @@
+Namespace CyriFen.NWeb.NControls.NGridview.NModels
+  ''' <summary>
+  ''' Exposes the shared Color model in this namespace without adding members.
+  ''' </summary>
+  Public Class Color
+    Inherits Global.CyriFen.NControls.NGridview.NModels.Color
+  End Class
+End Namespace

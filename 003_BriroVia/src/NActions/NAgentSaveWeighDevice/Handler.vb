@@ -1,0 +1,100 @@
+Namespace NActions.NAgentSaveWeighDevice
+
+    ''' <summary>
+    ''' Creates or updates one weighing device. A request with a guid edits that device, and one
+    ''' without adds a new one.
+    ''' </summary>
+    Public Class Handler
+        Inherits NGeneral.NModels.Handler(Of NModels.Request, NModels.Response)
+
+        'Constructor
+        '----------------------------------
+
+        Public Sub New(ByVal iIndex As Index)
+            MyBase.New(iIndex, NData.NEnums.ERequestAction.AGENT_SAVEWEIGHDEVICE, True)
+
+        End Sub
+
+
+        'General
+        '----------------------------------
+
+        Protected Overrides Function mGetResponse(iRequest As NGeneral.NModels.Request) As NGeneral.NModels.Response
+
+            'Validate request
+            mValidate(iRequest)
+
+            'Get else new
+            Dim lItem As NData.NModels.WeighDevice = mGet(iRequest)
+
+            'Update
+            mUpdate(lItem, iRequest)
+
+            'Save
+            mSave(lItem)
+
+            'Return
+            Return New NModels.Response(NGeneral.NEnums.EResponseState.OK)
+
+        End Function
+
+        Private Sub mValidate(iRequest As NModels.Request)
+
+        End Sub
+        ''' <summary>
+        ''' A null guid means create. A guid that matches nothing throws, so an unknown guid never
+        ''' falls through to a new item.
+        ''' </summary>
+        Private Function mGet(ByVal iRequest As NModels.Request) As NData.NModels.WeighDevice
+
+            Dim lResponse As NData.NModels.WeighDevice = Nothing
+
+            'Guid
+            If iRequest.pGuid IsNot Nothing Then
+
+                'Get
+                lResponse = BriroVia.NApplication.Memory.pCollections.pWeighDevice.mGet(iRequest.pGuid)
+
+                'Validate
+                If lResponse Is Nothing Then
+                    Throw New Exception("Print device not found with guid '" & iRequest.pGuid & "'.")
+                End If
+
+            End If
+
+            'Check
+            If lResponse Is Nothing Then
+                lResponse = New NData.NModels.WeighDevice
+            End If
+
+            'Return
+            Return lResponse
+
+        End Function
+        Private Sub mUpdate(iItem As NData.NModels.WeighDevice, iRequest As NModels.Request)
+
+            'Values
+            iItem.pDescription = iRequest.pDescription
+            ' Every field is overwritten, so omitted strings become null and an omitted port
+            ' becomes 0.
+            iItem.pAddress = iRequest.pAddress
+            iItem.pPort = iRequest.pPort
+            iItem.pBrightCode = iRequest.pBrightCode
+
+        End Sub
+        ''' <summary>
+        ''' A false result becomes an exception, so the OK response is never returned for a failed
+        ''' save.
+        ''' </summary>
+        Private Sub mSave(iItem As NData.NModels.WeighDevice)
+
+            'Save
+            If BriroVia.NApplication.Memory.pCollections.pWeighDevice.mSave(iItem) = False Then
+                Throw New Exception("Failed saving item")
+            End If
+
+        End Sub
+
+    End Class
+
+End Namespace
