@@ -1,4 +1,4 @@
-Namespace CyriFen
+Namespace BRIGHT_Framework
 Public Module NToolsNExtensionsDateTime
 
     Public Enum EFirstDayOfWeek

@@ -11,16 +11,6 @@ Partial Public Class ScannrAnalyseren
         HONGARIJE = 3
         BELGIE = 4
 	End Enum
-    ''' <summary>
-    ''' Shared, so the report country is the same for every instance. Until it is assigned it is 0,
-    ''' which matches no EReportCountry member.
-    ''' </summary>
-    Private Shared REPORTCOUNTRY As EReportCountry
-    Private _animalType As Integer
-    Private _translationsInitialized As Boolean
-    Private _translationsNL As IDictionary(Of Integer, String)
-    Private _translationsEN As IDictionary(Of Integer, String)
-    Private _translationsDE As IDictionary(Of Integer, String)
     '=========================================================================================
 #Region "Raw Source Code : Scannr Control"
     ''' <summary>

@@ -1,8 +1,8 @@
 Imports System.IO
-Imports CyriFen_Lib_Ini
-Imports CyriFen_Lib_Log
+Imports BRIGHT_Framework_Lib_Ini
+Imports BRIGHT_Framework_Lib_Log
 
-Namespace CyriFen.NCommon
+Namespace BRIGHT_Framework.NCommon
 
 Public Class LicencePhoneCode
 

@@ -1,4 +1,4 @@
-Namespace CyriFen.NToolbox
+Namespace BRIGHT_Framework.NToolbox
     ''' <summary>
     ''' Works by reflecting over the public static fields of GType, so it applies to enums and to
     ''' any type with shared public fields.

@@ -1,7 +1,7 @@
-Imports CyriFen_Lib_Log
-Imports CyriFen_Lib_Log.NEnums
+Imports BRIGHT_Framework_Lib_Log
+Imports BRIGHT_Framework_Lib_Log.NEnums
 
-Namespace CyriFen.NValidation
+Namespace BRIGHT_Framework.NValidation
 #Region "Class Relationnumber::Btw"
 
   Public Class RelationNumberBtw

@@ -1,4 +1,4 @@
-Namespace CyriFen.NValidation
+Namespace BRIGHT_Framework.NValidation
     Partial Public Class ScannrAnalyseren
 
         Private Function BS_ControleCijferIE(ByVal In_Scannr As Object, ByRef Uit_ResultControlecijfer As Object) As Boolean

@@ -1,6 +1,6 @@
-Imports CyriFen_Lib_Log
+Imports BRIGHT_Framework_Lib_Log
 
-Namespace CyriFen.NValidation
+Namespace BRIGHT_Framework.NValidation
 Partial Public Class ScannrAnalyseren
 
 #Region " - - - - - - Constants - - - - - - "

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Jint
 
-Namespace CyriFen.NValidation
+Namespace BRIGHT_Framework.NValidation
 
   Public Class ScannrAnalyserenJs
     ''' <summary>

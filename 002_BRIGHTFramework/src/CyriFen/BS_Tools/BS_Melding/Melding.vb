@@ -1,4 +1,4 @@
-Namespace CyriFen.BS_Tools.BS_Melding
+Namespace BRIGHT_Framework.BS_Tools.BS_Melding
     ''' <summary>
     ''' Because it is a MarshalByRefObject, it crosses AppDomain boundaries as a proxy rather than
     ''' as a copy.

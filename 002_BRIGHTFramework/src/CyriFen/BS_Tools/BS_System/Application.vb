@@ -1,6 +1,6 @@
-Imports CyriFen_Lib_Log
+Imports BRIGHT_Framework_Lib_Log
 
-Namespace CyriFen.BS_Tools.BS_System
+Namespace BRIGHT_Framework.BS_Tools.BS_System
     ''' <summary>
     ''' Static helpers that keep the program's run and shutdown state in files under a States folder
     ''' next to this assembly.

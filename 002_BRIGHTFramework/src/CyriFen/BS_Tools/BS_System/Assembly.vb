@@ -1,4 +1,4 @@
-Namespace CyriFen.BS_Tools.BS_System
+Namespace BRIGHT_Framework.BS_Tools.BS_System
     ''' <summary>
     ''' Wraps a loaded assembly with the file version and file name taken from its file on disk.
     ''' </summary>

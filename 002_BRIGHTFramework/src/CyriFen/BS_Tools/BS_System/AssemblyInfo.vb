@@ -1,4 +1,4 @@
-Namespace CyriFen.BS_Tools.BS_System
+Namespace BRIGHT_Framework.BS_Tools.BS_System
     Public Class AssemblyInfo
         Public Shared ReadOnly Property pAssemblyVersionList As IList(Of Assembly)
             Get

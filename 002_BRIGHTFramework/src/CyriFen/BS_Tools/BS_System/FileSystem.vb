@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 Imports System.Text
 
-Namespace CyriFen.BS_Tools.BS_System
+Namespace BRIGHT_Framework.BS_Tools.BS_System
     Public Class FileSystem
 
         ''' <summary>

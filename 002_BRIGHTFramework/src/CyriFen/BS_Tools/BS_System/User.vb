@@ -1,6 +1,6 @@
 Imports System.Security.Principal
 
-Namespace CyriFen.BS_Tools.BS_System
+Namespace BRIGHT_Framework.BS_Tools.BS_System
     Public Class User
         Public Shared Function mIsAdministrator() As Boolean
             Dim state As Boolean = False

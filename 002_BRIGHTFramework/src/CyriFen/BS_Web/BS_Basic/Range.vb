@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-Namespace CyriFen.BS_Web.BS_Basic
+Namespace BRIGHT_Framework.BS_Web.BS_Basic
     ''' <summary>
     ''' Buckets are kept in insertion order in _data, and mGetLabel relies on it: the below bucket
     ''' must come right before the first step and the above bucket right after the last.

@@ -1,8 +1,8 @@
-Imports CyriFen.NReport.NEnums
-Imports CyriFen.NReport.NModels
+Imports BRIGHT_Framework.NReport.NEnums
+Imports BRIGHT_Framework.NReport.NModels
 
 
-Namespace CyriFen.NReport.NControls
+Namespace BRIGHT_Framework.NReport.NControls
 
     ''' <summary>
     ''' A vertical stack of rows. Before sizing, the rows are laid into a grid where a cell spanning

@@ -1,4 +1,4 @@
-Namespace CyriFen.NTools.NSystem
+Namespace BRIGHT_Framework.NTools.NSystem
     Public Class Path
 
         ''' <summary>

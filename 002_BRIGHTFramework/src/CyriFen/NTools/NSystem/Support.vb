@@ -3,10 +3,10 @@ Imports System.ServiceProcess
 Imports System.Security.Cryptography
 Imports System.IO
 Imports System.Text
-Imports CyriFen_Lib_Log
-Imports CyriFen.NTools.NSystem.Path
+Imports BRIGHT_Framework_Lib_Log
+Imports BRIGHT_Framework.NTools.NSystem.Path
 
-Namespace CyriFen.NTools.NSystem
+Namespace BRIGHT_Framework.NTools.NSystem
     Public Class Support
 
         Private Const FN_BRIGHTSUPPORT As String = "BrightSupport.exe"

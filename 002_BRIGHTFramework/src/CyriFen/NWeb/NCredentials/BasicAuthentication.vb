@@ -3,7 +3,7 @@
 Imports System.Web
 Imports System.Security.Principal
 
-Namespace CyriFen.NWeb.NCredentials
+Namespace BRIGHT_Framework.NWeb.NCredentials
   ''' <summary>
   ''' Usable only through a subclass that supplies mIsValid. The event handlers attach once Init
   ''' assigns the WithEvents field.

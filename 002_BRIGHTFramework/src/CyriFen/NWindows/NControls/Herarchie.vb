@@ -1,7 +1,7 @@
 Imports System.Drawing
-Imports CyriFen.NWindows.NControls.NHerarchie
+Imports BRIGHT_Framework.NWindows.NControls.NHerarchie
 
-Namespace CyriFen.NWindows.NControls
+Namespace BRIGHT_Framework.NWindows.NControls
     ''' <summary>
     ''' Shows the items of the root set with mSet. Child controls are rebuilt on the next paint, not
     ''' when the root is set.

@@ -1,4 +1,4 @@
-Namespace CyriFen.NWindows.NControls
+Namespace BRIGHT_Framework.NWindows.NControls
 
 Partial Class Image
     Inherits System.Windows.Forms.Control

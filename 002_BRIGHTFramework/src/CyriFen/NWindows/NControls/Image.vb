@@ -1,7 +1,7 @@
-Imports CyriFen.NImages
-Imports CyriFen_Lib_Log
+Imports BRIGHT_Framework.NImages
+Imports BRIGHT_Framework_Lib_Log
 
-Namespace CyriFen.NWindows.NControls
+Namespace BRIGHT_Framework.NWindows.NControls
 
 Public Class Image
 

@@ -1,4 +1,4 @@
-Namespace CyriFen.NWindows.NControls
+Namespace BRIGHT_Framework.NWindows.NControls
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Keyboard
     Inherits System.Windows.Forms.UserControl
@@ -21,40 +21,40 @@ Partial Class Keyboard
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.wPnlLine4 = New System.Windows.Forms.Panel
-        Me.wBtnBackspace = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnSpacebar = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtn123 = New CyriFen.NWindows.NControls.NKeyboard.Button
+        Me.wBtnBackspace = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnSpacebar = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtn123 = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
         Me.wPnlLine3 = New System.Windows.Forms.Panel
-        Me.wBtnEnter = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnM = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnN = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnB = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnV = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnC = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnX = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnZ = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnShift = New CyriFen.NWindows.NControls.NKeyboard.Button
+        Me.wBtnEnter = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnM = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnN = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnB = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnV = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnC = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnX = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnZ = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnShift = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
         Me.wPnlLine2 = New System.Windows.Forms.Panel
-        Me.wBtnL = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnK = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnJ = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnH = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.qBtnG = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnF = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnD = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.qBtnS = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnA = New CyriFen.NWindows.NControls.NKeyboard.Button
+        Me.wBtnL = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnK = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnJ = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnH = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.qBtnG = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnF = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnD = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.qBtnS = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnA = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
         Me.wPnlLine1 = New System.Windows.Forms.Panel
-        Me.wBtnP = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnO = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnI = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnU = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnY = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnT = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnR = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnE = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnW = New CyriFen.NWindows.NControls.NKeyboard.Button
-        Me.wBtnQ = New CyriFen.NWindows.NControls.NKeyboard.Button
+        Me.wBtnP = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnO = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnI = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnU = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnY = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnT = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnR = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnE = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnW = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
+        Me.wBtnQ = New BRIGHT_Framework.NWindows.NControls.NKeyboard.Button
         Me.wPnlLine4.SuspendLayout()
         Me.wPnlLine3.SuspendLayout()
         Me.wPnlLine2.SuspendLayout()
@@ -79,7 +79,7 @@ Partial Class Keyboard
         Me.wBtnBackspace.pCaps = False
         Me.wBtnBackspace.pColor = System.Drawing.Color.LightGray
         Me.wBtnBackspace.pIsChar = False
-        Me.wBtnBackspace.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnBackspace.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnBackspace.pTextAlphaCaps = "<="
         Me.wBtnBackspace.pTextAlphaRegular = "<="
         Me.wBtnBackspace.pTextNumericCaps = "<="
@@ -95,7 +95,7 @@ Partial Class Keyboard
         Me.wBtnSpacebar.pCaps = False
         Me.wBtnSpacebar.pColor = System.Drawing.Color.LightGray
         Me.wBtnSpacebar.pIsChar = False
-        Me.wBtnSpacebar.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnSpacebar.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnSpacebar.pTextAlphaCaps = "___"
         Me.wBtnSpacebar.pTextAlphaRegular = "___"
         Me.wBtnSpacebar.pTextNumericCaps = "___"
@@ -112,7 +112,7 @@ Partial Class Keyboard
         Me.wBtn123.pCaps = True
         Me.wBtn123.pColor = System.Drawing.Color.LightGray
         Me.wBtn123.pIsChar = False
-        Me.wBtn123.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtn123.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtn123.pTextAlphaCaps = "123"
         Me.wBtn123.pTextAlphaRegular = "123"
         Me.wBtn123.pTextNumericCaps = "Abc"
@@ -145,7 +145,7 @@ Partial Class Keyboard
         Me.wBtnEnter.pCaps = False
         Me.wBtnEnter.pColor = System.Drawing.Color.LightGray
         Me.wBtnEnter.pIsChar = False
-        Me.wBtnEnter.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnEnter.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnEnter.pTextAlphaCaps = "Enter"
         Me.wBtnEnter.pTextAlphaRegular = "Enter"
         Me.wBtnEnter.pTextNumericCaps = "Enter"
@@ -161,7 +161,7 @@ Partial Class Keyboard
         Me.wBtnM.pCaps = False
         Me.wBtnM.pColor = System.Drawing.Color.LightGray
         Me.wBtnM.pIsChar = True
-        Me.wBtnM.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnM.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnM.pTextAlphaCaps = "M"
         Me.wBtnM.pTextAlphaRegular = "m"
         Me.wBtnM.pTextNumericCaps = "ß"
@@ -177,7 +177,7 @@ Partial Class Keyboard
         Me.wBtnN.pCaps = False
         Me.wBtnN.pColor = System.Drawing.Color.LightGray
         Me.wBtnN.pIsChar = True
-        Me.wBtnN.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnN.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnN.pTextAlphaCaps = "N"
         Me.wBtnN.pTextAlphaRegular = "n"
         Me.wBtnN.pTextNumericCaps = "ï"
@@ -193,7 +193,7 @@ Partial Class Keyboard
         Me.wBtnB.pCaps = False
         Me.wBtnB.pColor = System.Drawing.Color.LightGray
         Me.wBtnB.pIsChar = True
-        Me.wBtnB.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnB.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnB.pTextAlphaCaps = "B"
         Me.wBtnB.pTextAlphaRegular = "b"
         Me.wBtnB.pTextNumericCaps = "ú"
@@ -209,7 +209,7 @@ Partial Class Keyboard
         Me.wBtnV.pCaps = False
         Me.wBtnV.pColor = System.Drawing.Color.LightGray
         Me.wBtnV.pIsChar = True
-        Me.wBtnV.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnV.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnV.pTextAlphaCaps = "V"
         Me.wBtnV.pTextAlphaRegular = "v"
         Me.wBtnV.pTextNumericCaps = "ù"
@@ -225,7 +225,7 @@ Partial Class Keyboard
         Me.wBtnC.pCaps = False
         Me.wBtnC.pColor = System.Drawing.Color.LightGray
         Me.wBtnC.pIsChar = True
-        Me.wBtnC.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnC.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnC.pTextAlphaCaps = "C"
         Me.wBtnC.pTextAlphaRegular = "c"
         Me.wBtnC.pTextNumericCaps = "é"
@@ -241,7 +241,7 @@ Partial Class Keyboard
         Me.wBtnX.pCaps = False
         Me.wBtnX.pColor = System.Drawing.Color.LightGray
         Me.wBtnX.pIsChar = True
-        Me.wBtnX.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnX.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnX.pTextAlphaCaps = "X"
         Me.wBtnX.pTextAlphaRegular = "x"
         Me.wBtnX.pTextNumericCaps = "è"
@@ -257,7 +257,7 @@ Partial Class Keyboard
         Me.wBtnZ.pCaps = False
         Me.wBtnZ.pColor = System.Drawing.Color.LightGray
         Me.wBtnZ.pIsChar = True
-        Me.wBtnZ.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnZ.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnZ.pTextAlphaCaps = "Z"
         Me.wBtnZ.pTextAlphaRegular = "z"
         Me.wBtnZ.pTextNumericCaps = "ë"
@@ -274,7 +274,7 @@ Partial Class Keyboard
         Me.wBtnShift.pCaps = False
         Me.wBtnShift.pColor = System.Drawing.Color.LightGray
         Me.wBtnShift.pIsChar = False
-        Me.wBtnShift.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnShift.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnShift.pTextAlphaCaps = "Shift"
         Me.wBtnShift.pTextAlphaRegular = "Shift"
         Me.wBtnShift.pTextNumericCaps = "Shift"
@@ -307,7 +307,7 @@ Partial Class Keyboard
         Me.wBtnL.pCaps = False
         Me.wBtnL.pColor = System.Drawing.Color.LightGray
         Me.wBtnL.pIsChar = True
-        Me.wBtnL.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnL.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnL.pTextAlphaCaps = "L"
         Me.wBtnL.pTextAlphaRegular = "l"
         Me.wBtnL.pTextNumericCaps = "€"
@@ -323,7 +323,7 @@ Partial Class Keyboard
         Me.wBtnK.pCaps = False
         Me.wBtnK.pColor = System.Drawing.Color.LightGray
         Me.wBtnK.pIsChar = True
-        Me.wBtnK.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnK.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnK.pTextAlphaCaps = "K"
         Me.wBtnK.pTextAlphaRegular = "k"
         Me.wBtnK.pTextNumericCaps = "ç"
@@ -339,7 +339,7 @@ Partial Class Keyboard
         Me.wBtnJ.pCaps = False
         Me.wBtnJ.pColor = System.Drawing.Color.LightGray
         Me.wBtnJ.pIsChar = True
-        Me.wBtnJ.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnJ.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnJ.pTextAlphaCaps = "J"
         Me.wBtnJ.pTextAlphaRegular = "j"
         Me.wBtnJ.pTextNumericCaps = "É"
@@ -355,7 +355,7 @@ Partial Class Keyboard
         Me.wBtnH.pCaps = False
         Me.wBtnH.pColor = System.Drawing.Color.LightGray
         Me.wBtnH.pIsChar = True
-        Me.wBtnH.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnH.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnH.pTextAlphaCaps = "H"
         Me.wBtnH.pTextAlphaRegular = "h"
         Me.wBtnH.pTextNumericCaps = "æ"
@@ -371,7 +371,7 @@ Partial Class Keyboard
         Me.qBtnG.pCaps = False
         Me.qBtnG.pColor = System.Drawing.Color.LightGray
         Me.qBtnG.pIsChar = True
-        Me.qBtnG.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.qBtnG.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.qBtnG.pTextAlphaCaps = "G"
         Me.qBtnG.pTextAlphaRegular = "g"
         Me.qBtnG.pTextNumericCaps = "õ"
@@ -387,7 +387,7 @@ Partial Class Keyboard
         Me.wBtnF.pCaps = False
         Me.wBtnF.pColor = System.Drawing.Color.LightGray
         Me.wBtnF.pIsChar = True
-        Me.wBtnF.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnF.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnF.pTextAlphaCaps = "F"
         Me.wBtnF.pTextAlphaRegular = "f"
         Me.wBtnF.pTextNumericCaps = "ó"
@@ -403,7 +403,7 @@ Partial Class Keyboard
         Me.wBtnD.pCaps = False
         Me.wBtnD.pColor = System.Drawing.Color.LightGray
         Me.wBtnD.pIsChar = True
-        Me.wBtnD.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnD.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnD.pTextAlphaCaps = "D"
         Me.wBtnD.pTextAlphaRegular = "d"
         Me.wBtnD.pTextNumericCaps = "ò"
@@ -419,7 +419,7 @@ Partial Class Keyboard
         Me.qBtnS.pCaps = False
         Me.qBtnS.pColor = System.Drawing.Color.LightGray
         Me.qBtnS.pIsChar = True
-        Me.qBtnS.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.qBtnS.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.qBtnS.pTextAlphaCaps = "S"
         Me.qBtnS.pTextAlphaRegular = "s"
         Me.qBtnS.pTextNumericCaps = "á"
@@ -435,7 +435,7 @@ Partial Class Keyboard
         Me.wBtnA.pCaps = False
         Me.wBtnA.pColor = System.Drawing.Color.LightGray
         Me.wBtnA.pIsChar = True
-        Me.wBtnA.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnA.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnA.pTextAlphaCaps = "A"
         Me.wBtnA.pTextAlphaRegular = "a"
         Me.wBtnA.pTextNumericCaps = "à"
@@ -469,7 +469,7 @@ Partial Class Keyboard
         Me.wBtnP.pCaps = False
         Me.wBtnP.pColor = System.Drawing.Color.LightGray
         Me.wBtnP.pIsChar = True
-        Me.wBtnP.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnP.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnP.pTextAlphaCaps = "P"
         Me.wBtnP.pTextAlphaRegular = "p"
         Me.wBtnP.pTextNumericCaps = ")"
@@ -485,7 +485,7 @@ Partial Class Keyboard
         Me.wBtnO.pCaps = False
         Me.wBtnO.pColor = System.Drawing.Color.LightGray
         Me.wBtnO.pIsChar = True
-        Me.wBtnO.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnO.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnO.pTextAlphaCaps = "O"
         Me.wBtnO.pTextAlphaRegular = "o"
         Me.wBtnO.pTextNumericCaps = "("
@@ -501,7 +501,7 @@ Partial Class Keyboard
         Me.wBtnI.pCaps = False
         Me.wBtnI.pColor = System.Drawing.Color.LightGray
         Me.wBtnI.pIsChar = True
-        Me.wBtnI.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnI.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnI.pTextAlphaCaps = "I"
         Me.wBtnI.pTextAlphaRegular = "i"
         Me.wBtnI.pTextNumericCaps = "*"
@@ -517,7 +517,7 @@ Partial Class Keyboard
         Me.wBtnU.pCaps = False
         Me.wBtnU.pColor = System.Drawing.Color.LightGray
         Me.wBtnU.pIsChar = True
-        Me.wBtnU.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnU.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnU.pTextAlphaCaps = "U"
         Me.wBtnU.pTextAlphaRegular = "u"
         Me.wBtnU.pTextNumericCaps = "&"
@@ -533,7 +533,7 @@ Partial Class Keyboard
         Me.wBtnY.pCaps = False
         Me.wBtnY.pColor = System.Drawing.Color.LightGray
         Me.wBtnY.pIsChar = True
-        Me.wBtnY.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnY.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnY.pTextAlphaCaps = "Y"
         Me.wBtnY.pTextAlphaRegular = "y"
         Me.wBtnY.pTextNumericCaps = "^"
@@ -549,7 +549,7 @@ Partial Class Keyboard
         Me.wBtnT.pCaps = False
         Me.wBtnT.pColor = System.Drawing.Color.LightGray
         Me.wBtnT.pIsChar = True
-        Me.wBtnT.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnT.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnT.pTextAlphaCaps = "T"
         Me.wBtnT.pTextAlphaRegular = "t"
         Me.wBtnT.pTextNumericCaps = "%"
@@ -565,7 +565,7 @@ Partial Class Keyboard
         Me.wBtnR.pCaps = False
         Me.wBtnR.pColor = System.Drawing.Color.LightGray
         Me.wBtnR.pIsChar = True
-        Me.wBtnR.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnR.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnR.pTextAlphaCaps = "R"
         Me.wBtnR.pTextAlphaRegular = "r"
         Me.wBtnR.pTextNumericCaps = "$"
@@ -581,7 +581,7 @@ Partial Class Keyboard
         Me.wBtnE.pCaps = False
         Me.wBtnE.pColor = System.Drawing.Color.LightGray
         Me.wBtnE.pIsChar = True
-        Me.wBtnE.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnE.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnE.pTextAlphaCaps = "E"
         Me.wBtnE.pTextAlphaRegular = "e"
         Me.wBtnE.pTextNumericCaps = "#"
@@ -597,7 +597,7 @@ Partial Class Keyboard
         Me.wBtnW.pCaps = False
         Me.wBtnW.pColor = System.Drawing.Color.LightGray
         Me.wBtnW.pIsChar = True
-        Me.wBtnW.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnW.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnW.pTextAlphaCaps = "W"
         Me.wBtnW.pTextAlphaRegular = "w"
         Me.wBtnW.pTextNumericCaps = "@"
@@ -613,7 +613,7 @@ Partial Class Keyboard
         Me.wBtnQ.pCaps = False
         Me.wBtnQ.pColor = System.Drawing.Color.LightGray
         Me.wBtnQ.pIsChar = True
-        Me.wBtnQ.pMode = CyriFen.NWindows.NControls.NKeyboard.EMode.ALPHA
+        Me.wBtnQ.pMode = BRIGHT_Framework.NWindows.NControls.NKeyboard.EMode.ALPHA
         Me.wBtnQ.pTextAlphaCaps = "Q"
         Me.wBtnQ.pTextAlphaRegular = "q"
         Me.wBtnQ.pTextNumericCaps = "!"

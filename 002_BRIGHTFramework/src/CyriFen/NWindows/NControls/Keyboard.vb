@@ -3,12 +3,12 @@ Imports System.Runtime.InteropServices
 
 #Region "Imports NameSpace"
 
-Imports CyriFen.NWindows.NControls.NKeyboard
-Imports CyriFen_Lib_Log
+Imports BRIGHT_Framework.NWindows.NControls.NKeyboard
+Imports BRIGHT_Framework_Lib_Log
 
 #End Region
 
-Namespace CyriFen.NWindows.NControls
+Namespace BRIGHT_Framework.NWindows.NControls
 Public Class Keyboard
 
 #Region " Members "

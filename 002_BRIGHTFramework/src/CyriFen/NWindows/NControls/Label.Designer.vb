@@ -1,4 +1,4 @@
-Namespace CyriFen.NWindows.NControls
+Namespace BRIGHT_Framework.NWindows.NControls
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Label
     Inherits System.Windows.Forms.Panel

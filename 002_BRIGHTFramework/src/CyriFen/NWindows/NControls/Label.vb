@@ -1,6 +1,6 @@
-Imports CyriFen.NControls.NBase.NEnums
+Imports BRIGHT_Framework.NControls.NBase.NEnums
 
-Namespace CyriFen.NWindows.NControls
+Namespace BRIGHT_Framework.NWindows.NControls
 Partial Public Class Label
 
 
@@ -54,7 +54,7 @@ Partial Public Class Label
             mPaintText(iEventArgs)
             mPaintBorder(iEventArgs)
         Catch ex As Exception
-            CyriFen_Lib_Log.Log.mWrite(CyriFen_Lib_Log.NEnums.EState.ERROR, ex)
+            BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.ERROR, ex)
         End Try
     End Sub
 

@@ -1,7 +1,7 @@
 Imports System.Drawing
-Imports CyriFen.NWindows.NBasic
+Imports BRIGHT_Framework.NWindows.NBasic
 
-Namespace CyriFen.NWindows.NControls
+Namespace BRIGHT_Framework.NWindows.NControls
 
     ''' <summary>
     ''' Mouse input comes from the shared NEvent filter, not from this control's own events. Every
@@ -145,7 +145,7 @@ Namespace CyriFen.NWindows.NControls
                 If Visible = False Then Exit Try
                 ' A point counts only if every enclosing Panel of this type also contains it, so
                 ' parts clipped by an outer panel do not react.
-                If Parent IsNot Nothing AndAlso TypeOf (Parent) Is CyriFen.NWindows.NControls.Panel AndAlso DirectCast(Parent, Panel).mIsPointInside(iPoint) = False Then Exit Try
+                If Parent IsNot Nothing AndAlso TypeOf (Parent) Is BRIGHT_Framework.NWindows.NControls.Panel AndAlso DirectCast(Parent, Panel).mIsPointInside(iPoint) = False Then Exit Try
                 If RectangleToScreen(ClientRectangle).Contains(iPoint.X, iPoint.Y) Then
                     mIsPointInside = True
                 End If

@@ -1,4 +1,4 @@
-Namespace CyriFen.NWindows.NForms
+Namespace BRIGHT_Framework.NWindows.NForms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Form
     Inherits System.Windows.Forms.Form

@@ -1,9 +1,9 @@
-Imports CyriFen.BS_Tools.BS_System
-Imports CyriFen.NWindows.NForms.NTemplates
-Imports Lib_Log = CyriFen_Lib_Log
-Imports Enums = CyriFen_Lib_Log.NEnums
+Imports BRIGHT_Framework.BS_Tools.BS_System
+Imports BRIGHT_Framework.NWindows.NForms.NTemplates
+Imports Lib_Log = BRIGHT_Framework_Lib_Log
+Imports Enums = BRIGHT_Framework_Lib_Log.NEnums
 
-Namespace CyriFen.NWindows.NForms
+Namespace BRIGHT_Framework.NWindows.NForms
 ''' <summary>
 ''' Base window for every screen. Header and footer setters only store values. OnPaint and OnResize
 ''' re-lay the header and footer from those fields, so a change shows on the next paint.

@@ -1,11 +1,11 @@
-Imports CyriFen.NWindows.NControls
-Imports CyriFen_Lib_Log
+Imports BRIGHT_Framework.NWindows.NControls
+Imports BRIGHT_Framework_Lib_Log
 Imports System.Drawing
 Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
 
-Namespace CyriFen.NWindows.NForms
+Namespace BRIGHT_Framework.NWindows.NForms
     ''' <summary>
     ''' Handler 
     ''' </summary>

@@ -1,6 +1,6 @@
 Imports System.Drawing.Drawing2D
 
-Namespace CyriFen.NWindows.NTools
+Namespace BRIGHT_Framework.NWindows.NTools
 Public Class Gradient
     Public Shared Function mFill(ByVal iGraphics As Graphics, ByVal iRectangle As Rectangle, ByVal iColorFrom As Color, ByVal iColorUntil As Color) As Boolean
         Dim pointFrom As New Point(0, iRectangle.Y + iRectangle.Height)

@@ -1,6 +1,6 @@
 Imports System.Text
 
-Namespace CyriFen.Tools.Encryptie
+Namespace BRIGHT_Framework.Tools.Encryptie
     Public Class MD5Generator
         ''' <summary>
         ''' ASCII encoding turns non-ASCII characters into "?", so such inputs can share a hash. The

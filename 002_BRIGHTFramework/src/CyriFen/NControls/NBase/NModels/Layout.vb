@@ -1,9 +1,9 @@
 Imports PdfSharp.Drawing
 Imports System.Drawing
-Imports CyriFen.NControls.NBase.NEnums
+Imports BRIGHT_Framework.NControls.NBase.NEnums
 Imports Newtonsoft.Json
 
-Namespace CyriFen.NControls.NBase.NModels
+Namespace BRIGHT_Framework.NControls.NBase.NModels
     ''' <summary>
     ''' Cell appearance used for JSON output and PDF fonts. It starts left and top aligned, with no
     ''' borders, a black border colour, and unset font and background colours.

@@ -1,6 +1,6 @@
 Imports PdfSharp.Drawing
 
-Namespace CyriFen.NControls.NBase.NModels
+Namespace BRIGHT_Framework.NControls.NBase.NModels
 Public Class Position
 
     Public Sub New()

@@ -1,8 +1,8 @@
 Imports System.ComponentModel
 Imports System.Web.UI
-Imports CyriFen.NControls.NBase.NEnums
+Imports BRIGHT_Framework.NControls.NBase.NEnums
 
-Namespace CyriFen.NControls.NBase.NModels
+Namespace BRIGHT_Framework.NControls.NBase.NModels
     ''' <summary>
     ''' Size in whole pixels or whole percent. Every conversion from Decimal goes through CInt, so
     ''' fractions are rounded.

@@ -1,12 +1,12 @@
 Imports System.Linq.Expressions
-Imports CyriFen.NControls.NGridview.NModels
+Imports BRIGHT_Framework.NControls.NGridview.NModels
 
-Namespace CyriFen.NControls.NGridview.NCollections
+Namespace BRIGHT_Framework.NControls.NGridview.NCollections
     ''' <summary>
     ''' Column list that knows its owning grid and stamps itself on every column added through Add.
     ''' </summary>
     Public Class Columns
-        Inherits List(Of CyriFen.NControls.NGridview.NModels.Column)
+        Inherits List(Of BRIGHT_Framework.NControls.NGridview.NModels.Column)
 
 #Region "Properties"
         Private _gridview As Gridview
@@ -44,19 +44,19 @@ Namespace CyriFen.NControls.NGridview.NCollections
         ''' </summary>
         ''' <param name="iMember"></param>
         ''' <remarks></remarks>
-        Protected Friend Function mGetOrderByMember(ByVal iMember As String) As CyriFen.NControls.NGridview.NModels.Column
+        Protected Friend Function mGetOrderByMember(ByVal iMember As String) As BRIGHT_Framework.NControls.NGridview.NModels.Column
             ' Lookup order is as follows. First, a column whose pRecordOrderByMember matches. Then
             ' one matching on pRecordVisibleMember that has no order-by member. Then one matching
             ' on ID that has neither. A Nothing member returns Nothing.
             mGetOrderByMember = Nothing
 
             If (iMember IsNot Nothing) Then
-                mGetOrderByMember = (From q As CyriFen.NControls.NGridview.NModels.Column In Me Where q.pRecordOrderByMember = iMember Select q).FirstOrDefault
+                mGetOrderByMember = (From q As BRIGHT_Framework.NControls.NGridview.NModels.Column In Me Where q.pRecordOrderByMember = iMember Select q).FirstOrDefault
                 If (mGetOrderByMember Is Nothing) Then
-                    mGetOrderByMember = (From q As CyriFen.NControls.NGridview.NModels.Column In Me Where q.pRecordVisibleMember = iMember And q.pRecordOrderByMember Is Nothing Select q).FirstOrDefault
+                    mGetOrderByMember = (From q As BRIGHT_Framework.NControls.NGridview.NModels.Column In Me Where q.pRecordVisibleMember = iMember And q.pRecordOrderByMember Is Nothing Select q).FirstOrDefault
                 End If
                 If (mGetOrderByMember Is Nothing) Then
-                    mGetOrderByMember = (From q As CyriFen.NControls.NGridview.NModels.Column In Me Where q.ID = iMember And q.pRecordOrderByMember Is Nothing And q.pRecordVisibleMember Is Nothing Select q).FirstOrDefault
+                    mGetOrderByMember = (From q As BRIGHT_Framework.NControls.NGridview.NModels.Column In Me Where q.ID = iMember And q.pRecordOrderByMember Is Nothing And q.pRecordVisibleMember Is Nothing Select q).FirstOrDefault
                 End If
             End If
         End Function

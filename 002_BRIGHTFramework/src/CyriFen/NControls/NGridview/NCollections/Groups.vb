@@ -1,11 +1,11 @@
-Imports CyriFen.NControls.NGridview.NModels
+Imports BRIGHT_Framework.NControls.NGridview.NModels
 
-Namespace CyriFen.NControls.NGridview.NCollections
+Namespace BRIGHT_Framework.NControls.NGridview.NCollections
     ''' <summary>
     ''' Group list that knows its owning grid. Add stamps each group with this collection.
     ''' </summary>
     Public Class Groups
-        Inherits List(Of CyriFen.NControls.NGridview.NModels.Group)
+        Inherits List(Of BRIGHT_Framework.NControls.NGridview.NModels.Group)
 
 #Region "Properties"
         Private _gridview As Gridview

@@ -1,12 +1,12 @@
 Imports System.IO
 Imports System.Web.UI
 Imports Newtonsoft.Json
-Imports CyriFen_Lib_Log
-Imports CyriFen_Lib_Log.NEnums
-Imports CyriFen.NControls.NBase.NModels
-Imports CyriFen.NControls.NGridview.NEnums
+Imports BRIGHT_Framework_Lib_Log
+Imports BRIGHT_Framework_Lib_Log.NEnums
+Imports BRIGHT_Framework.NControls.NBase.NModels
+Imports BRIGHT_Framework.NControls.NGridview.NEnums
 
-Namespace CyriFen.NControls.NGridview.NModels
+Namespace BRIGHT_Framework.NControls.NGridview.NModels
 '******************************************************************************************************************************************************************************
 '* Class column
 '******************************************************************************************************************************************************************************

@@ -1,14 +1,14 @@
-Imports CyriFen.NControls.NGridview.NCollections
-Imports CyriFen.NControls.NGridview.NEnums
-Imports CyriFen_Lib_Log.Log
-Imports CyriFen_Lib_Log.NEnums
+Imports BRIGHT_Framework.NControls.NGridview.NCollections
+Imports BRIGHT_Framework.NControls.NGridview.NEnums
+Imports BRIGHT_Framework_Lib_Log.Log
+Imports BRIGHT_Framework_Lib_Log.NEnums
 Imports System.Web.UI
 Imports System.Reflection
-Imports CyriFen.NControls.NBase.NEnums
-Imports CyriFen.NControls.NBase.NModels
+Imports BRIGHT_Framework.NControls.NBase.NEnums
+Imports BRIGHT_Framework.NControls.NBase.NModels
 Imports Newtonsoft.Json
 
-Namespace CyriFen.NControls.NGridview.NModels
+Namespace BRIGHT_Framework.NControls.NGridview.NModels
 
 ''' <summary>
 ''' Defines one grouping level of the grid: how records are keyed, labelled, ordered, expanded and

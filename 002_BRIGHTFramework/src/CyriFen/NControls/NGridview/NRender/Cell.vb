@@ -1,10 +1,10 @@
-Imports CyriFen.BS_Web.BS_Basic.Range
-Imports CyriFen.NControls.NBase.NEnums
-Imports CyriFen.NControls.NGridview.NEnums
-Imports CyriFen.NControls.NGridview.NModels
-Imports CyriFen.NReport.NControls
+Imports BRIGHT_Framework.BS_Web.BS_Basic.Range
+Imports BRIGHT_Framework.NControls.NBase.NEnums
+Imports BRIGHT_Framework.NControls.NGridview.NEnums
+Imports BRIGHT_Framework.NControls.NGridview.NModels
+Imports BRIGHT_Framework.NReport.NControls
 
-Namespace CyriFen.NControls.NGridview.NRender
+Namespace BRIGHT_Framework.NControls.NGridview.NRender
 
 ''' <summary>
 ''' One rendered cell. Font colour, bold and CSS class are worked out once, on the first read of

@@ -1,9 +1,9 @@
-Imports CyriFen.NControls.NGridview.NEnums
-Imports CyriFen.NControls.NGridview.NModels
-Imports CyriFen.NControls.NGridview.NRender.NRows
-Imports CyriFen.NReport.NControls
+Imports BRIGHT_Framework.NControls.NGridview.NEnums
+Imports BRIGHT_Framework.NControls.NGridview.NModels
+Imports BRIGHT_Framework.NControls.NGridview.NRender.NRows
+Imports BRIGHT_Framework.NReport.NControls
 
-Namespace CyriFen.NControls.NGridview.NRender
+Namespace BRIGHT_Framework.NControls.NGridview.NRender
 
 ''' <summary>
 ''' A row is a list of cells. Parent and child links form the group hierarchy.

@@ -1,5 +1,5 @@
 Imports System.Web.UI
-Namespace CyriFen.NWeb.NControls.NGeneral
+Namespace BRIGHT_Framework.NWeb.NControls.NGeneral
   ''' <summary>
   ''' Names of embedded image resources. Each value must match the embedded resource name exactly,
   ''' or its URL will not resolve.

@@ -3,9 +3,9 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports Newtonsoft.Json
 Imports System.Net
-Imports CyriFen_Lib_Log
+Imports BRIGHT_Framework_Lib_Log
 
-Namespace CyriFen.NWeb.NControls.NGeneral
+Namespace BRIGHT_Framework.NWeb.NControls.NGeneral
   ''' <summary>
   ''' Panel that renders a child map div and passes coordinates and settings to client script
   ''' through "bs-settings-*" attributes on itself.

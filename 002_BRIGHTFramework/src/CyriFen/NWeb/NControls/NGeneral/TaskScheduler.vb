@@ -1,9 +1,9 @@
-Imports CyriFen_Lib_Log
+Imports BRIGHT_Framework_Lib_Log
 Imports System.Web.Hosting
 Imports System.Net
-Imports CyriFen.NGeneral
+Imports BRIGHT_Framework.NGeneral
 
-Namespace CyriFen.NWeb.NControls.NGeneral
+Namespace BRIGHT_Framework.NWeb.NControls.NGeneral
   ''' <summary>
   ''' Registered with the hosting environment so that IIS calls Stop on shutdown.
   ''' </summary>

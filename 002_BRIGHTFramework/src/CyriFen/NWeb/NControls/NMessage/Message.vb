@@ -1,7 +1,7 @@
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Namespace CyriFen.NWeb.NControls.NMessage
+Namespace BRIGHT_Framework.NWeb.NControls.NMessage
 
     ''' <summary>
     ''' Status box drawn as a group: icon, title, description and details in a holder panel, with

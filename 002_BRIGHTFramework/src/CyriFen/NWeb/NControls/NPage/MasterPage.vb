@@ -1,7 +1,7 @@
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Namespace CyriFen.NWeb.NControls.NPage
+Namespace BRIGHT_Framework.NWeb.NControls.NPage
 
     Public Class MasterPage
         Inherits System.Web.UI.MasterPage

@@ -4,7 +4,7 @@ Imports System.IdentityModel.Selectors
 Imports System.IdentityModel.Tokens
 
 
-Namespace CyriFen.NWeb.NCredentials.NWcf
+Namespace BRIGHT_Framework.NWeb.NCredentials.NWcf
   ''' <summary>
   ''' Accepts one fixed username and password pair, given at construction.
   ''' </summary>

@@ -1,9 +1,9 @@
 Imports System.Web
-Imports CyriFen.NWeb.NClient
-Imports CyriFen_Lib_Log
-Imports CyriFen.NWeb.NClient.NEnums
+Imports BRIGHT_Framework.NWeb.NClient
+Imports BRIGHT_Framework_Lib_Log
+Imports BRIGHT_Framework.NWeb.NClient.NEnums
 
-Namespace CyriFen.NWeb.NPage.NHandler
+Namespace BRIGHT_Framework.NWeb.NPage.NHandler
   ''' <summary>
   ''' Keep-alive endpoint. Optional form field "cdt" sets the client device type, and "e" is logged
   ''' as a client error. Every successful call stamps the session heartbeat and returns
@@ -16,7 +16,7 @@ Namespace CyriFen.NWeb.NPage.NHandler
       Try
         'Data
         If iContext.Request.Form.AllKeys.Contains("cdt") Then Client.pDeviceType = CType(CInt(iContext.Request.Form("cdt")), EDeviceType)
-        If iContext.Request.Form.AllKeys.Contains("e") Then Log.mWrite(CyriFen_Lib_Log.NEnums.EState.Error, iContext.Request.Form("e"))
+        If iContext.Request.Form.AllKeys.Contains("e") Then Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.Error, iContext.Request.Form("e"))
 
 
         'Heartbeat
@@ -37,7 +37,7 @@ Namespace CyriFen.NWeb.NPage.NHandler
       Catch ex_Thread As System.Threading.ThreadAbortException
 
       Catch ex As Exception
-        Log.mWrite(CyriFen_Lib_Log.NEnums.EState.Error, ex)
+        Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.Error, ex)
       End Try
     End Sub
 

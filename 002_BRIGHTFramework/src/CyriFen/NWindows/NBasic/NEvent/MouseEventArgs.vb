@@ -2,7 +2,7 @@ Option Explicit On
 Option Strict On
 Imports System.Windows.Forms
 
-Namespace CyriFen.NWindows.NBasic.NEvent
+Namespace BRIGHT_Framework.NWindows.NBasic.NEvent
 #Region "MouseEventArgs"
   ''' <summary>
   ''' Carries the press point beside the current point so handlers can tell a click from a drag.

@@ -1,4 +1,4 @@
-Namespace CyriFen.NWindows.NControls.NKeyboard
+Namespace BRIGHT_Framework.NWindows.NControls.NKeyboard
 ''' <summary>
 ''' Keyboard key. The background is a rounded rectangle filled in _button, and the caption is picked
 ''' from four texts on every paint, based on pMode and pCaps.

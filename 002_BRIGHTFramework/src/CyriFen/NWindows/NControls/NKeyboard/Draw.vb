@@ -1,4 +1,4 @@
-Namespace CyriFen.NWindows.NControls.NKeyboard
+Namespace BRIGHT_Framework.NWindows.NControls.NKeyboard
 Public Class Draw
 
     ''' <summary>

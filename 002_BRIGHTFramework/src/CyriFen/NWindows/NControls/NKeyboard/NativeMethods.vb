@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-Namespace CyriFen.NWindows.NControls.NKeyboard
+Namespace BRIGHT_Framework.NWindows.NControls.NKeyboard
 ''' <summary>
 ''' Each GDI call has a coredll import and a gdi32 import. The wrappers below choose one at call
 ''' time from Environment.OSVersion.Platform. Only the import that is actually called gets loaded,

@@ -1,7 +1,7 @@
-Namespace CyriFen.NWindows.NForms.NTemplates
+Namespace BRIGHT_Framework.NWindows.NForms.NTemplates
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Message
-    Inherits CyriFen.NWindows.NForms.NTemplates.Base
+    Inherits BRIGHT_Framework.NWindows.NForms.NTemplates.Base
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -21,15 +21,15 @@ Partial Public Class Message
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.wPnlNavigation = New CyriFen.NWindows.NControls.Panel()
-        Me.wBtnOk = New CyriFen.NWindows.NControls.Button(Me.components)
-        Me.wBtnYes = New CyriFen.NWindows.NControls.Button(Me.components)
-        Me.wBtnNo = New CyriFen.NWindows.NControls.Button(Me.components)
-        Me.wPnlMessage = New CyriFen.NWindows.NControls.Panel()
+        Me.wPnlNavigation = New BRIGHT_Framework.NWindows.NControls.Panel()
+        Me.wBtnOk = New BRIGHT_Framework.NWindows.NControls.Button(Me.components)
+        Me.wBtnYes = New BRIGHT_Framework.NWindows.NControls.Button(Me.components)
+        Me.wBtnNo = New BRIGHT_Framework.NWindows.NControls.Button(Me.components)
+        Me.wPnlMessage = New BRIGHT_Framework.NWindows.NControls.Panel()
         Me.wLblMessage = New System.Windows.Forms.Label()
-        Me.wPnlIcon = New CyriFen.NWindows.NControls.Panel()
-        Me.wImgState = New CyriFen.NWindows.NControls.Image(Me.components)
-        Me.wPnlWhiteSpace = New CyriFen.NWindows.NControls.Panel()
+        Me.wPnlIcon = New BRIGHT_Framework.NWindows.NControls.Panel()
+        Me.wImgState = New BRIGHT_Framework.NWindows.NControls.Image(Me.components)
+        Me.wPnlWhiteSpace = New BRIGHT_Framework.NWindows.NControls.Panel()
         Me.wPnlNavigation.SuspendLayout()
         Me.wPnlMessage.SuspendLayout()
         Me.wPnlIcon.SuspendLayout()
@@ -70,7 +70,7 @@ Partial Public Class Message
         Me.wBtnOk.pBorderEnabled = True
         Me.wBtnOk.pEnableWait = False
         Me.wBtnOk.pHasFocus = False
-        Me.wBtnOk.pImage = CyriFen.NImages.Images.EImages.CHECK
+        Me.wBtnOk.pImage = BRIGHT_Framework.NImages.Images.EImages.CHECK
         Me.wBtnOk.pIsDefault = False
         Me.wBtnOk.pPadding = 10
         Me.wBtnOk.pShadowEnabled = True
@@ -91,7 +91,7 @@ Partial Public Class Message
         Me.wBtnYes.pBorderEnabled = True
         Me.wBtnYes.pEnableWait = False
         Me.wBtnYes.pHasFocus = False
-        Me.wBtnYes.pImage = CyriFen.NImages.Images.EImages.CHECK
+        Me.wBtnYes.pImage = BRIGHT_Framework.NImages.Images.EImages.CHECK
         Me.wBtnYes.pIsDefault = False
         Me.wBtnYes.pPadding = 10
         Me.wBtnYes.pShadowEnabled = True
@@ -112,7 +112,7 @@ Partial Public Class Message
         Me.wBtnNo.pBorderEnabled = True
         Me.wBtnNo.pEnableWait = False
         Me.wBtnNo.pHasFocus = False
-        Me.wBtnNo.pImage = CyriFen.NImages.Images.EImages.CROSS
+        Me.wBtnNo.pImage = BRIGHT_Framework.NImages.Images.EImages.CROSS
         Me.wBtnNo.pIsDefault = False
         Me.wBtnNo.pPadding = 10
         Me.wBtnNo.pShadowEnabled = True
@@ -158,7 +158,7 @@ Partial Public Class Message
         Me.wImgState.BackColor = System.Drawing.Color.White
         Me.wImgState.Location = New System.Drawing.Point(70, 0)
         Me.wImgState.Name = "wImgState"
-        Me.wImgState.pImage = CyriFen.NImages.Images.EImages.SHIELDOK
+        Me.wImgState.pImage = BRIGHT_Framework.NImages.Images.EImages.SHIELDOK
         Me.wImgState.pTransparent = True
         Me.wImgState.Size = New System.Drawing.Size(100, 100)
         Me.wImgState.TabIndex = 2
@@ -198,14 +198,14 @@ Partial Public Class Message
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents wPnlNavigation As CyriFen.NWindows.NControls.Panel
-    Friend WithEvents wBtnOk As CyriFen.NWindows.NControls.Button
-    Friend WithEvents wBtnYes As CyriFen.NWindows.NControls.Button
-    Friend WithEvents wBtnNo As CyriFen.NWindows.NControls.Button
-    Friend WithEvents wPnlMessage As CyriFen.NWindows.NControls.Panel
+    Friend WithEvents wPnlNavigation As BRIGHT_Framework.NWindows.NControls.Panel
+    Friend WithEvents wBtnOk As BRIGHT_Framework.NWindows.NControls.Button
+    Friend WithEvents wBtnYes As BRIGHT_Framework.NWindows.NControls.Button
+    Friend WithEvents wBtnNo As BRIGHT_Framework.NWindows.NControls.Button
+    Friend WithEvents wPnlMessage As BRIGHT_Framework.NWindows.NControls.Panel
     Friend WithEvents wLblMessage As System.Windows.Forms.Label
-    Friend WithEvents wPnlIcon As CyriFen.NWindows.NControls.Panel
-    Friend WithEvents wImgState As CyriFen.NWindows.NControls.Image
-    Friend WithEvents wPnlWhiteSpace As CyriFen.NWindows.NControls.Panel
+    Friend WithEvents wPnlIcon As BRIGHT_Framework.NWindows.NControls.Panel
+    Friend WithEvents wImgState As BRIGHT_Framework.NWindows.NControls.Image
+    Friend WithEvents wPnlWhiteSpace As BRIGHT_Framework.NWindows.NControls.Panel
 End Class
 End Namespace

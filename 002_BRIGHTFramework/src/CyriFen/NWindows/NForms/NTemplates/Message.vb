@@ -1,13 +1,13 @@
 Imports System.Threading
-Imports CyriFen.NDevice.NSounds
-Imports CyriFen.NDevice.NSounds.NEnums
-Namespace CyriFen.NWindows.NForms.NTemplates
+Imports BRIGHT_Framework.NDevice.NSounds
+Imports BRIGHT_Framework.NDevice.NSounds.NEnums
+Namespace BRIGHT_Framework.NWindows.NForms.NTemplates
 ''' <summary>
 ''' Modal message form: call pMode, pMessage, pTimeout and pNoSound before it loads, then read
 ''' pResult after it closes.
 ''' </summary>
 Public Class Message
-    Inherits CyriFen.NWindows.NForms.NTemplates.Base
+    Inherits BRIGHT_Framework.NWindows.NForms.NTemplates.Base
 
     Enum EMode
         CONFIRMATION_SINGLE = 0
@@ -118,7 +118,7 @@ Public Class Message
             _result = Message.EResult.YES
         End If
 
-        Dim oForm As Form = CType(CType(iSender, CyriFen.NWindows.NControls.Button).pForm, Form)
+        Dim oForm As Form = CType(CType(iSender, BRIGHT_Framework.NWindows.NControls.Button).pForm, Form)
         Select Case _mode
             ' The first Yes switches to CONFIRMATION_SINGLE, asks again and swaps Yes to the left.
             ' The next click is then handled by the single case and closes. No closes at once,
@@ -211,17 +211,17 @@ Public Class Message
     Private Sub mLoadIcon()
         Select Case _mode
             Case EMode.FAILED
-                wImgState.pImage = CyriFen.NImages.Images.EImages.SHIELDFAILED
+                wImgState.pImage = BRIGHT_Framework.NImages.Images.EImages.SHIELDFAILED
             Case EMode.INFORMATION
-                wImgState.pImage = CyriFen.NImages.Images.EImages.SHIELDINFORMATION
+                wImgState.pImage = BRIGHT_Framework.NImages.Images.EImages.SHIELDINFORMATION
             Case EMode.OK
-                wImgState.pImage = CyriFen.NImages.Images.EImages.SHIELDOK
+                wImgState.pImage = BRIGHT_Framework.NImages.Images.EImages.SHIELDOK
             Case EMode.WARNING
-                wImgState.pImage = CyriFen.NImages.Images.EImages.SHIELDWARNING
+                wImgState.pImage = BRIGHT_Framework.NImages.Images.EImages.SHIELDWARNING
             Case EMode.CONFIRMATION_SINGLE
-                wImgState.pImage = CyriFen.NImages.Images.EImages.SHIELDCONFIRMATION
+                wImgState.pImage = BRIGHT_Framework.NImages.Images.EImages.SHIELDCONFIRMATION
             Case EMode.CONFIRMATION_DOUBLE
-                wImgState.pImage = CyriFen.NImages.Images.EImages.SHIELDCONFIRMATION
+                wImgState.pImage = BRIGHT_Framework.NImages.Images.EImages.SHIELDCONFIRMATION
         End Select
 
         ' Centres the image horizontally. A 240 wide panel with a 100 wide image gives Left 70.

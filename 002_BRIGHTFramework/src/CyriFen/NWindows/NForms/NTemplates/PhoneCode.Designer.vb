@@ -1,7 +1,7 @@
-Namespace CyriFen.NWindows.NForms.NTemplates
+Namespace BRIGHT_Framework.NWindows.NForms.NTemplates
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
     Partial Class PhoneCode
-        Inherits CyriFen.NWindows.NForms.NTemplates.Base
+        Inherits BRIGHT_Framework.NWindows.NForms.NTemplates.Base
 
         'UserControl overrides dispose to clean up the component list.
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -19,17 +19,17 @@ Namespace CyriFen.NWindows.NForms.NTemplates
         <System.Diagnostics.DebuggerStepThrough()> _
         Private Sub InitializeComponent()
             Me.components = New System.ComponentModel.Container()
-            Me.wPnlNavigation = New CyriFen.NWindows.NControls.Panel()
-            Me.wBtnCancel = New CyriFen.NWindows.NControls.Button(Me.components)
-            Me.wBtnCheck = New CyriFen.NWindows.NControls.Button(Me.components)
-            Me.wPnlTop = New CyriFen.NWindows.NControls.Panel()
+            Me.wPnlNavigation = New BRIGHT_Framework.NWindows.NControls.Panel()
+            Me.wBtnCancel = New BRIGHT_Framework.NWindows.NControls.Button(Me.components)
+            Me.wBtnCheck = New BRIGHT_Framework.NWindows.NControls.Button(Me.components)
+            Me.wPnlTop = New BRIGHT_Framework.NWindows.NControls.Panel()
             Me.wLblContact = New System.Windows.Forms.Label()
-            Me.wPnlFirstCode = New CyriFen.NWindows.NControls.Panel()
-            Me.wPhcFirstCode = New CyriFen.NWindows.NControls.Phonecode()
-            Me.wLblFirstCode = New CyriFen.NWindows.NControls.Label()
-            Me.wPnlSecondCode = New CyriFen.NWindows.NControls.Panel()
-            Me.wPhcSecondCode = New CyriFen.NWindows.NControls.Phonecode()
-            Me.wLblSecondCode = New CyriFen.NWindows.NControls.Label()
+            Me.wPnlFirstCode = New BRIGHT_Framework.NWindows.NControls.Panel()
+            Me.wPhcFirstCode = New BRIGHT_Framework.NWindows.NControls.Phonecode()
+            Me.wLblFirstCode = New BRIGHT_Framework.NWindows.NControls.Label()
+            Me.wPnlSecondCode = New BRIGHT_Framework.NWindows.NControls.Panel()
+            Me.wPhcSecondCode = New BRIGHT_Framework.NWindows.NControls.Phonecode()
+            Me.wLblSecondCode = New BRIGHT_Framework.NWindows.NControls.Label()
             Me.wPnlNavigation.SuspendLayout()
             Me.wPnlTop.SuspendLayout()
             Me.wPnlFirstCode.SuspendLayout()
@@ -66,7 +66,7 @@ Namespace CyriFen.NWindows.NForms.NTemplates
             Me.wBtnCancel.pBorderEnabled = True
             Me.wBtnCancel.pEnableWait = False
             Me.wBtnCancel.pHasFocus = False
-            Me.wBtnCancel.pImage = CyriFen.NImages.Images.EImages.CROSS
+            Me.wBtnCancel.pImage = BRIGHT_Framework.NImages.Images.EImages.CROSS
             Me.wBtnCancel.pIsDefault = False
             Me.wBtnCancel.pPadding = 5
             Me.wBtnCancel.pShadowEnabled = True
@@ -85,7 +85,7 @@ Namespace CyriFen.NWindows.NForms.NTemplates
             Me.wBtnCheck.pBorderEnabled = True
             Me.wBtnCheck.pEnableWait = False
             Me.wBtnCheck.pHasFocus = False
-            Me.wBtnCheck.pImage = CyriFen.NImages.Images.EImages.CHECK
+            Me.wBtnCheck.pImage = BRIGHT_Framework.NImages.Images.EImages.CHECK
             Me.wBtnCheck.pIsDefault = False
             Me.wBtnCheck.pPadding = 5
             Me.wBtnCheck.pShadowEnabled = True
@@ -194,16 +194,16 @@ Namespace CyriFen.NWindows.NForms.NTemplates
 
         End Sub
 
-        Friend WithEvents wPnlNavigation As CyriFen.NWindows.NControls.Panel
-        Friend WithEvents wBtnCheck As CyriFen.NWindows.NControls.Button
-        Friend WithEvents wBtnCancel As CyriFen.NWindows.NControls.Button
-        Friend WithEvents wPnlTop As CyriFen.NWindows.NControls.Panel
-        Friend WithEvents wPnlFirstCode As CyriFen.NWindows.NControls.Panel
-        Friend WithEvents wPhcFirstCode As CyriFen.NWindows.NControls.Phonecode
-        Friend WithEvents wLblFirstCode As CyriFen.NWindows.NControls.Label
-        Friend WithEvents wPnlSecondCode As CyriFen.NWindows.NControls.Panel
-        Friend WithEvents wPhcSecondCode As CyriFen.NWindows.NControls.Phonecode
-        Friend WithEvents wLblSecondCode As CyriFen.NWindows.NControls.Label
+        Friend WithEvents wPnlNavigation As BRIGHT_Framework.NWindows.NControls.Panel
+        Friend WithEvents wBtnCheck As BRIGHT_Framework.NWindows.NControls.Button
+        Friend WithEvents wBtnCancel As BRIGHT_Framework.NWindows.NControls.Button
+        Friend WithEvents wPnlTop As BRIGHT_Framework.NWindows.NControls.Panel
+        Friend WithEvents wPnlFirstCode As BRIGHT_Framework.NWindows.NControls.Panel
+        Friend WithEvents wPhcFirstCode As BRIGHT_Framework.NWindows.NControls.Phonecode
+        Friend WithEvents wLblFirstCode As BRIGHT_Framework.NWindows.NControls.Label
+        Friend WithEvents wPnlSecondCode As BRIGHT_Framework.NWindows.NControls.Panel
+        Friend WithEvents wPhcSecondCode As BRIGHT_Framework.NWindows.NControls.Phonecode
+        Friend WithEvents wLblSecondCode As BRIGHT_Framework.NWindows.NControls.Label
         Friend WithEvents wLblContact As System.Windows.Forms.Label
     End Class
 End Namespace

@@ -1,13 +1,13 @@
-Imports CyriFen.NCommon
-Imports CyriFen.NGeneral
-Imports CyriFen.NImages
-Imports CyriFen_Lib_Ini
+Imports BRIGHT_Framework.NCommon
+Imports BRIGHT_Framework.NGeneral
+Imports BRIGHT_Framework.NImages
+Imports BRIGHT_Framework_Lib_Ini
 Imports ValteVio
-Imports CyriFen.NWindows.NControls
+Imports BRIGHT_Framework.NWindows.NControls
 Imports System.Windows.Forms
 Imports System.ComponentModel
 
-Namespace CyriFen.NWindows.NForms.NTemplates
+Namespace BRIGHT_Framework.NWindows.NForms.NTemplates
     ''' <summary>
     ''' phonecode form
     ''' </summary>
@@ -87,11 +87,11 @@ Namespace CyriFen.NWindows.NForms.NTemplates
             'set borderstyle
             Try
                 'set properties
-                Dim IDeviceType As CyriFen.NGeneral.EDeviceType = CyriFen.NGeneral.EDeviceType.DESKTOP
+                Dim IDeviceType As BRIGHT_Framework.NGeneral.EDeviceType = BRIGHT_Framework.NGeneral.EDeviceType.DESKTOP
                 ' Any exception in this block is ignored; properties set before it keep their
                 ' copied values and the rest keep the designer values.
                 Select Case IDeviceType
-                    Case CyriFen.NGeneral.EDeviceType.DESKTOP
+                    Case BRIGHT_Framework.NGeneral.EDeviceType.DESKTOP
                         Me.WindowState = _previous.WindowState
                     Case Else
                         Me.WindowState = FormWindowState.Normal

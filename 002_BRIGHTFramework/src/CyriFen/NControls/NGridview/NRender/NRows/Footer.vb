@@ -1,8 +1,8 @@
-Imports CyriFen.NControls.NGridview.NEnums
-Imports CyriFen.NControls.NGridview.NModels
-Imports CyriFen.NReport.NControls
+Imports BRIGHT_Framework.NControls.NGridview.NEnums
+Imports BRIGHT_Framework.NControls.NGridview.NModels
+Imports BRIGHT_Framework.NReport.NControls
 
-Namespace CyriFen.NControls.NGridview.NRender.NRows
+Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
 
 ''' <summary>
 ''' Grand-total row computed over the whole grid data source.

@@ -1,5 +1,5 @@
 Option Strict On
-Namespace CyriFen.NControls.NGridview.NRender.NRows
+Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
     ''' <summary>
     ''' Group row: an indentation cell for each visible group above this one, a title cell, a value
     ''' cell spanning the remaining width, and summary cells.

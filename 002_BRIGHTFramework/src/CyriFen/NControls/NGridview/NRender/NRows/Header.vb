@@ -1,5 +1,5 @@
 Option Strict On
-Namespace CyriFen.NControls.NGridview.NRender.NRows
+Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
     ''' <summary>
     ''' Header row: one blank leading cell, then group title cells, then column title cells, so its
     ''' width lines up with group and record rows.

@@ -1,5 +1,5 @@
 Option Strict On
-Namespace CyriFen.NControls.NGridview.NRender.NRows
+Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
     ''' <summary>
     ''' Data row: an indentation cell, one cell per visible group, then one cell per visible column.
     ''' This gives the same width as header and group rows.

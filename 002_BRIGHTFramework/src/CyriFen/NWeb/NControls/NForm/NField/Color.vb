@@ -1,9 +1,9 @@
 Imports System.Text.RegularExpressions
 Imports System.Web
 Imports System.Web.UI.WebControls
-Imports CyriFen.NWeb.NControls.NGeneral
+Imports BRIGHT_Framework.NWeb.NControls.NGeneral
 
-Namespace CyriFen.NWeb.NControls.NForm.NField
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
     ''' <summary>
     ''' Form field for a hex colour. It stores the code without "#", and pValue exposes it as "#"
     ''' plus upper-case digits, so setting "#ff00aa" reads back as "#FF00AA".

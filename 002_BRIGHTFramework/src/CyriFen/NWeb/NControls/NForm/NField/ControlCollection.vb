@@ -1,6 +1,6 @@
 Imports System.Web.UI
 
-Namespace CyriFen.NWeb.NControls.NForm.NField
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 
   ''' <summary>
   ''' Collection for controls which reside inside a control (like a panel); fully typeable by introducing GTypes

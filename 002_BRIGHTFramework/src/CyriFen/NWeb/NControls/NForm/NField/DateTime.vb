@@ -3,7 +3,7 @@ Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Namespace CyriFen.NWeb.NControls.NForm.NField
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 ''' <summary>
 ''' This form field holds a nullable date, time or date-time in text boxes, or one day chosen from a
 ''' horizontal strip in DATEPICKER mode. Posted controls are read into the value in LoadPostData,

@@ -1,12 +1,12 @@
-Imports CyriFen.NWeb.NControls.NGeneral
-Imports CyriFen.NWeb.NControls.NForm.NExceptions
-Imports CyriFen.Tools.Encryptie
+Imports BRIGHT_Framework.NWeb.NControls.NGeneral
+Imports BRIGHT_Framework.NWeb.NControls.NForm.NExceptions
+Imports BRIGHT_Framework.Tools.Encryptie
 Imports System.IO
 Imports System.Web.UI
 Imports System.Web.UI.HtmlControls
 Imports System.Web.UI.WebControls
 
-Namespace CyriFen.NWeb.NControls.NForm.NField
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
   Public Class File
     Inherits Field
 
@@ -226,7 +226,7 @@ Namespace CyriFen.NWeb.NControls.NForm.NField
             _value = New Dictionary(Of String, String)
           End If
 
-          If CType(Page, CyriFen.NWeb.NControls.NPage.Page).pIsRefresh = False Then
+          If CType(Page, BRIGHT_Framework.NWeb.NControls.NPage.Page).pIsRefresh = False Then
             For Each zFile In Page.Request.Files
               If zFile.ToString.StartsWith(_pnlPopup.ClientID & "_file_") Then
                 Dim zPostedFile = Page.Request.Files(CStr(zFile))
@@ -362,7 +362,7 @@ Namespace CyriFen.NWeb.NControls.NForm.NField
           zEntry.Delete()
         Next
       Catch zException As Exception
-        CyriFen_Lib_Log.Log.mWrite(CyriFen_Lib_Log.NEnums.EState.Error, zException)
+        BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.Error, zException)
       End Try
     End Sub
 

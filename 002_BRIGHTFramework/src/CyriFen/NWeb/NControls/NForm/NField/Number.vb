@@ -1,7 +1,7 @@
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Imports CyriFen.NWeb.NControls.NNavigation.NButton
-Namespace CyriFen.NWeb.NControls.NForm.NField
+Imports BRIGHT_Framework.NWeb.NControls.NNavigation.NButton
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 ''' <summary>
 ''' Number input field with an optional unit label, a read-only label shown when disabled, and a
 ''' mobile popup with cancel and select buttons. Behaviour in the browser is driven by the bs-*

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Namespace CyriFen.NWeb.NControls.NForm.NField
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
   <NonVisualControl> _
   <TargetControlType(GetType(System.Web.UI.Control))> _
   <DefaultProperty("pTargetControlID")> _

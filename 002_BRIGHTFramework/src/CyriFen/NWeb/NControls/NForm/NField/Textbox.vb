@@ -1,8 +1,8 @@
 Option Strict On
 Option Explicit On
 
-Imports CyriFen.NWeb.NControls.NForm.NEnums
-Imports CyriFen.NWeb.NControls.NForm.NExceptions
+Imports BRIGHT_Framework.NWeb.NControls.NForm.NEnums
+Imports BRIGHT_Framework.NWeb.NControls.NForm.NExceptions
 
 Imports System.Collections.Generic
 Imports System.Web.UI
@@ -10,7 +10,7 @@ Imports System.Web.UI.HtmlControls
 Imports System.Web.UI.WebControls
 Imports System.Collections.Specialized
 
-Namespace CyriFen.NWeb.NControls.NForm.NField
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 Public Class Textbox
     Inherits Field
 

@@ -3,7 +3,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
 
-Namespace CyriFen.NWeb.NControls.NForm.NField
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
     Public Class Translation
         Inherits Field
 

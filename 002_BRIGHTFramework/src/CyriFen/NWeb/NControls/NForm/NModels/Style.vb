@@ -1,4 +1,4 @@
-Namespace CyriFen.NWeb.NControls.NForm.NModels
+Namespace BRIGHT_Framework.NWeb.NControls.NForm.NModels
 Public Class Style
 
 #Region " Constructors "

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Web
 Imports Newtonsoft.Json
 
-Namespace CyriFen.NWeb.NControls.NGridview.NHandler
+Namespace BRIGHT_Framework.NWeb.NControls.NGridview.NHandler
   ''' <summary>
   ''' Streams cached render table data as JSON. The query keys are unload, guid, from, count, filter
   ''' and groups.
@@ -19,7 +19,7 @@ Namespace CyriFen.NWeb.NControls.NGridview.NHandler
           mLoad(iContext)
         End If
       Catch ex As Exception
-        CyriFen_Lib_Log.Log.mWrite(CyriFen_Lib_Log.NEnums.EState.failed, ex)
+        BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.failed, ex)
       End Try
     End Sub
 

@@ -2,7 +2,7 @@ Imports System.Collections.Generic
 Imports System.IO
 Imports System.Reflection
 
-Namespace CyriFen.NWeb.NControls.NGridview.NSerializer
+Namespace BRIGHT_Framework.NWeb.NControls.NGridview.NSerializer
 
   ''' <summary>
   ''' Base for objects whose non-public instance fields are written to and read from a binary

@@ -1,4 +1,4 @@
-Namespace CyriFen.NWeb.NControls.NMessage.NModels
+Namespace BRIGHT_Framework.NWeb.NControls.NMessage.NModels
 
     ''' <summary>
     ''' Tells a handler which message raised the event and which button was pressed, YES or NO.

@@ -1,4 +1,4 @@
-Namespace CyriFen.NWeb.NControls.NMessage.NModels
+Namespace BRIGHT_Framework.NWeb.NControls.NMessage.NModels
 
     ''' <summary>
     ''' Per-type group styles and per-button styles for Message. Each starts as a new empty

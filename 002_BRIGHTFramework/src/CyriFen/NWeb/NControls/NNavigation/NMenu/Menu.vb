@@ -3,12 +3,12 @@ Imports System.Drawing
 Imports System.Text
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Imports CyriFen.NWeb.NControls.NNavigation.NMenu.NModels
-Imports CyriFen.NWeb.NControls.NPage
-Imports CyriFen_Lib_Log
-Imports CyriFen_Lib_Log.NEnums
+Imports BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels
+Imports BRIGHT_Framework.NWeb.NControls.NPage
+Imports BRIGHT_Framework_Lib_Log
+Imports BRIGHT_Framework_Lib_Log.NEnums
 
-Namespace CyriFen.NWeb.NControls.NNavigation.NMenu
+Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu
   ''' <summary>
   ''' Panel that holds a tree of menu Items parsed from its inner markup; the tree goes to the
   ''' browser script as JSON in an attribute, and postbacks come back through RaisePostBackEvent.

@@ -1,9 +1,9 @@
-Imports CyriFen.NWeb.NControls.NGeneral
+Imports BRIGHT_Framework.NWeb.NControls.NGeneral
 Imports System.ComponentModel
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon
+Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon
   ''' <summary>
   ''' Inner markup is parsed into pGroups, so Group elements declared in the page fill the list
   ''' before OnInit runs.
@@ -16,8 +16,8 @@ Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon
     Implements System.Web.UI.INamingContainer
 
     'Control-specific
-    Private _style As CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Style = New CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Style
-    Private _groups As New Generic.List(Of CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Group)
+    Private _style As BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Style = New BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Style
+    Private _groups As New Generic.List(Of BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Group)
 
     'Other controls
     Private _pnlNavigationLeft As New WebControls.Panel
@@ -27,7 +27,7 @@ Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon
     Public Event Click(iSender As Object, iEventArgs As EventArgs)
 
     ''' <summary>
-    ''' Resources are registered through pPage, so the hosting page must be a CyriFen NPage.Page.
+    ''' Resources are registered through pPage, so the hosting page must be a BRIGHT_Framework NPage.Page.
     ''' </summary>
     Protected Overrides Sub OnInit(e As System.EventArgs)
       mInitResources()
@@ -48,7 +48,7 @@ Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon
     'Method
     Public Sub mCollapse()
       ' Only the flag on each group is cleared. Each group renders its own collapsed state.
-      For Each group As CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Group In _groups
+      For Each group As BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Group In _groups
         group.pExpandedYN = False
       Next
     End Sub
@@ -73,7 +73,7 @@ Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon
       MyBase.Controls.Add(_pnlGroups)
       ' Groups are added and hooked only here, in OnInit. Groups added to pGroups later are
       ' neither rendered nor raise Click.
-      For Each group As CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Group In _groups
+      For Each group As BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Group In _groups
         ' A group's Click is re-raised as the ribbon's Click, keeping the original sender.
         AddHandler group.Click, AddressOf hOnClick
         _pnlGroups.Controls.Add(group)
@@ -126,26 +126,26 @@ Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon
 
 
     'Control-specific
-    Public Property pStyle() As CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Style
+    Public Property pStyle() As BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Style
       Get
         Return _style
       End Get
-      Set(ByVal Value As CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Style)
+      Set(ByVal Value As BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Style)
         _style = Value
       End Set
     End Property
     <NotifyParentProperty(True)>
     <Web.UI.PersistenceMode(Web.UI.PersistenceMode.InnerProperty)>
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
-    Public Property pGroups() As Generic.List(Of CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Group)
+    Public Property pGroups() As Generic.List(Of BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Group)
       Get
         Return _groups
       End Get
-      Set(value As Generic.List(Of CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels.Group))
+      Set(value As Generic.List(Of BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels.Group))
         _groups = value
       End Set
     End Property
-    Protected Friend ReadOnly Property pPage As CyriFen.NWeb.NControls.NPage.Page
+    Protected Friend ReadOnly Property pPage As BRIGHT_Framework.NWeb.NControls.NPage.Page
       Get
         Return Page
       End Get

@@ -9,9 +9,9 @@ Imports System.Web.Configuration
 Imports System.Text.RegularExpressions
 Imports System.Web.UI.ScriptManager
 Imports Yahoo.Yui.Compressor
-Imports CyriFen.Tools.ServerConfig
-Imports CyriFen.Tools.Encryptie
-Namespace CyriFen.NWeb.NControls.NPage.NHandler
+Imports BRIGHT_Framework.Tools.ServerConfig
+Imports BRIGHT_Framework.Tools.Encryptie
+Namespace BRIGHT_Framework.NWeb.NControls.NPage.NHandler
 Public Class ScriptHandler
     Implements System.Web.IHttpHandler
 

@@ -2,9 +2,9 @@ Imports System.IO
 Imports System.Text
 Imports System.Web
 Imports System.Web.UI
-Imports CyriFen.NWeb.NControls.NPage.NHandler
-Imports CyriFen.NWeb.NControls.NPage.NHandler.ScriptHandler
-Namespace CyriFen.NWeb.NControls.NPage.NRender
+Imports BRIGHT_Framework.NWeb.NControls.NPage.NHandler
+Imports BRIGHT_Framework.NWeb.NControls.NPage.NHandler.ScriptHandler
+Namespace BRIGHT_Framework.NWeb.NControls.NPage.NRender
     Public Class ClientScript
         Inherits Web.UI.LiteralControl
 

@@ -1,14 +1,14 @@
-Imports CyriFen.NWindows.NControls.NGridview.NModels
-Imports CyriFen.NTools.NApplication
+Imports BRIGHT_Framework.NWindows.NControls.NGridview.NModels
+Imports BRIGHT_Framework.NTools.NApplication
 
-Namespace CyriFen.NWindows.NControls.NGridview.NCollections
+Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NCollections
 
 ''' <summary>
 ''' Column list that records its owning gridview and sets a back reference on each column added
 ''' through Add.
 ''' </summary>
 Public Class Columns
-    Inherits List(Of CyriFen.NWindows.NControls.NGridview.NModels.Column)
+    Inherits List(Of BRIGHT_Framework.NWindows.NControls.NGridview.NModels.Column)
 
 #Region "Variables"
 

@@ -2,14 +2,14 @@
 
 Imports System.Windows.Forms
 Imports System.Drawing
-Imports CyriFen.NWindows.NControls.NGridview.NModels
-Imports CyriFen_Lib_Log
-Imports CyriFen.NWindows.NControls.NGridview.NEnums
-Imports CyriFen.NImages
+Imports BRIGHT_Framework.NWindows.NControls.NGridview.NModels
+Imports BRIGHT_Framework_Lib_Log
+Imports BRIGHT_Framework.NWindows.NControls.NGridview.NEnums
+Imports BRIGHT_Framework.NImages
 
 #End Region
 
-Namespace CyriFen.NWindows.NControls.NGridview.NRender
+Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 
 ''' <summary>
 ''' Panel that lays out and paints the header row and the content rows of a Gridview, and splits the
@@ -140,7 +140,7 @@ Public Class Table
         Catch iException As Exception
 
             'Log exception
-            Call Log.mWrite(CyriFen_Lib_Log.NEnums.EState.FAIL, iException)
+            Call Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAIL, iException)
 
         End Try
 
@@ -209,7 +209,7 @@ Public Class Table
         Catch iException As Exception
 
             'Log exception
-            Call Log.mWrite(CyriFen_Lib_Log.NEnums.EState.FAIL, iException)
+            Call Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAIL, iException)
 
         End Try
 
@@ -407,7 +407,7 @@ Public Class Table
         Catch iException As Exception
 
             'Log exception
-            Call Log.mWrite(CyriFen_Lib_Log.NEnums.EState.FAIL, iException)
+            Call Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAIL, iException)
 
         End Try
 
@@ -507,7 +507,7 @@ Public Class Table
         Catch iException As Exception
 
             'Log exception
-            Call Log.mWrite(CyriFen_Lib_Log.NEnums.EState.FAIL, iException)
+            Call Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAIL, iException)
 
         End Try
 

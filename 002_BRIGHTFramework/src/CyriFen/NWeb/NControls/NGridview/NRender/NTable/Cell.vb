@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 Imports System.Web.UI
 
-Namespace CyriFen.NWeb.NControls.NGridview.NRender.NTable
+Namespace BRIGHT_Framework.NWeb.NControls.NGridview.NRender.NTable
 ''' <summary>
 ''' JSON snapshot of one rendered cell. The source row and cell are NonSerialized, and only the
 ''' computed fields are kept.
@@ -13,11 +13,11 @@ Public Class Cell
     <NonSerialized()>
     Private _row As Row
     <NonSerialized()>
-    Private _cell As CyriFen.NControls.NGridview.NRender.Cell
+    Private _cell As BRIGHT_Framework.NControls.NGridview.NRender.Cell
     'SERIALIZABLE
     ':: HEADER
     Private _headerSorted As Boolean
-    Private _headerDirection As CyriFen.NControls.NGridview.NEnums.EOrderByDirection
+    Private _headerDirection As BRIGHT_Framework.NControls.NGridview.NEnums.EOrderByDirection
     ':: GROUP
     Private _groupId As String
     Private _groupColExp As Boolean?
@@ -52,7 +52,7 @@ Public Class Cell
         ' array simply gets shorter.
         _visible = True
     End Sub
-    Protected Friend Sub New(ByVal iRow As Row, ByVal iCell As CyriFen.NControls.NGridview.NRender.Cell)
+    Protected Friend Sub New(ByVal iRow As Row, ByVal iCell As BRIGHT_Framework.NControls.NGridview.NRender.Cell)
         Me.New()
         _row = iRow
         _cell = iCell
@@ -171,7 +171,7 @@ Public Class Cell
 
     'INI-HEADER
     Private Sub mInitHeader()
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.HEADER) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.HEADER) Then
             If (mIsHeaderOrderBy()) Then
                 Dim _gridview As Gridview = _cell.pRow.pTable.pGridview
                 'SORTING
@@ -184,10 +184,10 @@ Public Class Cell
 
     'INI-GROUP
     Private Sub mInitGroup()
-        If (_cell.pCellType = CyriFen.NControls.NGridview.NEnums.ECellType.COLLAPSE_EXPAND) Then
+        If (_cell.pCellType = BRIGHT_Framework.NControls.NGridview.NEnums.ECellType.COLLAPSE_EXPAND) Then
             _groupColExp = True
         End If
-        If (_cell.pCellType = CyriFen.NControls.NGridview.NEnums.ECellType.IDENTITATION) Then
+        If (_cell.pCellType = BRIGHT_Framework.NControls.NGridview.NEnums.ECellType.IDENTITATION) Then
             _groupIdentitation = True
         End If
     End Sub
@@ -211,7 +211,7 @@ Public Class Cell
                 'WEBCONTROL
                 Case TypeOf _cell.pContent Is WebControls.WebControl
                     Dim _wc As WebControls.WebControl = CType(_cell.pContent, WebControls.WebControl)
-                    Dim _gridview As CyriFen.NControls.NGridview.Gridview = _cell.pRow.pTable.pGridview
+                    Dim _gridview As BRIGHT_Framework.NControls.NGridview.Gridview = _cell.pRow.pTable.pGridview
                     ' The control is added to the grid only while it renders and is removed
                     ' afterwards, so the grid's Controls collection ends unchanged.
                     _gridview.Controls.Add(_wc)
@@ -245,7 +245,7 @@ Public Class Cell
     'INI-CONTENT-ICON
     Protected Sub mInitContentIcon()
         'HEADER
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.HEADER) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.HEADER) Then
             If (_cell.pColumn IsNot Nothing) Then
                 Dim _column As NModels.Column = _cell.pColumn
                 If (_contentIcon Is Nothing) Then
@@ -256,7 +256,7 @@ Public Class Cell
             End If
         End If
         'GROUP
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.GROUP) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.GROUP) Then
             If (_cell.pColumn IsNot Nothing) Then
                 Dim _column As NModels.Column = _cell.pColumn
                 'PATH
@@ -275,7 +275,7 @@ Public Class Cell
             End If
         End If
         'RECORD
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.RECORD) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.RECORD) Then
             ' Icons are set only for records that pass the column's validate function.
             If (mGetRecordValid() AndAlso _cell.pColumn IsNot Nothing) Then
                 Dim _column As NModels.Column = _cell.pColumn
@@ -307,7 +307,7 @@ Public Class Cell
         'DECLARE
         Dim _value As Object = Nothing
         'RECORD
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.RECORD) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.RECORD) Then
             ' Only record rows get a tooltip. Other row types leave TooltipValue empty.
             _value = _column?.mGetRecordTooltipValue(_cell?.pObject)
         End If
@@ -320,7 +320,7 @@ Public Class Cell
                 'WEBCONTROL
                 Case TypeOf _value Is WebControls.WebControl
                     Dim _wc As WebControls.WebControl = CType(_value, WebControls.WebControl)
-                    Dim _gridview As CyriFen.NControls.NGridview.Gridview = _cell.pRow.pTable.pGridview
+                    Dim _gridview As BRIGHT_Framework.NControls.NGridview.Gridview = _cell.pRow.pTable.pGridview
                     _gridview.Controls.Add(_wc)
                     Dim _sb As New Text.StringBuilder()
                     Using _sw As New IO.StringWriter(_sb)
@@ -354,13 +354,13 @@ Public Class Cell
         ' no web space.
         Dim _offset As Integer = _cell.pColumnSpan
         'OFFSET-GROUP
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.GROUP AndAlso _offset > 1) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.GROUP AndAlso _offset > 1) Then
             ' Levels counts the groups nested below this cell's group. With 3 groups, a cell of
             ' the first group with span 6 gives levels = 2 and offset range = 4. If one of the
             ' first 4 columns is hidden for the web, the colspan becomes 5.
             Dim _countLevels As Integer = _cell.pRow.pTable.pGridview.pGroups.Count - (_cell.pRow.pTable.pGridview.pGroups.IndexOf(_cell.pGroup) + 1)
             Dim _countOffset As Integer = _offset - _countLevels
-            Dim _offsetRange As IList(Of CyriFen.NControls.NGridview.NModels.Column) = _cell.pRow.pTable.pGridview.pColumns.Take(_countOffset).ToList()
+            Dim _offsetRange As IList(Of BRIGHT_Framework.NControls.NGridview.NModels.Column) = _cell.pRow.pTable.pGridview.pColumns.Take(_countOffset).ToList()
             For Each _column In _offsetRange
                 If (Not _column.pVisibleWebYN) Then
                     _offset -= 1
@@ -399,17 +399,17 @@ Public Class Cell
         ' group defines for this row type. The comparison is by reference.
         If (_cell.pLayout IsNot Nothing) Then
             'LOAD-LAYOUT-COLUMN OR GROUP
-            Dim _layoutColumn As CyriFen.NControls.NGridview.NModels.Layout = Nothing
+            Dim _layoutColumn As BRIGHT_Framework.NControls.NGridview.NModels.Layout = Nothing
             If (_cell.pColumn IsNot Nothing) Then
                 Select Case _cell.pRow.pType
-                    Case CyriFen.NControls.NGridview.NEnums.ERowType.HEADER
+                    Case BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.HEADER
                         _layoutColumn = _cell.pColumn.pHeaderLayout
-                    Case CyriFen.NControls.NGridview.NEnums.ERowType.GROUP
+                    Case BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.GROUP
                         ' On group rows the layout comes from the group, not from the column.
                         _layoutColumn = _cell.pGroup.pGroupLayout
-                    Case CyriFen.NControls.NGridview.NEnums.ERowType.RECORD
+                    Case BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.RECORD
                         _layoutColumn = _cell.pColumn.pRecordLayout
-                    Case CyriFen.NControls.NGridview.NEnums.ERowType.FOOTER
+                    Case BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.FOOTER
                         _layoutColumn = _cell.pColumn.pFooterLayout
                 End Select
             End If
@@ -426,7 +426,7 @@ Public Class Cell
         End If
 
         'GROUP-LAYOUT
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.GROUP) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.GROUP) Then
             If (_cell.pGroup IsNot Nothing AndAlso _cell.pGroup.pGroupLayout IsNot Nothing) Then
                 _layoutBackgroundId = _cell.pGroup.pGroupLayout.pGuid
             End If
@@ -473,7 +473,7 @@ Public Class Cell
         End If
 
         'EVENT-CUSTOM
-        If (_cell.pColumn IsNot Nothing AndAlso _cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.RECORD) Then
+        If (_cell.pColumn IsNot Nothing AndAlso _cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.RECORD) Then
             Dim _column As NModels.Column = _cell.pColumn
             'ICON-ONCLICK-CUSTOM
             If (_column.pRecordIconOnClickCustom IsNot Nothing) Then
@@ -492,7 +492,7 @@ Public Class Cell
         'DECLARE
         Dim _result As Boolean = False
         'HEADER
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.HEADER) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.HEADER) Then
             'ENABLED
             If (CType(_cell.pRow.pTable.pGridview, Gridview).pOrderByEnabledYN) Then
                 'COL
@@ -519,7 +519,7 @@ Public Class Cell
         Dim _result As Boolean = False
 
         'CHECK ORDER-BY
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.HEADER) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.HEADER) Then
             ' A header icon click also posts back, but only while grid-wide sorting is enabled.
             If (CType(_cell.pRow.pTable.pGridview, Gridview).pOrderByEnabledYN) Then
                 If (mIsHeaderOrderBy()) Then
@@ -534,7 +534,7 @@ Public Class Cell
             End If
         End If
         'CHECK SELECT-GROUP
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.GROUP) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.GROUP) Then
             ' Every cell of a group row posts back when group selection is on.
             If (CType(_cell.pRow.pTable.pGridview, Gridview).pSelectGroupEnabled) Then
                 _result = True
@@ -543,7 +543,7 @@ Public Class Cell
 
 
         'CHECK SELECT
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.RECORD) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.RECORD) Then
             Dim _gridview As Gridview = _cell.pRow.pTable.pGridview
             Dim _column As NModels.Column = _cell.pColumn
 
@@ -571,7 +571,7 @@ Public Class Cell
         'DECLARE
         Dim _result As Boolean = False
         'RECORD
-        If (_cell.pRow.pType = CyriFen.NControls.NGridview.NEnums.ERowType.RECORD) Then
+        If (_cell.pRow.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.RECORD) Then
             Dim _gridview As Gridview = _cell.pRow.pTable.pGridview
             Dim _column As NModels.Column = _cell.pColumn
 

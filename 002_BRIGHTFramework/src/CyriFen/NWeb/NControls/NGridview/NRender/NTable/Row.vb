@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 Imports System.Web.UI
 
-Namespace CyriFen.NWeb.NControls.NGridview.NRender.NTable
+Namespace BRIGHT_Framework.NWeb.NControls.NGridview.NRender.NTable
 ''' <summary>
 ''' Snapshot of one rendered grid row as JSON. The source table and row are NonSerialized, so only
 ''' the values computed in the constructor survive serialization.
@@ -13,12 +13,12 @@ Public Class Row
     <NonSerialized()>
     Private _table As Table
     <NonSerialized()>
-    Private _row As CyriFen.NControls.NGridview.NRender.Row
+    Private _row As BRIGHT_Framework.NControls.NGridview.NRender.Row
     'SERIALIZABLE
     ':: GENERAL
     Private _rowIndex As Integer
     Private _rowId As String
-    Private _rowType As CyriFen.NControls.NGridview.NEnums.ERowType
+    Private _rowType As BRIGHT_Framework.NControls.NGridview.NEnums.ERowType
     Private _rowParent As Integer
     Private _layoutId As String
     Private _colorsId As String
@@ -46,7 +46,7 @@ Public Class Row
         _groupRangeUntil = -1
         _cells = New List(Of NTable.Cell)
     End Sub
-    Public Sub New(ByVal iTable As Table, ByVal iRow As CyriFen.NControls.NGridview.NRender.Row)
+    Public Sub New(ByVal iTable As Table, ByVal iRow As BRIGHT_Framework.NControls.NGridview.NRender.Row)
         ' mInitRecord must run before mInitCells. Each Cell's postback check reads pRecordKey from
         ' this row.
         Me.New()
@@ -161,9 +161,9 @@ Public Class Row
 
     'INI-GROUP
     Private Sub mInitGroup()
-        If (_row.pType = CyriFen.NControls.NGridview.NEnums.ERowType.GROUP) Then
+        If (_row.pType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.GROUP) Then
             Dim _gridview As Gridview = _row.pTable.pGridview
-            Dim _row_ As CyriFen.NControls.NGridview.NRender.NRows.Group = _row
+            Dim _row_ As BRIGHT_Framework.NControls.NGridview.NRender.NRows.Group = _row
             Dim _group As NModels.Group = _row_.pGroup
             'READ-STATE
             Dim _expanded As Boolean = _row_.pExpandedYN
@@ -196,9 +196,9 @@ Public Class Row
     'INI-RECORD
     Private Sub mInitRecord()
         ' Records are detected by runtime type here, while groups are detected by pType.
-        If (TypeOf _row Is CyriFen.NControls.NGridview.NRender.NRows.Record) Then
+        If (TypeOf _row Is BRIGHT_Framework.NControls.NGridview.NRender.NRows.Record) Then
             Dim _gridview As Gridview = _row.pTable.pGridview
-            Dim _row_ As CyriFen.NControls.NGridview.NRender.NRows.Record = _row
+            Dim _row_ As BRIGHT_Framework.NControls.NGridview.NRender.NRows.Record = _row
             'KEY
             Dim _key As Object = _gridview.mGetIdentifier(_row_.pObject, Nothing)
             ' Without an identifier there is no RecordKey. The Cell postback check then refuses
@@ -241,7 +241,7 @@ Public Class Row
 
     'INI-CELLS
     Private Sub mInitCells()
-        For Each _cell As CyriFen.NControls.NGridview.NRender.Cell In _row
+        For Each _cell As BRIGHT_Framework.NControls.NGridview.NRender.Cell In _row
             'SKIP
             If (_cell.pColumn IsNot Nothing AndAlso Not _cell.pColumn.pVisibleWebYN) Then
                 Continue For
@@ -269,7 +269,7 @@ Public Class Row
         End Get
     End Property
 
-    Public ReadOnly Property pRowType As CyriFen.NControls.NGridview.NEnums.ERowType
+    Public ReadOnly Property pRowType As BRIGHT_Framework.NControls.NGridview.NEnums.ERowType
         Get
             Return _rowType
         End Get

@@ -1,8 +1,8 @@
 Imports System.ComponentModel
-Imports CyriFen.NWeb.NControls.NNavigation.NMenu
+Imports BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu
 Imports System.Web.UI
 
-Namespace CyriFen.NWeb.NControls.NNavigation.NMenu.NModels
+Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels
   ''' <summary>
   ''' One menu entry; it writes itself and its nested entries as JSON and raises Click when a
   ''' postback names its UniqueID.
@@ -306,11 +306,11 @@ Namespace CyriFen.NWeb.NControls.NNavigation.NMenu.NModels
         iJson.WritePropertyName("MainBackgroundColorFromOff") : iJson.WriteValue(_mainBackgroundColorFrom)
         ' The On value is always derived from the same colour and has no property of its own; it
         ' is written only when the base colour is set.
-        iJson.WritePropertyName("MainBackgroundColorFromOn") : iJson.WriteValue(CyriFen.NWeb.NBasic.ColorConverter.mGetColor(_mainBackgroundColorFrom, 10))
+        iJson.WritePropertyName("MainBackgroundColorFromOn") : iJson.WriteValue(BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_mainBackgroundColorFrom, 10))
       End If
       If Not String.IsNullOrEmpty(_mainBackgroundColorUntil) Then
         iJson.WritePropertyName("MainBackgroundColorUntilOff") : iJson.WriteValue(_mainBackgroundColorUntil)
-        iJson.WritePropertyName("MainBackgroundColorUntilOn") : iJson.WriteValue(CyriFen.NWeb.NBasic.ColorConverter.mGetColor(_mainBackgroundColorUntil, 10))
+        iJson.WritePropertyName("MainBackgroundColorUntilOn") : iJson.WriteValue(BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_mainBackgroundColorUntil, 10))
       End If
       'MainBorderColor
       If Not String.IsNullOrEmpty(_mainBorderColor) Then
@@ -328,7 +328,7 @@ Namespace CyriFen.NWeb.NControls.NNavigation.NMenu.NModels
       'SubBackgroundColor
       If Not String.IsNullOrEmpty(_subBackgroundColor) Then
         iJson.WritePropertyName("SubBackgroundColorOff") : iJson.WriteValue(_subBackgroundColor)
-        iJson.WritePropertyName("SubBackgroundColorOn") : iJson.WriteValue(CyriFen.NWeb.NBasic.ColorConverter.mGetColor(_subBackgroundColor, 10))
+        iJson.WritePropertyName("SubBackgroundColorOn") : iJson.WriteValue(BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_subBackgroundColor, 10))
       End If
       'SubBorderColor
       If Not String.IsNullOrEmpty(_subBorderColor) Then

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels
+Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels
   ''' <summary>
   ''' Ribbon group with a header row, holding the title and the expand marker, above a panel of item
   ''' buttons. Collapsed it shows one item; expanded it shows all visible items.

@@ -1,9 +1,9 @@
 Imports System.ComponentModel
-Imports CyriFen.NWeb.NControls
+Imports BRIGHT_Framework.NWeb.NControls
 Imports System.Web.UI
-Imports CyriFen.NWeb.NControls.NLoader
+Imports BRIGHT_Framework.NWeb.NControls.NLoader
 
-Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels
+Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels
   ''' <summary>
   ''' Ribbon button rendered as a panel. Without a URL it posts back to itself and raises Click.
   ''' With a URL it navigates in the browser instead.

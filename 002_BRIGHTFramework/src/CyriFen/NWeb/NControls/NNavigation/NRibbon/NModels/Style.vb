@@ -1,4 +1,4 @@
-Namespace CyriFen.NWeb.NControls.NNavigation.NRibbon.NModels
+Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels
   ''' <summary>
   ''' Holds the ribbon's colours, which Ribbon.mUpdateColor reads at pre-render. Border and font
   ''' colours go through ColorTranslator.FromHtml, so they must be parseable HTML colours.
