@@ -76,6 +76,52 @@ Namespace BRIGHT_Framework.NImages
             SYNCHRONIZE
             TRASH
             UPDATE
+            About
+            Accept
+            Accept_48x48
+            ArrowLeft_32
+            Back
+            Back_48x48
+            Box
+            BRIGHT_Framework
+            BRIGHT_Net
+            bright_net_shadow_completo_128
+            Cancel
+            Cancel_16xLG
+            Clear
+            Computers
+            Created
+            Cross_48x48
+            Customer_Card
+            database_storage
+            DeleteSingle_32
+            Delete_48x48
+            Dialog
+            door_open_in
+            EditSingle_32
+            Edit_2
+            [Exit]
+            FolderBlue_24x24
+            GarbageSingle_32
+            Left
+            Left_Blue_32x32
+            Logo
+            LOGO_BRIGHT
+            nBack
+            nCancel
+            nSend
+            pencil
+            Pencil_48x48
+            Power
+            Refresh
+            RefreshSingle_32
+            Remove
+            Save
+            SaveHS
+            SaveSingle_32
+            Session
+            StepBack_16xLG
+            St_16x
         End Enum
 
 #End Region
@@ -236,6 +282,53 @@ Namespace BRIGHT_Framework.NImages
             _imagePath.Add(EImages.SYNCHRONIZE, "IconSynchronize.png")
             _imagePath.Add(EImages.TRASH, "IconTrash.png")
             _imagePath.Add(EImages.UPDATE, "IconUpdate.png")
+            _imagePath.Add(EImages.LABEL, "IconLabel.png")
+            _imagePath.Add(EImages.About, "IconAbout.png")
+            _imagePath.Add(EImages.Accept, "IconAccept.png")
+            _imagePath.Add(EImages.Accept_48x48, "IconAccept_48x48.png")
+            _imagePath.Add(EImages.ArrowLeft_32, "IconArrowLeft_32.png")
+            _imagePath.Add(EImages.Back, "IconBack.png")
+            _imagePath.Add(EImages.Back_48x48, "IconBack_48x48.png")
+            _imagePath.Add(EImages.Box, "IconBox.png")
+            _imagePath.Add(EImages.BRIGHT_Framework, "IconBRIGHT_Framework.png")
+            _imagePath.Add(EImages.BRIGHT_Net, "IconBRIGHT_Net.png")
+            _imagePath.Add(EImages.bright_net_shadow_completo_128, "Iconbright_net_shadow_completo_128.png")
+            _imagePath.Add(EImages.Cancel, "IconCancel.png")
+            _imagePath.Add(EImages.Cancel_16xLG, "IconCancel_16xLG.png")
+            _imagePath.Add(EImages.Clear, "IconClear.png")
+            _imagePath.Add(EImages.Computers, "IconComputers.png")
+            _imagePath.Add(EImages.Created, "IconCreated.png")
+            _imagePath.Add(EImages.Cross_48x48, "IconCross_48x48.png")
+            _imagePath.Add(EImages.Customer_Card, "IconCustomer_Card.png")
+            _imagePath.Add(EImages.database_storage, "Icondatabase_storage.png")
+            _imagePath.Add(EImages.DeleteSingle_32, "IconDeleteSingle_32.png")
+            _imagePath.Add(EImages.Delete_48x48, "IconDelete_48x48.png")
+            _imagePath.Add(EImages.Dialog, "IconDialog.png")
+            _imagePath.Add(EImages.door_open_in, "Icondoor_open_in.png")
+            _imagePath.Add(EImages.EditSingle_32, "IconEditSingle_32.png")
+            _imagePath.Add(EImages.Edit_2, "IconEdit_2.png")
+            _imagePath.Add(EImages.[Exit], "IconExit.png")
+            _imagePath.Add(EImages.FolderBlue_24x24, "IconFolderBlue_24x24.png")
+            _imagePath.Add(EImages.GarbageSingle_32, "IconGarbageSingle_32.png")
+            _imagePath.Add(EImages.Left, "IconLeft.png")
+            _imagePath.Add(EImages.Left_Blue_32x32, "IconLeft_Blue_32x32.png")
+            _imagePath.Add(EImages.Logo, "IconLogo.png")
+            _imagePath.Add(EImages.LOGO_BRIGHT, "IconLOGO_BRIGHT.png")
+            _imagePath.Add(EImages.nBack, "IconnBack.png")
+            _imagePath.Add(EImages.nCancel, "IconnCancel.png")
+            _imagePath.Add(EImages.nSend, "IconnSend.png")
+            _imagePath.Add(EImages.pencil, "Iconpencil.png")
+            _imagePath.Add(EImages.Pencil_48x48, "IconPencil_48x48.png")
+            _imagePath.Add(EImages.Power, "IconPower.png")
+            _imagePath.Add(EImages.Refresh, "IconRefresh.png")
+            _imagePath.Add(EImages.RefreshSingle_32, "IconRefreshSingle_32.png")
+            _imagePath.Add(EImages.Remove, "IconRemove.png")
+            _imagePath.Add(EImages.Save, "IconSave.png")
+            _imagePath.Add(EImages.SaveHS, "IconSaveHS.png")
+            _imagePath.Add(EImages.SaveSingle_32, "IconSaveSingle_32.png")
+            _imagePath.Add(EImages.Session, "IconSession.png")
+            _imagePath.Add(EImages.StepBack_16xLG, "IconStepBack_16xLG.png")
+            _imagePath.Add(EImages.St_16x, "IconSt_16x.png")
         End Sub
 
 #End Region
