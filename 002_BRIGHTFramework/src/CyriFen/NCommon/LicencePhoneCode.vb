@@ -236,7 +236,7 @@ Public Class LicencePhoneCode
         BS_TlfLicCode_ItemsNaarCode = False
 
         BS_TlfCodePL_Activeren()
-        Randomize(Timer)
+        Randomize(DateAndTime.Timer)
 
         'Modules => Programmawaarde
         BSl_x2 = 0
@@ -268,7 +268,7 @@ Public Class LicencePhoneCode
 
         'Letter voor minimaal bereik licentie-code
         Do
-            PIl_PlLtr = Rnd(Timer) * 9
+            PIl_PlLtr = Rnd(DateAndTime.Timer) * 9
         Loop While Bs_LicentieCodeLPs = PIl_PlLtr
         Bs_LicentieCodeLPs = PIl_PlLtr              'Bewaren letter
         BSl_Code = BSl_Code & Right(10 + PIl_PlLtr, 1)                      '>>> Letter toevoegen voor picking
@@ -409,7 +409,7 @@ Public Class LicencePhoneCode
                 If (_date.HasValue) Then
                     Bs_BrightLicEJr = Year(_date.Value)
                     Bs_BrightLicMnd = Month(_date.Value)
-                    Bs_BrightLicDag = Day(_date.Value)
+                    Bs_BrightLicDag = DateAndTime.Day(_date.Value)
                     Bs_BrightLicUur = Hour(_date.Value)
                     Bs_BrightLicMin = Minute(_date.Value)
                     Bs_BrightLicSec = Second(_date.Value)
@@ -717,7 +717,7 @@ Err_BS_TlfLicLock_CodeNaarItems:
                 If (_date.HasValue) Then
                     Bs_BrightLicEJr = Year(_date.Value)
                     Bs_BrightLicMnd = Month(_date.Value)
-                    Bs_BrightLicDag = Day(_date.Value)
+                    Bs_BrightLicDag = DateAndTime.Day(_date.Value)
                     Bs_BrightLicUur = Hour(_date.Value)
                     Bs_BrightLicMin = Minute(_date.Value)
                     Bs_BrightLicSec = Second(_date.Value)
@@ -789,7 +789,7 @@ Err_BS_Lezen_TlfCodeLicentie:
         If (_date.HasValue) Then
             Bs_BrightLicEJr = Year(_date.Value)
             Bs_BrightLicMnd = Month(_date.Value)
-            Bs_BrightLicDag = Day(_date.Value)
+            Bs_BrightLicDag = DateAndTime.Day(_date.Value)
             Bs_BrightLicUur = Hour(_date.Value)
             Bs_BrightLicMin = Minute(_date.Value)
             Bs_BrightLicSec = Second(_date.Value)
@@ -910,7 +910,7 @@ Err_BS_Schrijven_TlfCodeLicentie:
 
         End Select
         BSl_Code = BSl_Code & Right(118, 2)                                   'Bs_TlfLicLockPrg 
-        BSl_Code = BSl_Code & Right("00000" & Int((99999 * Rnd(Rnd(Timer)))), 5)
+        BSl_Code = BSl_Code & Right("00000" & Int((99999 * Rnd(Rnd(DateAndTime.Timer)))), 5)
 
 
         'Codes => Controlecodes
@@ -924,7 +924,7 @@ Err_BS_Schrijven_TlfCodeLicentie:
 
         'Letter voor minimaal bereik licentie-code
         Do                                                                  'PLw: telefoonlock-code noodzakelijk verschillend van vorige (en daar vorige = default)
-            PIl_PlLtr = Rnd(Timer) * 9
+            PIl_PlLtr = Rnd(DateAndTime.Timer) * 9
         Loop While Bs_LicentieCodeLPs = PIl_PlLtr
         Bs_LicentieCodeLPs = PIl_PlLtr              'Bewaren letter
         BSl_Code = BSl_Code & Right(10 + PIl_PlLtr, 1)                      '>>> Letter toevoegen voor picking
@@ -968,7 +968,7 @@ Err_BS_TlfLicLock_ItemsNaarCode:
             Case Microsoft.VisualBasic.VariantType.Date
                 Select Case In_Waarde
                     Case 0
-                        If (Year(CDate(In_Waarde)) = 1899) And (Month(CDate(In_Waarde)) = 12) And (Day(CDate(In_Waarde)) = 30) And (Hour(CDate(In_Waarde)) = 0) And (Minute(CDate(In_Waarde)) = 0) And (Second(CDate(In_Waarde)) = 0) Then
+                        If (Year(CDate(In_Waarde)) = 1899) And (Month(CDate(In_Waarde)) = 12) And (DateAndTime.Day(CDate(In_Waarde)) = 30) And (Hour(CDate(In_Waarde)) = 0) And (Minute(CDate(In_Waarde)) = 0) And (Second(CDate(In_Waarde)) = 0) Then
                             RVL_Resultaat = False
                         End If
                     Case Is > 0

@@ -193,7 +193,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
 		'---------------------------------------------------------------------------
 		Private Sub mDrawImage(ByVal iGraphics As Drawing.Graphics)
 			'-----------------------------------------------------------------------
-			Dim _Image As Image = NImages.Images.mGet(_image)
+			Dim _Image As Drawing.Image = NImages.Images.mGet(Me._image)
 			'-----------------------------------------------------------------------
 			If _Image IsNot Nothing Then
 				'-------------------------------------------------------------------

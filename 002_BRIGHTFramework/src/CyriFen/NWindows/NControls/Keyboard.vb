@@ -170,7 +170,7 @@ Public Class Keyboard
 
     Private Sub hOnBackspace(ByVal iSender As Object, ByVal iEventArgs As MouseEventArgs) Handles wBtnBackspace.MouseDown
 
-        Dim mTextBox As TextBox = mGetTextbox()
+        Dim mTextBox As System.Windows.Forms.TextBox = mGetTextbox()
 
         ' Nothing is deleted when the box is empty, or when the caret is at position 0 with no
         ' selection.
@@ -193,7 +193,7 @@ Public Class Keyboard
 
     Private Sub hOnSpacebar(ByVal iSender As Object, ByVal iEventArgs As MouseEventArgs) Handles wBtnSpacebar.MouseDown
 
-        Dim mTextBox As TextBox = mGetTextbox()
+        Dim mTextBox As System.Windows.Forms.TextBox = mGetTextbox()
 
         If mTextBox IsNot Nothing Then
 
@@ -216,7 +216,7 @@ Public Class Keyboard
 
     Private Sub hOnChar(ByVal iSender As Object, ByVal iEventArgs As MouseEventArgs)
 
-        Dim mTextBox As TextBox = mGetTextbox()
+        Dim mTextBox As System.Windows.Forms.TextBox = mGetTextbox()
 
         If mTextBox IsNot Nothing Then
 
@@ -273,7 +273,7 @@ Public Class Keyboard
 
             '** Init container
 
-            For Each mChild As Panel In (From mControl In Me.Controls.Cast(Of Object) Where TypeOf mControl Is Panel Select mControl).ToArray
+            For Each mChild As System.Windows.Forms.Panel In (From mControl In Me.Controls.Cast(Of Object) Where TypeOf mControl Is System.Windows.Forms.Panel Select mControl).ToArray
 
                 mChild.BackColor = Me.BackColor
 
@@ -354,9 +354,9 @@ Public Class Keyboard
 
     End Function
 
-    Private Function mGetTextbox(Optional ByVal iControl As Control = Nothing) As TextBox
+    Private Function mGetTextbox(Optional ByVal iControl As Control = Nothing) As System.Windows.Forms.TextBox
 
-        Dim mTextbox As TextBox = Nothing
+        Dim mTextbox As System.Windows.Forms.TextBox = Nothing
 
         Dim mControl As Control = iControl
         If mControl Is Nothing Then
@@ -371,9 +371,9 @@ Public Class Keyboard
 
                 ' Searches the form depth first and returns the first focused TextBox; other input
                 ' controls are ignored.
-                If TypeOf mChild Is TextBox AndAlso DirectCast(mChild, TextBox).Focused Then
+                If TypeOf mChild Is System.Windows.Forms.TextBox AndAlso DirectCast(mChild, System.Windows.Forms.TextBox).Focused Then
 
-                    mTextbox = DirectCast(mChild, TextBox)
+                    mTextbox = DirectCast(mChild, System.Windows.Forms.TextBox)
                     Exit For
 
                 Else

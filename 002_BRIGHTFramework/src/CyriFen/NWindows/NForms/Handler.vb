@@ -41,8 +41,8 @@ Namespace BRIGHT_Framework.NWindows.NForms
         ''' </summary>
         ''' <typeparam name="GForm"></typeparam>
         ''' <returns></returns>
-        Public Shared Function mGetForm(Of GForm As Form)() As Form
-            Return mGetForm(GetType(GForm))
+        Public Shared Function mGetForm(Of GForm As Form)() As GForm
+            Return CType(mGetForm(GetType(GForm)), GForm)
         End Function
 
         ''' <summary>

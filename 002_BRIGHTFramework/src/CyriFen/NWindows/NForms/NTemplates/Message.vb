@@ -240,7 +240,7 @@ Public Class Message
     ''' </summary>
     Private Sub mLoadTimeout()
         If _timeout <> -1 Then
-            _timeoutcloseTimer = New System.Threading.Timer(AddressOf hTimeoutClose, Nothing, _timeout, Timeout.Infinite)
+            _timeoutcloseTimer = New System.Threading.Timer(New TimerCallback(AddressOf hTimeoutClose), Nothing, _timeout, Timeout.Infinite)
         End If
     End Sub
 

@@ -36,7 +36,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NModels
 			_recordAlignHorizontal = BRIGHT_Framework.NControls.NBase.NEnums.EAlignHorizontal.LEFT
 			_recordAlignVertical = BRIGHT_Framework.NControls.NBase.NEnums.EAlignVertical.MIDDLE
 			' The creation stack is kept only for the missing-member message.
-			_stackNew = NTools.NApplication.Stack.mGetStack
+			_stackNew = BRIGHT_Framework.NTools.NApplication.Stack.mGetStack
 		End Sub
 
 #End Region

@@ -91,7 +91,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 				If (Me._type = NEnums.ERowType.RECORD) Then
 					' At paint time the selection is compared by reference, and this replaces the
 					' colour that mInitMain chose using Equals.
-					If (Me._table.pGridview(True) IsNot Me._object) Then
+					If (Me._table.pGridview.pSelected(True) IsNot Me._object) Then
 						Me._backgroundColor = Color.FromArgb(255, 255, 255)
 					Else
 						Me._backgroundColor = Color.FromArgb(93, 176, 249)
@@ -109,7 +109,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 
 					' With no record selected, the placeholder row counts as selected and uses
 					' black text.
-					If (Me._table.pGridview(True) Is Me._object) Then
+					If (Me._table.pGridview.pSelected(True) Is Me._object) Then
 						m_BrushNothing = New SolidBrush(Color.Black)
 					End If
 
@@ -181,7 +181,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 				Case NEnums.ERowType.HEADER
 					Me._fontColor = Color.White
 				Case NEnums.ERowType.RECORD
-					If (Me._table.pGridview(True) Is Nothing OrElse Not (Me._table.pGridview(True).Equals(Me._object))) Then
+					If (Me._table.pGridview.pSelected(True) Is Nothing OrElse Not (Me._table.pGridview.pSelected(True).Equals(Me._object))) Then
 						Me._backgroundColor = Color.FromArgb(255, 255, 255)
 					Else
 						Me._backgroundColor = Color.FromArgb(93, 176, 249)

@@ -123,17 +123,17 @@ Public Class Table
         Try
 
             'Validate
-            If Me._lastWidth = Me.Width AndAlso Me._lastHeight = Me.Height AndAlso Me._lastDataSource Is Me._gridview.pDataSource AndAlso Me._lastFilter = Me._gridview.pFilter AndAlso Me._lastSelected Is _gridview(True) AndAlso Me._lastPage = Me._pageCurrent Then Exit Sub
+            If Me._lastWidth = Me.Width AndAlso Me._lastHeight = Me.Height AndAlso Me._lastDataSource Is Me._gridview.pDataSource AndAlso Me._lastFilter = Me._gridview.pFilter AndAlso Me._lastSelected Is _gridview.pSelected(True) AndAlso Me._lastPage = Me._pageCurrent Then Exit Sub
 
             'Validate
-            If Not Me._lastWidth = Me.Width OrElse Not Me._lastHeight = Me.Height OrElse Not Me._lastDataSource Is Me._gridview.pDataSource OrElse Not Me._lastFilter = Me._gridview.pFilter OrElse Not Me._lastSelected Is _gridview(True) Then Me._pageCurrent = 0
+            If Not Me._lastWidth = Me.Width OrElse Not Me._lastHeight = Me.Height OrElse Not Me._lastDataSource Is Me._gridview.pDataSource OrElse Not Me._lastFilter = Me._gridview.pFilter OrElse Not Me._lastSelected Is _gridview.pSelected(True) Then Me._pageCurrent = 0
 
             'Set variables
             Me._lastWidth = Me.Width
             Me._lastHeight = Me.Height
             Me._lastDataSource = Me._gridview.pDataSource
             Me._lastFilter = Me._gridview.pFilter
-            Me._lastSelected = _gridview(True)
+            Me._lastSelected = _gridview.pSelected(True)
             Me._lastPage = Me._pageCurrent
 
             'Catch exception

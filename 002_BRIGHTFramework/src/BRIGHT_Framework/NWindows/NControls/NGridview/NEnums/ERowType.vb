@@ -1,0 +1,6 @@
+Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NEnums
+  Public Enum ERowType
+    HEADER
+    RECORD
+  End Enum
+End Namespace
