@@ -731,6 +731,7 @@ Namespace NCommunication
                     l_Request.pOdbcName = iOdbcName
                     l_Request.pUserName = iOdbcUserName
                     l_Request.pUserPassword = iOdbcUserPassword
+                    l_Request.pActions = iActions?.ToArray
 
                     Dim l_Response = lClient.mDatabaseExecute(l_Request)
                     If l_Response.pState = EResponseState.OK Then
