@@ -8,13 +8,14 @@ Namespace NWindows
 Public Class Login : Inherits Basic
 
     Protected Overrides Sub mOnInit()
+        mInitServer()
         mInitTranslation()
         MyBase.mOnInit()
     End Sub
 
     Private Sub hOnLogin(ByVal sender As Object, ByVal e As EventArgs) Handles wBtnLogin.Click
-        Settings.pServerAddress = wTxtAddressValue.Text
-        Settings.pServerPort = wTxtPortValue.Text
+        NApplication.Settings.pServerAddress = wTxtAddressValue.Text
+        NApplication.Settings.pServerPort = wTxtPortValue.Text
         ' The entered address and port are stored before connecting, so they stay in the settings
         ' even when the connection fails.
         If Memory.pClient.mConnect() = False Then
@@ -32,15 +33,15 @@ Public Class Login : Inherits Basic
     Private Sub hOnDiagnostic(ByVal iSender As Object, ByVal iEventArgs As EventArgs) Handles wBtnDiagnostic.Click
         ' Stored here as well, so the values typed on this screen carry over when switching to
         ' diagnostics without logging in.
-        Settings.pServerAddress = wTxtAddressValue.Text
-        Settings.pServerPort = wTxtPortValue.Text
+        NApplication.Settings.pServerAddress = wTxtAddressValue.Text
+        NApplication.Settings.pServerPort = wTxtPortValue.Text
         mGoTo(Of Diagnostic)()
     End Sub
 
     Private Sub mInitServer()
         'Server - Of Settings
-        wTxtAddressValue.Text = Settings.pServerAddress
-        wTxtPortValue.Text = Settings.pServerPort
+        wTxtAddressValue.Text = NApplication.Settings.pServerAddress
+        wTxtPortValue.Text = NApplication.Settings.pServerPort
     End Sub
 
     Private Sub mInitTranslation()

@@ -1,0 +1,15 @@
+Namespace NApplication
+''' <summary>
+''' The program's start. NWindows.Index is the first form created, so the framework's Handler takes
+''' it as the main form; it shows Login, or Monitor when started with the argument /monitor.
+''' </summary>
+Public Class Program
+
+    <STAThread()>
+    Public Shared Sub Main()
+        Policy.mInit()
+        System.Windows.Forms.Application.Run(New NWindows.Index())
+    End Sub
+
+End Class
+End Namespace
