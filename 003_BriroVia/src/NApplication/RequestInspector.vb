@@ -22,7 +22,11 @@ Public Class RequestInspector
         Dim lDocument As XElement = iRequest.GetBody(Of XElement)()
         'Re-organize
         Dim lReorganized As XElement = mOrder(lDocument)
+        ' The new message keeps the original's headers and properties, so its action still selects the operation.
+        Dim lOriginal As System.ServiceModel.Channels.Message = iRequest
         iRequest = System.ServiceModel.Channels.Message.CreateMessage(iRequest.Version, Nothing, lReorganized)
+        iRequest.Headers.CopyHeadersFrom(lOriginal)
+        iRequest.Properties.CopyProperties(lOriginal.Properties)
         'Keep request
         _Request = iRequest.ToString()
         'Keep details in memory
