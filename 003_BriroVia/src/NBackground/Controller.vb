@@ -30,7 +30,7 @@ Public Class Controller
         ' Only devices without a matching process get one, so calling mStart again starts newly
         ' added devices and leaves running ones alone.
         For Each lWeighDevice As NData.NModels.WeighDevice In NApplication.Memory.pCollections.pWeighDevice.mGetAll()
-            Dim lProcess As Process = _processes.Where(Function(qProcess) TypeOf qProcess Is NProcess.WeighDevice AndAlso CType(qProcess, NProcess.WeighDevice).pWeighDevice.pGuid Is lWeighDevice.pGuid).Select(Function(qProcess) qProcess).FirstOrDefault()
+            Dim lProcess As Process = _processes.Where(Function(qProcess) TypeOf qProcess Is NProcess.WeighDevice AndAlso CType(qProcess, NProcess.WeighDevice).pWeighDevice.pGuid = lWeighDevice.pGuid).Select(Function(qProcess) qProcess).FirstOrDefault()
             If lProcess Is Nothing Then
                 lProcess = New NProcess.WeighDevice(lWeighDevice)
                 _processes.Add(lProcess)

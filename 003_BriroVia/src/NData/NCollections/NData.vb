@@ -819,7 +819,7 @@ Namespace NData.NModels
                             ' its code page 850 byte, so "A1" becomes "\41\31". Characters that
                             ' code page 850 cannot hold come out as "?" (3F) under the encoding's
                             ' default fallback.
-                            niValue += "\" & String.Format("{0:X}", niEncoding.GetBytes(CStr(r))(0))
+                            niValue += "\" & String.Format("{0:X2}", niEncoding.GetBytes(CStr(r))(0))
                         Next
                     End If
                 End If
