@@ -88,8 +88,8 @@ Public Class Settings
 
 #Region "Private"
 
-    Private Const CREDENTIALS_USERNAME As String = "BRIGHT"
-    Private Const CREDENTIALS_PASSWORD As String = "<PASSWORD>"
+    Private Const CREDENTIALS_USERNAME As String = "ServiceUser"
+    Private Const CREDENTIALS_PASSWORD As String = "PASSWORD_PLACEHOLDER"
     Private Const CLIENT_DEALER As String = "99"
     Private Const CLIENT_LICENSE As String = "99"
     Private Const CLIENT_PRODUCT As String = "99"
