@@ -8,6 +8,10 @@ Public Class Program
     <STAThread()>
     Public Shared Sub Main()
         Policy.mInit()
+        ' The windows call the server synchronously on the UI thread. Under Mono the HTTP client
+        ' resumes on the current synchronization context, which would then wait on that blocked
+        ' thread, so the UI thread gets none.
+        System.Windows.Forms.WindowsFormsSynchronizationContext.AutoInstall = False
         System.Windows.Forms.Application.Run(New NWindows.Index())
     End Sub
 

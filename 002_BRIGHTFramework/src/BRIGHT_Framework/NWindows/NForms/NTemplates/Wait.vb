@@ -26,10 +26,11 @@ Public Class Wait
       Try
 
          ' The timer calls back on a thread-pool thread; controls are touched only on the UI
-         ' thread.
+         ' thread. BeginInvoke leaves the pool thread free while the UI thread waits on a service
+         ' call that needs the pool to complete.
          If Me.InvokeRequired Then
 
-            Me.Invoke(New dWait(AddressOf hOnTick))
+            Me.BeginInvoke(New dWait(AddressOf hOnTick))
 
             Return
 
