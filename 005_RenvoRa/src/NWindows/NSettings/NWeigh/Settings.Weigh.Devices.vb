@@ -279,7 +279,8 @@ Namespace NWindows.NSettings.NWeigh
 			wDgrOverview.TableStyles.Clear()
 			wDgrOverview.TableStyles.Add(tablestyle)
 			' The same list instance is refilled, and DataSource is set again so the grid picks up
-			' the new rows.
+			' the new rows; Mono's grid ignores the same source set twice, so it is cleared first.
+			wDgrOverview.DataSource = Nothing
 			wDgrOverview.DataSource = _devices
 		End Sub
 		Private Sub mLoadMeasure()
