@@ -41,6 +41,9 @@ Public Class Firewall
         Try
             ' A failed creation is swallowed and Nothing is returned. mIsOpen then fails on first
             ' use.
+            ' Mono has no COM: creating the class aborts the whole process instead of failing, so
+            ' there it fails here.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then Throw New PlatformNotSupportedException("COM")
             iFirewall = Activator.CreateInstance(Type.GetTypeFromCLSID(New Guid("{304CE942-6E39-40D8-943A-B913C40C9CD4}")))
         Catch ex As Exception
 
