@@ -17,7 +17,7 @@ Public Class Service
             lService.OnStart(iArguments)
             AddHandler Console.CancelKeyPress, Sub(s, e) lService.OnStop()
             Console.WriteLine(lService.ServiceName & " running, press Enter to stop.")
-            ' Without a console to read from (started in the background) it runs until Ctrl+C (SIGINT).
+            ' Without input to read (started in the background) it runs until the process is ended.
             If Console.ReadLine() Is Nothing Then Threading.Thread.Sleep(Threading.Timeout.Infinite)
             lService.OnStop()
         Else
