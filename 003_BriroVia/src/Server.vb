@@ -10,6 +10,9 @@ Public Class Server
 
     Private _index As New Index
     Private _serviceHost As ServiceHost
+    ' The legacy services of the older clients, on the same Index.
+    Private _serverVersion01 As New NCompatibility.NVersion01.Server(_index)
+    Private _serverVersion02 As New NCompatibility.NVersion02.Server(_index)
 
     Public Function mStart() As Boolean
         Dim rValue As Boolean = False
@@ -62,6 +65,8 @@ Public Class Server
             _serviceHost.Description.Behaviors.Add(lMetadataBehavior)
 
             _serviceHost.Open()
+            _serverVersion01.mStart()
+            _serverVersion02.mStart()
 
             NBackground.Controller.mStart()
 
@@ -76,6 +81,8 @@ Public Class Server
         Dim rValue As Boolean = False
         Try
             NBackground.Controller.mStop()
+            _serverVersion01.mStop()
+            _serverVersion02.mStop()
             If _serviceHost IsNot Nothing AndAlso _serviceHost.State = CommunicationState.Opened Then _serviceHost.Close()
             NApplication.Memory.pCollections.mExport()
             rValue = True

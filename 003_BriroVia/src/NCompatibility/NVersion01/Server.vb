@@ -89,7 +89,6 @@ Public Class Server
                 __smb.HttpGetEnabled = True
             End If
 
-            __smb.MetadataExporter.PolicyVersion = PolicyVersion.Policy15
 
 
             Me._serviceHost.Description.Behaviors.Add(__smb)

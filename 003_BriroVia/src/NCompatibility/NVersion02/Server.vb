@@ -96,6 +96,7 @@ Namespace NCompatibility.NVersion02
 
             Try
                 rValue = _hostBasicMonitor.mStart()
+                If Not rValue Then Log.mWrite(NEnums.EState.Failed, "/Basic/Monitor did not open (error above): it needs WSDualHttpBinding, which Mono does not implement; the other services run without it.")
             Catch ex As Exception
                 Log.mWrite(NEnums.EState.Failed, ex)
             End Try

@@ -85,7 +85,6 @@ Public Class Host
                 __smb.HttpGetUrl = __baseAddress
                 __smb.HttpGetEnabled = True
             End If
-            __smb.MetadataExporter.PolicyVersion = PolicyVersion.Policy15
             Me._serviceHost.Description.Behaviors.Add(__smb)
 
             Me._serviceHost.Open()

@@ -67,7 +67,6 @@ Namespace NCompatibility.NVersion02.NBasic.NMonitor
                     wsHttpBinding.HttpGetUrl = VAddress
                     wsHttpBinding.HttpGetEnabled = True
                 End If
-                wsHttpBinding.MetadataExporter.PolicyVersion = System.ServiceModel.Description.PolicyVersion.Policy15
                 Me._serviceHost.Description.Behaviors.Add(wsHttpBinding)
 
                 Me._serviceHost.Open()
