@@ -40,7 +40,7 @@ Namespace NActions.NDatabaseExecute.NModels
 
 #Region "01. Properties"
         <DataMember()>
-        Public ReadOnly Property pActions As BaseAction()
+        Public Property pActions As BaseAction()
 #End Region
     End Class
 End Namespace
