@@ -6,6 +6,7 @@ Namespace Server
     ''' <summary>
     ''' The handler rules, called through Index as the service host calls it (in process, no HTTP).
     ''' </summary>
+    <Collection("Server")>
     Public Class IndexTests
 
         Private ReadOnly _index As New Index

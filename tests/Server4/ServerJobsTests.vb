@@ -23,14 +23,20 @@ Namespace Server4
             lSettings.pHostingAddress = "127.0.0.1"
             lSettings.pHostingPort = 5201
             lSettings.pHostingSsl = False
-            lSettings.pFileDirectoryToServer = pFolder & "In/"
-            lSettings.pFileDirectoryToClient = pFolder & "Out/"
-            Directory.CreateDirectory(lSettings.pFileDirectoryToServer)
-            Directory.CreateDirectory(lSettings.pFileDirectoryToClient)
             NApplication.Memory.pServer = New BriroVia.Server
             Assert.True(NApplication.Memory.pServer.mStart())
             pIndex = mChannel(Of IIndex)("")
             pSession = pIndex.mSessionOpen(mSign(New NSessionOpen.NModels.Request With {.pClientProduct = "Server4", .pClientVersion = "1.0", .pClientDealer = "Dealer", .pClientLicense = "Licence"})).pSessionGUID
+        End Sub
+
+        ''' <summary>
+        ''' Points the two file folders at this fixture's (other tests save other folders).
+        ''' </summary>
+        Public Sub mUseFolders()
+            NApplication.Memory.pSettings.pFileDirectoryToServer = pFolder & "In/"
+            NApplication.Memory.pSettings.pFileDirectoryToClient = pFolder & "Out/"
+            Directory.CreateDirectory(pFolder & "In/")
+            Directory.CreateDirectory(pFolder & "Out/")
         End Sub
 
         Public Function mChannel(Of T)(iPath As String) As T
@@ -84,6 +90,7 @@ Namespace Server4
         Public Sub New(iServer As ServerFixture)
             _server = iServer
             _index = iServer.pIndex
+            _server.mUseFolders()
         End Sub
 
         Private Function mWeigh(iDescription As String) As NWeighMeasurement.NModels.Response
@@ -219,7 +226,7 @@ Namespace Server4
         <Fact>
         Public Sub LegacyServicesAnswerBesideIndex()
             Assert.Equal(GetType(Index).Assembly.GetName.Version.ToString, _server.mChannel(Of NCompatibility.NVersion02.NBasic.NAbout.IService)("Basic/About").mGetVersion())
-            Assert.Equal(5201, _server.mChannel(Of NCompatibility.NVersion02.NBasic.NSetup.IService)("Basic/Setup").mGetPort())
+            Assert.Equal(NApplication.Memory.pSettings.pHostingPort, _server.mChannel(Of NCompatibility.NVersion02.NBasic.NSetup.IService)("Basic/Setup").mGetPort())
 
             Dim lContent = Text.Encoding.UTF8.GetBytes("legacy " & Guid.NewGuid.ToString)
             Dim lIO = _server.mChannel(Of NCompatibility.NVersion02.NIO.IService)("IO")
