@@ -146,7 +146,7 @@ Namespace Server4
                 ' Text goes in as two-digit hex escapes, a barcode as it is, and the job ends with a form feed.
                 Assert.Equal(EResponseState.OK, lJob(lDevices.Single(Function(q) q.pDescription = "Zebra " & lKey).pGuid, lTemplate).pState)
                 For lTry = 1 To 30
-                    If File.Exists(lFile) Then Exit For
+                    If File.Exists(lFile) AndAlso File.ReadAllText(lFile).EndsWith(Chr(12)) Then Exit For
                     Threading.Thread.Sleep(100)
                 Next
                 Assert.Equal("^XA^FH^FD\41\62\09^FS^FD123^FS^XZ" & Chr(12), File.ReadAllText(lFile))
