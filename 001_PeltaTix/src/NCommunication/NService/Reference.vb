@@ -134,6 +134,7 @@ Namespace NCommunication.NService
 
     <DataContract(Name:="EFileDirection", Namespace:=NS & "NGeneral.NEnums")>
     Public Enum EFileDirection
+        <EnumMember()> UNKNOWN
         <EnumMember()> TOSERVER
         <EnumMember()> TOCLIENT
     End Enum
