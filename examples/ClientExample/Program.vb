@@ -4,8 +4,9 @@ Imports PeltaTix.NCommunication.NService
 
 ''' <summary>
 ''' Uses the client library against a started server:
-''' ClientExample.exe ADDRESS PORT USERNAME PASSWORD [ODBC-NAME]
-''' The data source needs a table Items (Code TEXT PRIMARY KEY, Name TEXT).
+''' ClientExample.exe ADDRESS PORT USERNAME PASSWORD [ODBC-NAME [ODBC-USER ODBC-PASSWORD]]
+''' The data source needs a table Items (Code TEXT PRIMARY KEY, Name TEXT); the server requires an
+''' ODBC user and password even where the driver ignores them.
 ''' </summary>
 Module Program
 
@@ -19,6 +20,7 @@ Module Program
         Console.WriteLine("connect with a wrong password: {0}", lWrong.mConnect())
 
         Dim lClient As New Client(lAddress, lPort, lUsername, lPassword, Nothing, "Example", "EXAMPLE", "ClientExample", "1.0")
+        Console.WriteLine("available: {0}", lClient.mIsAvailable())
         Console.WriteLine("connect: {0}, client {1}", lClient.mConnect(), lClient.pClientGUID)
         Console.WriteLine("about: version {0}", lClient.mGetAbout()?.pVersion)
 
@@ -45,7 +47,7 @@ Module Program
                 .pColumns = {lCode, lName},
                 .pWhereConditions = {New DatabaseExecute_Request_WhereCondition With {.pColumn = lCode, .pCompareType = EWhereConditionCompareType.IS_EQUAL, .pValue = "A1"}}}
 
-            Dim lResults = lClient.mDatabaseExecute(iArguments(4), "", "", New List(Of DatabaseExecute_Request_BaseAction) From {lToServer, lToClient})
+            Dim lResults = lClient.mDatabaseExecute(iArguments(4), If(iArguments.Length > 6, iArguments(5), "example"), If(iArguments.Length > 6, iArguments(6), "example"), New List(Of DatabaseExecute_Request_BaseAction) From {lToServer, lToClient})
             Console.WriteLine("database execute: {0}", If(lResults Is Nothing, "Nothing", lResults.Count & " results"))
             For Each lResult In If(lResults, New List(Of DatabaseExecute_Response_BaseAction))
                 If TypeOf lResult Is DatabaseExecute_Response_ActionTableToServer Then
@@ -59,6 +61,8 @@ Module Program
             Next
         End If
 
+        Dim lRequests = lClient.mGetRequests(Nothing)
+        Console.WriteLine("request log: {0} entries, actions {1}", lRequests?.Count, String.Join(", ", If(lRequests, New List(Of AgentGetRequests_Response_Request)).Select(Function(q) q.pAction.ToString).Distinct))
         Console.WriteLine("disconnect: {0}", lClient.mDisconnect())
     End Sub
 
