@@ -94,11 +94,20 @@ Namespace Client
         Private ReadOnly _client As NCommunication.Client
 
         Public Sub New()
-            BRIGHT_Framework_Lib_Ini.Ini.mSet(IO.Path.Combine(BRIGHT_Framework.BS_Tools.BS_System.Application.pCurrentFolder, "Settings.ini"), "BRIGHT-NET-Library", "SslEnabled", "false")
+            mUseHttp()
             _host = New ServiceHost(_fake, New Uri("http://127.0.0.1:5302/"))
             _host.AddServiceEndpoint(GetType(IFakeIndex), New BasicHttpBinding, "")
             _host.Open()
             _client = New NCommunication.Client("127.0.0.1", 5302, "user", "password", "CLIENT", "dealer", "license", "product", "1.0")
+        End Sub
+
+        ''' <summary>
+        ''' The library reads SslEnabled from Settings.ini beside it, the file the server in this
+        ''' process applies and deletes on its first start; so the server starts first.
+        ''' </summary>
+        Friend Shared Sub mUseHttp()
+            Dim lSettings = BriroVia.NApplication.Memory.pSettings
+            BRIGHT_Framework_Lib_Ini.Ini.mSet(IO.Path.Combine(BRIGHT_Framework.BS_Tools.BS_System.Application.pCurrentFolder, "Settings.ini"), "BRIGHT-NET-Library", "SslEnabled", "false")
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -193,6 +202,38 @@ Namespace Client
             Return (From m In iType.GetMembers(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly)
                     Where m.GetCustomAttributes(GetType(Runtime.Serialization.DataMemberAttribute), False).Any Select m.Name).OrderBy(Function(q) q).ToArray
         End Function
+
+    End Class
+End Namespace
+
+Namespace Client
+    Public Class ServerTests
+
+        ''' <summary>
+        ''' The library against the server's own Index, hosted on 127.0.0.1:5303 as the server hosts it.
+        ''' </summary>
+        <Fact>
+        Public Sub ClientTalksToTheServersIndex()
+            ClientTests.mUseHttp()
+            Dim lHost As New ServiceHost(New BriroVia.Index, New Uri("http://127.0.0.1:5303/"))
+            lHost.Description.Behaviors.Find(Of ServiceBehaviorAttribute)().InstanceContextMode = InstanceContextMode.Single
+            lHost.AddServiceEndpoint(GetType(BriroVia.IIndex), New BasicHttpBinding, "").Behaviors.Add(New BriroVia.NApplication.RequestInspector())
+            lHost.Open()
+            Try
+                Dim lSettings = BriroVia.NApplication.Memory.pSettings
+                Dim lWrong As New NCommunication.Client("127.0.0.1", 5303, lSettings.pHostingUsername, lSettings.pHostingPassword & "-wrong", Nothing, "Dealer", "Licence", "ClientTests", "1.0")
+                Assert.False(lWrong.mConnect())
+
+                Dim lClient As New NCommunication.Client("127.0.0.1", 5303, lSettings.pHostingUsername, lSettings.pHostingPassword, Nothing, "Dealer", "Licence", "ClientTests", "1.0")
+                Assert.True(lClient.mConnect())
+                Assert.Equal(GetType(BriroVia.Index).Assembly.GetName.Version.ToString, lClient.mGetAbout().pVersion)
+                Assert.Contains(lClient.mGetClients(), Function(q) q.pGuid = lClient.pClientGUID AndAlso q.pProduct = "ClientTests")
+                Assert.Contains(lClient.mGetRequests(Nothing), Function(q) q.pAction = ERequestAction.AgentGetAbout)
+                Assert.True(lClient.mDisconnect())
+            Finally
+                lHost.Close()
+            End Try
+        End Sub
 
     End Class
 End Namespace
