@@ -86,6 +86,7 @@ Namespace Client
     ''' Client's rules against a fake Index on 127.0.0.1:5302, reached without SSL through the
     ''' library's Settings.ini.
     ''' </summary>
+    <Collection("Client hosts")>
     Public Class ClientTests
         Implements IDisposable
 
@@ -207,6 +208,7 @@ Namespace Client
 End Namespace
 
 Namespace Client
+    <Collection("Client hosts")>
     Public Class ServerTests
 
         ''' <summary>
