@@ -86,6 +86,7 @@ Namespace Client
     ''' Client's rules against a fake Index on 127.0.0.1:5302, reached without SSL through the
     ''' library's Settings.ini.
     ''' </summary>
+    <Collection("Client hosts")>
     Public Class ClientTests
         Implements IDisposable
 
@@ -94,11 +95,20 @@ Namespace Client
         Private ReadOnly _client As NCommunication.Client
 
         Public Sub New()
-            BRIGHT_Framework_Lib_Ini.Ini.mSet(IO.Path.Combine(BRIGHT_Framework.BS_Tools.BS_System.Application.pCurrentFolder, "Settings.ini"), "BRIGHT-NET-Library", "SslEnabled", "false")
+            mUseHttp()
             _host = New ServiceHost(_fake, New Uri("http://127.0.0.1:5302/"))
             _host.AddServiceEndpoint(GetType(IFakeIndex), New BasicHttpBinding, "")
             _host.Open()
             _client = New NCommunication.Client("127.0.0.1", 5302, "user", "password", "CLIENT", "dealer", "license", "product", "1.0")
+        End Sub
+
+        ''' <summary>
+        ''' The library reads SslEnabled from Settings.ini beside it, the file the server in this
+        ''' process applies and deletes on its first start; so the server starts first.
+        ''' </summary>
+        Friend Shared Sub mUseHttp()
+            Dim lSettings = BriroVia.NApplication.Memory.pSettings
+            BRIGHT_Framework_Lib_Ini.Ini.mSet(IO.Path.Combine(BRIGHT_Framework.BS_Tools.BS_System.Application.pCurrentFolder, "Settings.ini"), "BRIGHT-NET-Library", "SslEnabled", "false")
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -154,6 +164,77 @@ Namespace Client
 
             Assert.Equal("Items", DirectCast(_fake.pActions.Single, DatabaseExecute_Request_ActionTableToClient).pTableName)
             Assert.Equal(lAction.pActionId, DirectCast(lResult.Single, DatabaseExecute_Response_ActionTableToClient).pActionId)
+        End Sub
+
+    End Class
+End Namespace
+
+Namespace Client
+    Public Class ContractTests
+
+        ''' <summary>
+        ''' Each data contract of the service reference names a server type (contract name and
+        ''' namespace) with the same data members, or for an enum the same wire values.
+        ''' </summary>
+        <Fact>
+        Public Sub EveryClientContractMeetsTheServersOnTheWire()
+            Dim lServerTypes = GetType(BriroVia.Index).Assembly.GetTypes()
+            Dim lClientTypes = GetType(IndexClient).Assembly.GetTypes().Where(Function(q) q.Namespace = GetType(IndexClient).Namespace AndAlso mContract(q) IsNot Nothing)
+            Assert.Equal(82, lClientTypes.Count)
+
+            For Each lType In lClientTypes
+                Dim lContract = mContract(lType)
+                Dim lServer = lServerTypes.SingleOrDefault(Function(q) "http://schemas.datacontract.org/2004/07/" & q.Namespace = lContract.Namespace AndAlso If(mContract(q)?.Name, q.Name) = lContract.Name)
+                Assert.True(lServer IsNot Nothing, lContract.Namespace & " " & lContract.Name)
+                Assert.Equal(mWireNames(lServer), mWireNames(lType))
+            Next
+        End Sub
+
+        Private Shared Function mContract(iType As Type) As Runtime.Serialization.DataContractAttribute
+            Return iType.GetCustomAttributes(GetType(Runtime.Serialization.DataContractAttribute), False).Cast(Of Runtime.Serialization.DataContractAttribute).SingleOrDefault
+        End Function
+
+        Private Shared Function mWireNames(iType As Type) As String()
+            If iType.IsEnum Then
+                Return (From f In iType.GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
+                        Let a = f.GetCustomAttributes(GetType(Runtime.Serialization.EnumMemberAttribute), False).Cast(Of Runtime.Serialization.EnumMemberAttribute).SingleOrDefault
+                        Where a IsNot Nothing Order By f.Name Select If(a.Value, f.Name)).OrderBy(Function(q) q).ToArray
+            End If
+            Return (From m In iType.GetMembers(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly)
+                    Where m.GetCustomAttributes(GetType(Runtime.Serialization.DataMemberAttribute), False).Any Select m.Name).OrderBy(Function(q) q).ToArray
+        End Function
+
+    End Class
+End Namespace
+
+Namespace Client
+    <Collection("Client hosts")>
+    Public Class ServerTests
+
+        ''' <summary>
+        ''' The library against the server's own Index, hosted on 127.0.0.1:5303 as the server hosts it.
+        ''' </summary>
+        <Fact>
+        Public Sub ClientTalksToTheServersIndex()
+            ClientTests.mUseHttp()
+            Dim lHost As New ServiceHost(New BriroVia.Index, New Uri("http://127.0.0.1:5303/"))
+            lHost.Description.Behaviors.Find(Of ServiceBehaviorAttribute)().InstanceContextMode = InstanceContextMode.Single
+            lHost.AddServiceEndpoint(GetType(BriroVia.IIndex), New BasicHttpBinding, "").Behaviors.Add(New BriroVia.NApplication.RequestInspector())
+            lHost.Open()
+            Try
+                Dim lSettings = BriroVia.NApplication.Memory.pSettings
+                Dim lWrong As New NCommunication.Client("127.0.0.1", 5303, lSettings.pHostingUsername, lSettings.pHostingPassword & "-wrong", Nothing, "Dealer", "Licence", "ClientTests", "1.0")
+                Assert.False(lWrong.mConnect())
+
+                Dim lClient As New NCommunication.Client("127.0.0.1", 5303, lSettings.pHostingUsername, lSettings.pHostingPassword, Nothing, "Dealer", "Licence", "ClientTests", "1.0")
+                Assert.True(lClient.mConnect())
+                Assert.Equal(GetType(BriroVia.Index).Assembly.GetName.Version.ToString, lClient.mGetAbout().pVersion)
+                Assert.Contains(lClient.mGetClients(), Function(q) q.pGuid = lClient.pClientGUID AndAlso q.pProduct = "ClientTests")
+                Assert.Contains(lClient.mGetRequests(Nothing), Function(q) q.pAction = ERequestAction.AgentGetAbout)
+                Assert.True(lClient.mDisconnect())
+            Finally
+                lHost.Close()
+            End Try
         End Sub
 
     End Class
