@@ -401,7 +401,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
 		'---------------------------------------------------------------------------
 		Public Overrides Property Text() As String
 			Get
-				Return (_text)
+				Return (If(_text, ""))
 			End Get
 			Set(ByVal iValue As String)
 				' Unlike pText, an empty string is kept here and counts as a caption in the

@@ -161,8 +161,13 @@ Public Class Keyboard
 
             ' Sends a key-down and then a key-up for Enter (flag 2 is the key-up flag), so Windows
             ' delivers Enter to whatever has focus.
-            NativeMethods.keybd_event(Keys.Enter, 0, 0, 0)
-            NativeMethods.keybd_event(Keys.Enter, 0, 2, 0)
+            Try
+                NativeMethods.keybd_event(Keys.Enter, 0, 0, 0)
+                NativeMethods.keybd_event(Keys.Enter, 0, 2, 0)
+            Catch mEx As Exception When TypeOf mEx Is DllNotFoundException OrElse TypeOf mEx Is EntryPointNotFoundException
+                ' Key sending needs Windows CE's coredll; without it the keyboard stays usable.
+                Log.mWrite(NEnums.EState.KO, mEx)
+            End Try
 
         End If
 

@@ -238,7 +238,7 @@ Partial Public Class Label
     ''' </summary>
     Public Overrides Property Text As String
         Get
-            Return _text
+            Return If(_text, "")
         End Get
         Set(ByVal value As String)
             _text = value

@@ -17,6 +17,12 @@ Public Class Button
     Private _textNumericCaps As String
     Private _isChar As Boolean = True
 
+    Public Sub New()
+        ' A key must leave the focus on the text box it types into; Mono would focus a clicked
+        ' selectable control.
+        SetStyle(ControlStyles.Selectable, False)
+    End Sub
+
     Protected Sub hOnMouseDown() Handles MyBase.MouseDown
         ' Pressed shade halves each channel, rounded down, e.g. LightGray (211,211,211) becomes
         ' (105,105,105). The three-argument FromArgb makes it opaque.

@@ -15,6 +15,7 @@ Public Class Draw
         ' Graphics drawing calls must not be made on this Graphics while the HDC is held. Finally
         ' always releases it.
         Dim nDC As IntPtr = graphics.GetHdc()
+        Dim nNoGdi As Boolean = False
 
         Try
             Dim nSolidBrush As IntPtr = NativeMethods.CreateSolidBrush(CInt(nBackgroundRef))
@@ -27,9 +28,13 @@ Public Class Draw
             NativeMethods.SelectObject(nDC, nOldObject)
             NativeMethods.DeleteObject(nSolidBrush)
             NativeMethods.DeleteObject(nBorderObject)
+        Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException OrElse TypeOf ex Is DllNotFoundException
+            ' Without the Windows GDI (e.g. under Mono) the key is filled through GDI+ instead.
+            nNoGdi = True
         Finally
             graphics.ReleaseHdc(nDC)
         End Try
+        If nNoGdi Then graphics.FillRectangle(New SolidBrush(background), rectangle)
     End Sub
 
 End Class
