@@ -162,7 +162,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
     Protected Sub hOnTextboxGotFocus(iSender As Object, iEventArgs As EventArgs) Handles _txtField1.GotFocus, _
       _txtField2.GotFocus, _txtField3.GotFocus, _txtField4.GotFocus, _txtField5.GotFocus, _txtField6.GotFocus, _txtField7.GotFocus, _
       _txtField8.GotFocus, _txtField9.GotFocus
-      Me.mUpdateFocus(DirectCast(iSender, Textbox), True)
+      Me.mUpdateFocus(DirectCast(iSender, System.Windows.Forms.TextBox), True)
       RaiseEvent GotFocus(Me, iEventArgs)
     End Sub
 

@@ -67,6 +67,7 @@ Namespace BRIGHT_Framework.NWindows.NForms.NTemplates
             ' On failure the form stays open so another code can be entered; only a successful
             ' check closes it.
             If LicencePhoneCode.mSetNewCode(wPhcSecondCode.pCode) Then
+                _result = EResult.CHANGED
                 MyBase.mMessage(Message.EMode.OK, Language.BRIGHT_LICENCE_SETPHONECODE_OK, 2000, True)
                 Close()
             Else
@@ -113,6 +114,8 @@ Namespace BRIGHT_Framework.NWindows.NForms.NTemplates
 
         Private Sub mLoadPhoneCode()
             _step = ESTEP.GETPHONECODE
+            ' Closing the dialog without an accepted code leaves the licence unchanged.
+            _result = EResult.NOCHANGE
             wPhcFirstCode.pCode = Nothing
             ' Cleared so an earlier entry is not shown again when the cached form is reused.
             wPhcSecondCode.pCode = Nothing
