@@ -286,6 +286,28 @@ Namespace WinForms
         End Sub
 
         <Fact>
+        Public Sub ImageDrawsItsIconAndButtonItsGradient()
+            Ui.Run(Sub()
+                       Dim lHost = Ui.NewHost()
+                       Dim lImage As New C.Image With {.Bounds = New Drawing.Rectangle(10, 30, 100, 100), .BackColor = Drawing.Color.White}
+                       Dim lButton As New C.Button With {.Bounds = New Drawing.Rectangle(120, 30, 100, 100), .pText = "Go"}
+                       lHost.Controls.AddRange({lImage, lButton})
+                       Ui.Pump(100)
+                       Using lPicture As New Drawing.Bitmap(100, 100)
+                           lImage.DrawToBitmap(lPicture, New Drawing.Rectangle(0, 0, 100, 100))
+                           Assert.Equal(Drawing.Color.White.ToArgb(), lPicture.GetPixel(50, 50).ToArgb())
+                           lImage.pImage = BRIGHT_Framework.NImages.Images.EImages.SHIELDOK
+                           lImage.DrawToBitmap(lPicture, New Drawing.Rectangle(0, 0, 100, 100))
+                           Assert.NotEqual(Drawing.Color.White.ToArgb(), lPicture.GetPixel(50, 50).ToArgb())
+                           lButton.DrawToBitmap(lPicture, New Drawing.Rectangle(0, 0, 100, 100))
+                           ' The background runs from the light colour at the top to the darker one below.
+                           Assert.True(lPicture.GetPixel(50, 5).GetBrightness() > lPicture.GetPixel(50, 60).GetBrightness())
+                       End Using
+                       Ui.Close(lHost)
+                   End Sub)
+        End Sub
+
+        <Fact>
         Public Sub FilterTurnsTheWheelMessageIntoAnEventWithTheNotch()
             Dim lFilter As New NBasic.NEvent.Filter()
             Dim lDelta As Integer
