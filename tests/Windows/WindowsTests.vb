@@ -286,7 +286,7 @@ Namespace WinForms
         End Sub
 
         <Fact>
-        Public Sub ImageDrawsItsIconAndButtonItsGradient()
+        Public Sub ImageDrawsItsIconButtonItsGradientAndLabelItsAlignedText()
             Ui.Run(Sub()
                        Dim lHost = Ui.NewHost()
                        Dim lImage As New C.Image With {.Bounds = New Drawing.Rectangle(10, 30, 100, 100), .BackColor = Drawing.Color.White}
@@ -302,6 +302,16 @@ Namespace WinForms
                            lButton.DrawToBitmap(lPicture, New Drawing.Rectangle(0, 0, 100, 100))
                            ' The background runs from the light colour at the top to the darker one below.
                            Assert.True(lPicture.GetPixel(50, 5).GetBrightness() > lPicture.GetPixel(50, 60).GetBrightness())
+                           ' A label aligned right draws its text in its right half only.
+                           Dim lLabel As New C.Label With {.Bounds = New Drawing.Rectangle(10, 140, 100, 40), .BackColor = Drawing.Color.White,
+                                                           .pAlignHorizontal = BRIGHT_Framework.NControls.NBase.NEnums.EAlignHorizontal.RIGHT, .pText = "Ok"}
+                           lHost.Controls.Add(lLabel)
+                           Using lText As New Drawing.Bitmap(100, 40)
+                               lLabel.DrawToBitmap(lText, New Drawing.Rectangle(0, 0, 100, 40))
+                               Dim lDark = Function(iFrom As Integer, iTo As Integer) Enumerable.Range(iFrom, iTo - iFrom).Any(Function(x) Enumerable.Range(0, 40).Any(Function(y) lText.GetPixel(x, y).GetBrightness() < 0.5))
+                               Assert.False(lDark(0, 50))
+                               Assert.True(lDark(50, 100))
+                           End Using
                        End Using
                        Ui.Close(lHost)
                    End Sub)
