@@ -86,6 +86,99 @@ Namespace Admin
                   End Sub)
         End Sub
 
+        Private Shared Function mFind(Of GControl As WF.Control)(iWindow As WF.Control, iName As String) As GControl
+            Return WinForms.Ui.Find(Of GControl)(iWindow, iName)
+        End Function
+
+        Private Shared Sub mChoose(iWindow As WF.Control, iName As String, iText As String)
+            Dim lBox = mFind(Of WF.ComboBox)(iWindow, iName)
+            lBox.SelectedItem = lBox.Items.Cast(Of Object).Single(Function(q) q.ToString = iText)
+        End Sub
+
+        <Fact>
+        Public Sub ClientsAboutAndDatabasesShowWhatTheServerAnswers()
+            Dim lClient = NApplication.Memory.pClient(True)
+            Assert.True(lClient.mConnect())
+            mOnUi(Sub()
+                      Dim lHost = WinForms.Ui.NewHost()
+                      Dim lClients = mFind(Of C.Grid)(lHost.mGoTo(Of NWindows.Clients)(), "wDgrOverview")
+                      Assert.Contains(CType(lClients.DataSource, IEnumerable).Cast(Of Object), Function(q) CallByName(q, "pGuid", CallType.Get) = lClient.pClientGUID)
+                      Assert.Equal(GetType(BriroVia.Index).Assembly.GetName.Version.ToString, mFind(Of WF.Label)(lHost.mGoTo(Of NWindows.About)(), "wLblServerValue").Text)
+                      Dim lDatabases = mFind(Of C.Grid)(lHost.mGoTo(Of NWindows.NSettings.Databases)(), "wDgrOverview")
+                      Assert.Equal(lClient.mGetDatabases().Count, CType(lDatabases.DataSource, IList).Count)
+                  End Sub)
+        End Sub
+
+        <Fact>
+        Public Sub PrintDevicesAndTemplatesAreAddedAndEditedAndATestJobReachesThePrinter()
+            Dim lKey = Guid.NewGuid.ToString("N")
+            Dim lFile = IO.Path.GetTempFileName()
+            Dim lTemplateFile = IO.Path.GetTempFileName()
+            IO.File.WriteAllText(lTemplateFile, "^XA^FD" & lKey & "^FS^XZ")
+            Dim lPrinter = Server4.ServerFixture.mStartStandIn("ZebraPrinter.exe", "5203 """ & lFile & """", 5203)
+            Try
+                mOnUi(Sub()
+                          Dim lDevice = WinForms.Ui.NewHost().mGoTo(Of NWindows.NSettings.NPrint.Device)()
+                          mFind(Of WF.TextBox)(lDevice, "wTxtDescriptionValue").Text = "Zebra " & lKey
+                          mFind(Of WF.TextBox)(lDevice, "wTxtAddressValue").Text = "127.0.0.1"
+                          mFind(Of WF.TextBox)(lDevice, "wTxtPortValue").Text = "1"
+                          mChoose(lDevice, "wCbbBrightCodeValue", "ZEBRA")
+                          mFind(Of C.Button)(lDevice, "wBtnSave").mClick(False)
+                          ' Edit the row just added: the port becomes the stand-in printer's.
+                          Dim lGrid = mFind(Of C.Grid)(lDevice, "wDgrOverview")
+                          lGrid.pSelected = CType(lGrid.DataSource, IEnumerable).Cast(Of Object).Single(Function(q) CallByName(q, "pDescription", CallType.Get) = "Zebra " & lKey)
+                          mFind(Of C.Button)(lDevice, "wBtnEdit").mClick(False)
+                          mFind(Of WF.TextBox)(lDevice, "wTxtPortValue").Text = "5203"
+                          mFind(Of C.Button)(lDevice, "wBtnSave").mClick(False)
+
+                          Dim lTemplate = lDevice.mGoTo(Of NWindows.NSettings.NPrint.Template)()
+                          mFind(Of WF.TextBox)(lTemplate, "wTxtDescriptionValue").Text = "Label " & lKey
+                          mFind(Of WF.TextBox)(lTemplate, "wTxtTemplateValue").Text = lTemplateFile
+                          mFind(Of C.Button)(lTemplate, "wBtnSave").mClick(False)
+
+                          Dim lTest = lTemplate.mGoTo(Of NWindows.NSettings.NPrint.Test)()
+                          mChoose(lTest, "wCbbPrintDeviceValue", "Zebra " & lKey)
+                          mChoose(lTest, "wCbbPrintTemplateValue", "Label " & lKey)
+                          mFind(Of C.Button)(lTest, "wBtnSend").mClick(False)
+                      End Sub)
+                Dim lDevices = NApplication.Memory.pClient.mGetPrintDevices().Where(Function(q) q.pDescription = "Zebra " & lKey).ToList()
+                Assert.Equal(5203, lDevices.Single().pPort)
+                For lTry = 1 To 30
+                    If IO.File.ReadAllText(lFile).EndsWith(Chr(12)) Then Exit For
+                    Thread.Sleep(100)
+                Next
+                Assert.Equal("^XA^FD" & lKey & "^FS^XZ" & Chr(12), IO.File.ReadAllText(lFile))
+            Finally
+                lPrinter.Kill()
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub WeighDevicesShowTheLiveWeightOfTheScale()
+            Dim lKey = Guid.NewGuid.ToString("N")
+            Dim lScale = Server4.ServerFixture.mStartStandIn("Scale.exe", "5202 12.5 0.5 12.0", 5202)
+            Try
+                mOnUi(Sub()
+                          Dim lWeigh = WinForms.Ui.NewHost().mGoTo(Of NWindows.NSettings.NWeigh.Device)()
+                          mFind(Of WF.TextBox)(lWeigh, "wTxtDescriptionValue").Text = "Scale " & lKey
+                          mFind(Of WF.TextBox)(lWeigh, "wTxtAddressValue").Text = "127.0.0.1"
+                          mFind(Of WF.TextBox)(lWeigh, "wTxtPortValue").Text = "5202"
+                          mChoose(lWeigh, "wCbbBrightCodeValue", "NAWI")
+                          mFind(Of C.Button)(lWeigh, "wBtnSave").mClick(False)
+                          Dim lRow = CType(mFind(Of C.Grid)(lWeigh, "wDgrOverview").DataSource, IEnumerable).Cast(Of NWindows.NSettings.NWeigh.Device.SDevice).Single(Function(q) q.pDescription = "Scale " & lKey)
+                          For lTry = 1 To 100
+                              If lRow.pWeight.HasValue Then Exit For
+                              WinForms.Ui.Pump(100)
+                          Next
+                          ' Leaving the window stops its polling.
+                          lWeigh.mGoTo(Of NWindows.Settings)()
+                          Assert.Equal(12.5D, lRow.pWeight)
+                      End Sub)
+            Finally
+                lScale.Kill()
+            End Try
+        End Sub
+
         <Fact>
         Public Sub DiagnosticTakesItsNotFoundPathsWhereThereIsNoServiceManagerOrFirewall()
             Assert.Null(NApplication.Service.mIsRunning(NApplication.Settings.pServiceName))
