@@ -166,8 +166,9 @@ Namespace Admin
                           mChoose(lWeigh, "wCbbBrightCodeValue", "NAWI")
                           mFind(Of C.Button)(lWeigh, "wBtnSave").mClick(False)
                           Dim lRow = CType(mFind(Of C.Grid)(lWeigh, "wDgrOverview").DataSource, IEnumerable).Cast(Of NWindows.NSettings.NWeigh.Device.SDevice).Single(Function(q) q.pDescription = "Scale " & lKey)
-                          For lTry = 1 To 100
-                              If lRow.pWeight.HasValue Then Exit For
+                          ' The server answers 0 until its polling has read the scale.
+                          For lTry = 1 To 300
+                              If lRow.pWeight = 12.5D Then Exit For
                               WinForms.Ui.Pump(100)
                           Next
                           ' Leaving the window stops its polling.
