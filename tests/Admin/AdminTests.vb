@@ -15,10 +15,13 @@ Namespace Admin
     Public Class AdminTests
 
         Public Sub New(iServer As Server4.ServerFixture)
-            ' As Login stores them, beside the program; the server runs without SSL.
+            ' As Login stores them, beside the program; the server runs without SSL. Here the server
+            ' shares that Settings.ini, and applies [Hosting] when it first loads its settings.
             NApplication.Settings.pServerAddress = "127.0.0.1"
             NApplication.Settings.pServerPort = "5201"
-            BRIGHT_Framework_Lib_Ini.Ini.mSet(IO.Path.Combine(BRIGHT_Framework.BS_Tools.BS_System.Application.pCurrentFolder, "Settings.ini"), "BRIGHT-NET-Library", "SslEnabled", "false")
+            Dim lIni As String = IO.Path.Combine(BRIGHT_Framework.BS_Tools.BS_System.Application.pCurrentFolder, "Settings.ini")
+            BRIGHT_Framework_Lib_Ini.Ini.mSet(lIni, "BRIGHT-NET-Library", "SslEnabled", "false")
+            BRIGHT_Framework_Lib_Ini.Ini.mSet(lIni, "Hosting", "SSL", "False")
         End Sub
 
         ''' <summary>
