@@ -1,7 +1,6 @@
 Imports BRIGHT_Framework.NReport.NEnums
 Imports BRIGHT_Framework.NReport.NInterfaces
 Imports BRIGHT_Framework.NReport.NControls
-Imports BRIGHT_Framework.NControls.NBase.NEnums
 Imports BRIGHT_Framework.NControls.NBase.NModels
 
 Namespace BRIGHT_Framework.NReport.NModels

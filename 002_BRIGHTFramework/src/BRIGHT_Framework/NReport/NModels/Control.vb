@@ -254,7 +254,7 @@ Namespace BRIGHT_Framework.NReport.NModels
 
                 lPosition.pTop = pPosition(iPage).pTop + If(iPosition Is Nothing, 0, iPosition.pTop)
 
-                Dim lRectangle As PdfSharp.Drawing.XRect = New PdfSharp.Drawing.XRect(lPosition.pPointF, pSize.pSizeF)
+                Dim lRectangle As PdfSharp.Drawing.XRect = New PdfSharp.Drawing.XRect(lPosition.pPointF.X, lPosition.pPointF.Y, pSize.pSizeF.Width, pSize.pSizeF.Height)
 
                 Dim lBrush As PdfSharp.Drawing.XSolidBrush = New PdfSharp.Drawing.XSolidBrush(PdfSharp.Drawing.XColor.FromArgb(pLayout.pBackgroundColor.R, pLayout.pBackgroundColor.G, pLayout.pBackgroundColor.B))
 

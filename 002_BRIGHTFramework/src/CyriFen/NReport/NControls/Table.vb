@@ -165,7 +165,7 @@ Namespace BRIGHT_Framework.NReport.NControls
                     ' Only cells whose width type is not NONE seed the cache, and the first cell
                     ' found for a range keeps it.
                     If (Not _columns.ContainsKey(lStartEndIndex)) Then
-                        If (lTableCellKeyValuePair.Value.pWidth.pType <> EWidth.NONE) Then
+                        If (lTableCellKeyValuePair.Value.pWidth.pType <> Global.BRIGHT_Framework.NControls.NBase.NEnums.EUnitType.NOTSET) Then
                             Dim lWidth As Decimal? _
                                 = lTableCellKeyValuePair.Value.pSize.pWidth
                             _columns.Add(lStartEndIndex, lWidth)

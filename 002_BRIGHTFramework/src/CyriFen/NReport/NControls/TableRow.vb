@@ -39,7 +39,7 @@ Namespace BRIGHT_Framework.NReport.NControls
                     Dim lRowsHeight As Decimal = 0
                     Dim lNumberOfRows As Integer = 0
                     For Each lTableRow As TableRow In pParent.pControls
-                        If lTableRow.pHeight.pType <> EHeight.NONE Then
+                        If lTableRow.pHeight.pType <> Global.BRIGHT_Framework.NControls.NBase.NEnums.EUnitType.NOTSET Then
                             lRowsHeight += lTableRow.pSize.pHeight
                             lNumberOfRows += 1
                         End If

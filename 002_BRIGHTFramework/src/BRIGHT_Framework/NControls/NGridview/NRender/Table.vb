@@ -40,7 +40,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender
             For Each iRow As Row In iTable
                 Dim row As NReport.NControls.TableRow = iRow
                 ' Header rows repeat at the top of every page; all other rows print once.
-                row.pRepeatMode = If(TypeOf iRow Is NRows.Header, NReport.NEnums.ERepeatMode.ALL_PAGES, NReport.NEnums.ERepeatMode.NONE)
+                row.pRepeatMode = If(TypeOf iRow Is NRows.Header, NReport.NEnums.ERepeatMode.ALL, NReport.NEnums.ERepeatMode.NOTSET)
                 table.mAdd(row)
             Next
 

@@ -44,7 +44,7 @@ Namespace BRIGHT_Framework.NControls.NBase.NModels
             Dim lFamily As String = "Arial"
             ' Nothing for an enum is its zero value. Every case below either sets the style or
             ' throws.
-            Dim lStyle As XFontStyle = Nothing
+            Dim lStyle As XFontStyleEx = Nothing
             Dim lSize As Integer
 
             '-----------------------------------------------
@@ -59,15 +59,15 @@ Namespace BRIGHT_Framework.NControls.NBase.NModels
                 ' Only five combinations are mapped. Underline together with bold or italic, or
                 ' all three at once, throws.
                 Case Not _fontBoldYN And Not _fontItalicYN And Not _fontUnderlineYN
-                    lStyle = XFontStyle.Regular
+                    lStyle = XFontStyleEx.Regular
                 Case _fontBoldYN And Not _fontItalicYN And Not _fontUnderlineYN
-                    lStyle = XFontStyle.Bold
+                    lStyle = XFontStyleEx.Bold
                 Case Not _fontBoldYN And _fontItalicYN And Not _fontUnderlineYN
-                    lStyle = XFontStyle.Italic
+                    lStyle = XFontStyleEx.Italic
                 Case Not _fontBoldYN And Not _fontItalicYN And _fontUnderlineYN
-                    lStyle = XFontStyle.Underline
+                    lStyle = XFontStyleEx.Underline
                 Case _fontBoldYN And _fontItalicYN And Not _fontUnderlineYN
-                    lStyle = XFontStyle.BoldItalic
+                    lStyle = XFontStyleEx.BoldItalic
                 Case Else
                     Throw New Exception("Combination not supported [Bold: " & _fontBoldYN & "][Italic: " & _fontItalicYN & "][Underline: " & _fontUnderlineYN & "]")
             End Select
@@ -78,6 +78,7 @@ Namespace BRIGHT_Framework.NControls.NBase.NModels
             lSize = 8
             If (_fontSize.HasValue) Then lSize = _fontSize.Value
 
+            BRIGHT_Framework.NReport.NModels.FontResolver.mRegister()
             Return New XFont(lFamily, lSize, lStyle)
         End Function
 

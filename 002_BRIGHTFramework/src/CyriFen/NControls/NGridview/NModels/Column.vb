@@ -196,7 +196,7 @@ Public Class Column
 
         Try
 
-            If _summaryFunction <> EGroupFunction.UNDEFINED Then
+            If _summaryFunction <> EGroupFunction.NONE Then
                 '! if objects null or count==0 
                 If (iObjects Is Nothing) OrElse (iObjects.Count = 0) Then
                     Select Case _summaryFunction
@@ -278,7 +278,7 @@ Public Class Column
             '* Invoke custom function
             If _summaryCustomFunction IsNot Nothing Then
                 ' The custom function replaces any built-in result. It also runs when the function
-                ' is UNDEFINED or the list is empty, and it receives iObjects even when that is
+                ' is NONE or the list is empty, and it receives iObjects even when that is
                 ' Nothing.
                 rValue = _summaryCustomFunction(Me, iGroup, iObjects) ' return value from custom function
             End If
@@ -415,7 +415,7 @@ Public Class Column
 
             ' Unlike mGetSummaryValue, a built-in summary counts here only when a summary member
             ' is set.
-            If (_summaryFunction <> EGroupFunction.UNDEFINED) AndAlso (_summaryMember IsNot Nothing) Then rValue = True
+            If (_summaryFunction <> EGroupFunction.NONE) AndAlso (_summaryMember IsNot Nothing) Then rValue = True
 
             If _summaryCustomFunction IsNot Nothing Then rValue = True
 
@@ -732,11 +732,11 @@ Public Class Column
 
     ''' <summary>
     ''' A custom summary function alone enables the summary, even when pSummaryFunction is
-    ''' UNDEFINED.
+    ''' NONE.
     ''' </summary>
     Public ReadOnly Property pSummaryEnabledYN As Boolean
         Get
-            If (_summaryFunction = EGroupFunction.UNDEFINED) And (_summaryCustomFunction Is Nothing) Then Return False
+            If (_summaryFunction = EGroupFunction.NONE) And (_summaryCustomFunction Is Nothing) Then Return False
             Return True
         End Get
     End Property

@@ -48,7 +48,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
         Public Function mGetLast() As Row
             ' Follows nested groups down to the deepest last row. It returns Nothing when there
             ' are no children, and returns a last child group that has no rows of its own.
-            Dim vResult As NRender.NRows.Row = Me.pChildRows.LastOrDefault
+            Dim vResult As Row = Me.pChildRows.LastOrDefault
             If vResult IsNot Nothing AndAlso TypeOf vResult Is Group Then
                 Dim vCheck = CType(vResult, Group).mGetLast
                 If vCheck IsNot Nothing Then vResult = vCheck
@@ -77,7 +77,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
                 ' Cells are added until this row's group is reached. If the group is not visible,
                 ' the row gets only indentation cells.
                 If Not vGroup Is _group Then
-                    Dim vIdentitationCell As New NRender.NRows.Cell(Me, _group)
+                    Dim vIdentitationCell As New Cell(Me, _group)
                     vIdentitationCell.pColor = pColor
                     vIdentitationCell.pLayout = pLayout
                     vIdentitationCell.pCellType = NEnums.ECellType.IDENTITATION
@@ -92,14 +92,14 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
                         If vFirstSummaryColumn IsNot Nothing Then vSummaryColumnsIndex = vColumns.IndexOf(vFirstSummaryColumn)
                     End If
                     '
-                    Dim vTitleCell As New NRender.NRows.Cell(Me, vGroup)
+                    Dim vTitleCell As New Cell(Me, vGroup)
                     vTitleCell.pColor = pColor
                     vTitleCell.pLayout = pLayout
-                    vTitleCell.pCellType = If(_showSummaryYN, NEnums.ECellType.MERGED_ONLY_TITLE, NEnums.ECellType.FULL)
+                    vTitleCell.pCellType = NEnums.ECellType.COLLAPSE_EXPAND
                     vTitleCell.pObject = mGetObject()
                     Me.Add(vTitleCell)
                     '
-                    Dim vEmptyCell As New NRender.NRows.Cell(Me, vGroup)
+                    Dim vEmptyCell As New Cell(Me, vGroup)
                     vEmptyCell.pColor = pColor
                     vEmptyCell.pLayout = pLayout
                     vEmptyCell.pContent = mGetVisibleValue()
@@ -130,7 +130,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
                     '
                     vShowTotalYN = False
                     '
-                    Dim vCell As New NRender.NRows.Cell(Me, _group, vColumnGroup)
+                    Dim vCell As New Cell(Me, _group, vColumnGroup)
                     vCell.pColor = pColor
                     vCell.pLayout = vColumnGroup.pSummaryLayout
                     vCell.pLayout.pFontBoldYN = pLayout.pFontBoldYN

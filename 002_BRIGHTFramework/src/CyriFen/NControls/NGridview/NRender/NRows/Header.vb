@@ -34,11 +34,11 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
         '
         Private Sub mInitGroups()
             Dim vGroups = pTable.pGridview.pGroups.mGetVisible()
-            Dim vLastGroupCell As NRender.NRows.Cell
+            Dim vLastGroupCell As Cell
             '
             If vGroups.Count > 0 Then
                 'first cell
-                Dim vFirstGroupCell As New NRows.Cell(Me, vGroups.First)
+                Dim vFirstGroupCell As New Cell(Me, vGroups.First)
                 '-------
                 vFirstGroupCell.pColor = pColor
                 vFirstGroupCell.pLayout = pLayout
@@ -56,7 +56,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
                         vLastGroupCell.pColumnSpan += 1
                     Else
                         'group cell
-                        Dim vCell As New NRows.Cell(Me, vGroup)
+                        Dim vCell As New Cell(Me, vGroup)
                         '-------
                         vCell.pColor = pColor
                         vCell.pLayout = vGroup.pHeaderLayout
@@ -71,7 +71,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
         '
         Private Sub mInitColumns()
             Dim vColumnSpan As Integer = 1
-            Dim vLastColumnCell As NRender.NRows.Cell = Nothing
+            Dim vLastColumnCell As Cell = Nothing
             '
             For Each vColumn In pTable.pGridview.pColumns.mGetVisible()
                 ' A header spanning N columns hides the titles of the next N-1 visible columns.
@@ -80,7 +80,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
                     vColumnSpan -= 1
                     If vLastColumnCell Is Nothing Then Continue For
                 Else
-                    Dim vCell As New NRows.Cell(Me, vColumn)
+                    Dim vCell As New Cell(Me, vColumn)
                     '-------
                     vCell.pColor = pColor
                     vCell.pLayout = vColumn.pHeaderLayout

@@ -39,7 +39,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
             '
             If vGroups.Count > 0 Then
                 'first cell
-                Dim vFirstGroupCell As New NRows.Cell(Me, vGroups.First)
+                Dim vFirstGroupCell As New Cell(Me, vGroups.First)
                 '-------
                 vFirstGroupCell.pColor = pColor
                 vFirstGroupCell.pLayout = pLayout
@@ -50,7 +50,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
                 For Each vGroup In vGroups
                     ' The group cells get no content; they only keep each group's slot so data
                     ' cells sit under their column headers.
-                    Dim vCell As New NRender.NRows.Cell(Me, vGroup)
+                    Dim vCell As New Cell(Me, vGroup)
                     vCell.pColor = pColor
                     vCell.pLayout = pLayout
                     vCell.pObject = _object
@@ -61,7 +61,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
         '
         Private Sub mInitColumns()
             For Each vColumn In pTable.pGridview.pColumns.mGetVisible()
-                Dim vCell As New NRender.NRows.Cell(Me, vColumn)
+                Dim vCell As New Cell(Me, vColumn)
                 vCell.pColor = pColor
                 vCell.pLayout = vColumn.pRecordLayout
                 vCell.pContent = vColumn.mGetRecordVisibleValue(_object)
