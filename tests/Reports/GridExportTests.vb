@@ -81,5 +81,28 @@ Namespace Reports
             Assert.DoesNotContain("C-1", lText)
         End Sub
 
+        <Fact>
+        Public Sub PdfRepeatsTheHeaderOnEveryPage()
+            Dim lPath As String = Pdf.mTempPath(".pdf")
+            Dim lTable As Table = mTable()
+            Dim lGrid As Gridview = lTable.pGridview
+            For i As Integer = 1 To 150
+                CType(lGrid.pDataSource, List(Of Animal)).Add(New Animal With {.Name = "Goat " & i, .Weight = i, .Born = New Date(2021, 1, 1)})
+            Next
+            Call New Table(lGrid, True).mSavePDF(lPath)
+
+            Dim lPages As Integer = Pdf.mText(lPath).Split(ChrW(12)).Length - 1
+            Assert.True(lPages > 1)
+            Dim lText As String = ""
+            For lPage As Integer = 1 To lPages
+                Dim lPageText As String = Pdf.mText(lPath, lPage)
+                Assert.Matches("^Animal\s+Weight\s+Born", lPageText)
+                lText &= lPageText
+            Next
+            For i As Integer = 1 To 150
+                Assert.Matches("Goat " & i & "\s+" & i & "\s+01/01/2021", lText)
+            Next
+        End Sub
+
     End Class
 End Namespace

@@ -3,8 +3,11 @@ Namespace Reports
     ''' Reads a PDF back with poppler's pdftotext, a reader outside the framework.
     ''' </summary>
     Friend Module Pdf
-        Friend Function mText(ByVal iPath As String) As String
-            Dim lInfo As New ProcessStartInfo("pdftotext", "-layout """ & iPath & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        ''' <summary>
+        ''' The text of all pages, each ended by a form feed, or of page iPage alone.
+        ''' </summary>
+        Friend Function mText(ByVal iPath As String, Optional ByVal iPage As Integer = 0) As String
+            Dim lInfo As New ProcessStartInfo("pdftotext", If(iPage > 0, "-f " & iPage & " -l " & iPage & " ", "") & "-layout """ & iPath & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
             Using lProcess As Process = Process.Start(lInfo)
                 Dim lText As String = lProcess.StandardOutput.ReadToEnd()
                 lProcess.WaitForExit()

@@ -279,8 +279,11 @@ Public MustInherit Class Collection(Of GControl As Control)
                 Select Case Me.pLayout.pAlignVertical
                     Case EAlignVertical.TOP
                         ' Each control sits directly under the previous sibling, found
-                        ' recursively.
-                        If _columnPosition > 0 Then
+                        ' recursively. The first control of a later column starts under the
+                        ' controls repeated above it on that page.
+                        If _columnPosition > 0 AndAlso Me.mGetRepeatColumn(Me.pControls(_columnPosition - 1)) <> _repeatColumn Then
+                            _return = Me(Me.mGetRepeatType(_repeatColumn))
+                        ElseIf _columnPosition > 0 Then
                             Dim _current As Control = Me.pControls(_columnPosition - 1)
                             Dim _current2 As Decimal = Me.mGetChildTop(_current)
                             Dim _current3 As Nullable(Of Decimal) = _current.pSize.pHeight
