@@ -54,7 +54,7 @@ Public Module NToolsNExtensionsString
          Select Case iAlign
             ' With an odd count the extra char goes on the right, so "ab" padded to 5 gets one
             ' char before it and two after.
-            Case EAlignHorizontal.CENTER : mFixedLength = StrDup(Math.Floor(lCharsCount / 2), iChar) & mFixedLength & StrDup(Math.Ceiling(lCharsCount / 2), iChar)
+            Case EAlignHorizontal.CENTER : mFixedLength = StrDup(CInt(Math.Floor(lCharsCount / 2)), iChar) & mFixedLength & StrDup(CInt(Math.Ceiling(lCharsCount / 2)), iChar)
             Case EAlignHorizontal.RIGHT : mFixedLength = StrDup(lCharsCount, iChar) & mFixedLength
             Case Else : mFixedLength &= StrDup(lCharsCount, iChar)
          End Select

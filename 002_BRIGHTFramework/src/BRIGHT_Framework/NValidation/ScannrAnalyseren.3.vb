@@ -297,7 +297,7 @@ Partial Public Class ScannrAnalyseren
             Case VariantType.Date
                 Select Case In_Waarde
                     Case 0
-                        If Year(In_Waarde) = 1899 And Month(In_Waarde) = 12 And Day(In_Waarde) = 30 And Hour(In_Waarde) = 0 And Minute(In_Waarde) = 0 And Second(In_Waarde) = 0 Then
+                        If Year(In_Waarde) = 1899 And Month(In_Waarde) = 12 And DateAndTime.Day(In_Waarde) = 30 And Hour(In_Waarde) = 0 And Minute(In_Waarde) = 0 And Second(In_Waarde) = 0 Then
                             lResult = False
                         End If
                     Case Is > 0

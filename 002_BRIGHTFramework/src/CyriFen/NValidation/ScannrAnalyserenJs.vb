@@ -7,7 +7,7 @@ Namespace BRIGHT_Framework.NValidation
     ''' <summary>
     ''' Built once from the embedded script and reused by all later calls.
     ''' </summary>
-    Private Shared _jsEngine As JintEngine = Nothing
+    Private Shared _jsEngine As Engine = Nothing
 
     Public Shared Function mAnalyse(ByVal iReportCountry As Integer?, ByVal iAnimalType As Integer, ByVal iInputType As Integer, ByVal iInputMethod As Integer, ByVal iTagCountry As String, ByVal iTagNumber As String) As ScannrAnalyseren.SResponse
       Dim lR As New ScannrAnalyseren.SResponse()
@@ -25,8 +25,8 @@ Namespace BRIGHT_Framework.NValidation
           ' comments of the script.
           lLines = lLines.Replace("debugger;", "")
 
-          _jsEngine = New Jint.JintEngine()
-          _jsEngine.Run(lLines)
+          _jsEngine = New Jint.Engine()
+          _jsEngine.Execute(lLines)
         End If
 
         ' Report country 1 is used when none is given.
@@ -35,18 +35,18 @@ Namespace BRIGHT_Framework.NValidation
           lReportCountry = iReportCountry.Value
         End If
 
-        Dim lAnalyse As Object = _jsEngine.CallFunction("mAnalyse", lReportCountry, iAnimalType, iInputType, iInputMethod, iTagCountry, iTagNumber)
+        Dim lAnalyse As IDictionary(Of String, Object) = _jsEngine.Invoke("mAnalyse", lReportCountry, iAnimalType, iInputType, iInputMethod, iTagCountry, iTagNumber).ToObject()
         If lAnalyse Is Nothing Then
           Throw New Exception("No result from mAnalyse function")
         End If
 
         ' Each property is read by name. A missing one throws, and the catch then sets only
         ' Remark.
-        lR.TagCountry = lAnalyse("TagCountry").Value
-        lR.TagNumber = lAnalyse("TagNumber").Value
-        lR.TagWorkNumber = lAnalyse("TagWorkNumber").Value
-        lR.IsValid = lAnalyse("IsValid").Value
-        lR.Remark = lAnalyse("Remark").Value
+        lR.TagCountry = lAnalyse("TagCountry")
+        lR.TagNumber = lAnalyse("TagNumber")
+        lR.TagWorkNumber = lAnalyse("TagWorkNumber")
+        lR.IsValid = lAnalyse("IsValid")
+        lR.Remark = lAnalyse("Remark")
       Catch lEx As Exception
         ' Errors are never rethrown, so callers must read Remark to see a failure.
         lR.Remark = String.Format("Failed -> ScannrAnalyseren :: mAnalyse {0}", lEx.Message)
