@@ -76,10 +76,10 @@ Namespace BRIGHT_Framework.BS_Tools.BS_System
             ' CodeBase is a URI, so the folder is turned back into a local path through Uri. The
             ' result always ends with a backslash so callers can append file names directly.
             Dim codebase As String = Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase
-            Dim path = IO.Path.GetDirectoryName(codebase)
-            Dim localCodebase As New Uri(path)
+            Dim localCodebase As New Uri(codebase)
+            Dim path = IO.Path.GetDirectoryName(localCodebase.LocalPath)
 
-            Return localCodebase.LocalPath & "\"
+            Return path & "\"
         End Function
 
         Private Shared Function mGetApplicationStates() As String
