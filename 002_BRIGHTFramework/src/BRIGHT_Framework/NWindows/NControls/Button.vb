@@ -193,7 +193,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
 		'---------------------------------------------------------------------------
 		Private Sub mDrawImage(ByVal iGraphics As Drawing.Graphics)
 			'-----------------------------------------------------------------------
-			Dim _Image As Image = NImages.Images.mGet(_image)
+			Dim _Image As Drawing.Image = NImages.Images.mGet(Me._image)
 			'-----------------------------------------------------------------------
 			If _Image IsNot Nothing Then
 				'-------------------------------------------------------------------
@@ -401,7 +401,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
 		'---------------------------------------------------------------------------
 		Public Overrides Property Text() As String
 			Get
-				Return (_text)
+				Return (If(_text, ""))
 			End Get
 			Set(ByVal iValue As String)
 				' Unlike pText, an empty string is kept here and counts as a caption in the
