@@ -130,7 +130,7 @@ Public MustInherit Class Field
         Try
             lReturn = mGetExceptions()
         Catch ex As Exception
-            Log.mWrite(NEnums.EState.vWarning, ex)
+            Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.vWarning, ex)
             lReturn.Add(ex)
         End Try
 
@@ -200,7 +200,7 @@ Public MustInherit Class Field
                 lReturn = If(mGetExceptions().Count = 0, 1, 0)
 
             Catch ex As Exception
-                Log.mWrite(NEnums.EState.vWarning, ex)
+                Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.vWarning, ex)
             End Try
             Return lReturn
         End Get

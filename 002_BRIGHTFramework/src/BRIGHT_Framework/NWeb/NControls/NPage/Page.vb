@@ -827,6 +827,18 @@ Namespace BRIGHT_Framework.NWeb.NControls.NPage
             End Set
         End Property
 
+        ''' <summary>
+        ''' The page-session value under iKey (pPageSession).
+        ''' </summary>
+        Default Public Property Item(ByVal iKey As String) As Object
+            Get
+                Return pPageSession(iKey)
+            End Get
+            Set(ByVal value As Object)
+                pPageSession(iKey) = value
+            End Set
+        End Property
+
         Public Property pCleanupPagesYN() As Boolean
             Get
                 Return _cleanupPagesYN

@@ -14,7 +14,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NChartview.NRender
 
 #Region "Attributs"
 
-        Private _settings As Settings
+        Private _settings As NModels.Settings
         Private _chartArea As ChartArea
         Private _chartLegend As Legend
 
@@ -32,7 +32,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NChartview.NRender
 
 #Region "Constructors"
 
-        Public Sub New(ByVal iSettings As Settings)
+        Public Sub New(ByVal iSettings As NModels.Settings)
             MyBase.New()
             _settings = iSettings
             _chartArea = New ChartArea("Chart")
@@ -248,7 +248,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NChartview.NRender
 
 #Region "Properties"
 
-        Public ReadOnly Property pSettings As Settings
+        Public ReadOnly Property pSettings As NModels.Settings
             Get
                 Return _settings
             End Get

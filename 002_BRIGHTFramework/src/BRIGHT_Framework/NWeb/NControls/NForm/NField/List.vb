@@ -585,7 +585,7 @@ Public Class List
     Private _pnlFilter As New Panel
     Private _imgFilterState As New Image
     Private _pnlFilterResult As New Panel
-    Private _txtFilterField As New TextBox
+    Private _txtFilterField As New System.Web.UI.WebControls.TextBox
     Private _imgFilterButton As New Image
     Private _pnlItems As New Panel
     Private _pnlItemsList As New Panel

@@ -4,5 +4,6 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup.NEnums
     BLOCK
     GROUP
     FORM
+    NONE
   End Enum
 End Namespace

@@ -22,7 +22,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
         Private _ttdSign As New TableCell
         Private _lblSign As New Label
         Private _ttdValue As New TableCell
-        Private _txtValue As New TextBox
+        Private _txtValue As New System.Web.UI.WebControls.TextBox
         Private _lblValue As New Label
         Private _ttdResult As New TableCell
         Private _pnlResult As New Panel

@@ -275,12 +275,12 @@ Public Class DateTime
 
     Private _ttdDateTimeDate As TableCell
     Private _pnlDateTimeDate As Panel
-    Private _txtDateTimeDate As TextBox
+    Private _txtDateTimeDate As System.Web.UI.WebControls.TextBox
     Private _lblDateTimeDate As Label
 
     Private _ttdDateTimeTime As TableCell
     Private _pnlDateTimeTime As Panel
-    Private _txtDateTimeTime As TextBox
+    Private _txtDateTimeTime As System.Web.UI.WebControls.TextBox
     Private _lblDateTimeTime As Label
 
     Private _pnlDatePicker As Panel
@@ -308,12 +308,12 @@ Public Class DateTime
 
         _ttdDateTimeDate = New TableCell
         _pnlDateTimeDate = New Panel
-        _txtDateTimeDate = New TextBox
+        _txtDateTimeDate = New System.Web.UI.WebControls.TextBox
         _lblDateTimeDate = New Label
 
         _ttdDateTimeTime = New TableCell
         _pnlDateTimeTime = New Panel
-        _txtDateTimeTime = New TextBox
+        _txtDateTimeTime = New System.Web.UI.WebControls.TextBox
         _lblDateTimeTime = New Label
 
         _pnlDatePicker = New Panel

@@ -144,7 +144,7 @@ Public Class Number
     Private _ttdUnitLeft As New TableCell
     Private _lblUnitLeft As New Label
     Private _ttdField As New TableCell
-    Private _txtField As New TextBox
+    Private _txtField As New System.Web.UI.WebControls.TextBox
     Private _lblField As New Label
     Private _ttdUnitRight As New TableCell
     Private _lblUnitRight As New Label

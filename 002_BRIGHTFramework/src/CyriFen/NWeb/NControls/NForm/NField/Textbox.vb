@@ -47,7 +47,7 @@ Public Class Textbox
 
     'Content
     Private _pnlContent As New Panel
-    Private _txtContent As New TextBox 'Visible with the value, so it's value can be picked up postback
+    Private _txtContent As New System.Web.UI.WebControls.TextBox 'Visible with the value, so it's value can be picked up postback
     Private _hdfContent As New HtmlInputHidden 'Invisible with the value, so the javascript can copy it to the right place on the postback control
     Private _pnlContentHolder As New Panel
     Private _tblContentArray As New Table

@@ -223,7 +223,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
                 lItem.TtdTitle = New TableCell
                 lItem.LblTitle = New Label
                 lItem.TtdText = New TableCell
-                lItem.TxtText = New TextBox
+                lItem.TxtText = New System.Web.UI.WebControls.TextBox
                 lItem.LblText = New Label
                 _items.Add(CType(lLanguage, ELanguage), lItem)
             Next
@@ -419,7 +419,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
             lRowDefault.Attributes.Add("bs-id", "default")
             ' The default text box is tagged even when its row is hidden because the language is
             ' not contained.
-            Dim lTextDefault As TextBox = If(_items.ContainsKey(pDefault), _items(pDefault).TxtText, Nothing)
+            Dim lTextDefault As System.Web.UI.WebControls.TextBox = If(_items.ContainsKey(pDefault), _items(pDefault).TxtText, Nothing)
             If Not lTextDefault Is Nothing Then
                 lTextDefault.Attributes.Add("bs-master", Me.ClientID)
                 lTextDefault.Attributes.Add("bs-id", "default-field")
@@ -590,7 +590,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
             Dim TtdTitle As TableCell
             Dim LblTitle As Label
             Dim TtdText As TableCell
-            Dim TxtText As TextBox
+            Dim TxtText As System.Web.UI.WebControls.TextBox
             Dim LblText As Label
         End Structure
 
