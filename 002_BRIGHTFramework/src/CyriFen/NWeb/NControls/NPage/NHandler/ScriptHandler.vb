@@ -290,7 +290,7 @@ Public Class ScriptHandler
 
         Try
 
-            Dim lResultData() As Byte = lEncryptOrDecryptMethode.Invoke(Nothing, New Object() {False, lData, Nothing, 0, lData.Length})
+            Dim lResultData() As Byte = If(lEncryptOrDecryptMethode IsNot Nothing, lEncryptOrDecryptMethode.Invoke(Nothing, New Object() {False, lData, Nothing, 0, lData.Length}), System.Web.Security.MachineKey.Unprotect(lData))
             lResult = System.Text.ASCIIEncoding.UTF8.GetString(lResultData)
         Catch
         End Try
@@ -315,7 +315,7 @@ Public Class ScriptHandler
 
             Dim lEncryptOrDecryptMethode As MethodInfo = lMachineType.GetMethod("EncryptOrDecryptData", BindingFlags.Static Or BindingFlags.NonPublic, Nothing, lParameterTypes, Nothing)
             Try
-                lResult = HttpServerUtility.UrlTokenEncode(lEncryptOrDecryptMethode.Invoke(Nothing, New Object() {True, lData, Nothing, 0, lData.Length}))
+                lResult = HttpServerUtility.UrlTokenEncode(If(lEncryptOrDecryptMethode IsNot Nothing, lEncryptOrDecryptMethode.Invoke(Nothing, New Object() {True, lData, Nothing, 0, lData.Length}), System.Web.Security.MachineKey.Protect(lData)))
             Catch
             End Try
             _identifierCache.Insert(MD5Generator.mGetMD5(data), lResult, Nothing, DateTime.MaxValue, TimeSpan.FromMinutes(15.0))

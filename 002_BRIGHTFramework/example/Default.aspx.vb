@@ -1,0 +1,22 @@
+''' <summary>
+''' The example page: a menu, a message, a form group with two validated fields and a save button.
+''' </summary>
+Public Class [Default]
+    Inherits BRIGHT_Framework.NWeb.NControls.NPage.Page
+
+    Protected WithEvents btnSave As BRIGHT_Framework.NWeb.NControls.NNavigation.NButton.Button
+    Protected txtName As BRIGHT_Framework.NWeb.NControls.NForm.NField.Textbox
+    Protected numPrice As BRIGHT_Framework.NWeb.NControls.NForm.NField.Number
+    Protected msgResult As BRIGHT_Framework.NWeb.NControls.NMessage.Message
+
+    Private Sub hSave(iSender As Object, iEventArgs As EventArgs) Handles btnSave.Click
+        Dim lErrors As New List(Of Exception)
+        lErrors.AddRange(txtName.mValidate())
+        lErrors.AddRange(numPrice.mValidate())
+        If lErrors.Count = 0 Then
+            msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.CONFIRM, "Saved " & txtName.pValue)
+        Else
+            msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.FAILED, String.Join(" ", lErrors.Select(Function(e) e.Message)))
+        End If
+    End Sub
+End Class
