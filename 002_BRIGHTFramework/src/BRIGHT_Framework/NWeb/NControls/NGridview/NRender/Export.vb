@@ -339,7 +339,7 @@ Public Class Export
       ' Init
       Dim sPath As String = Me.Page.Server.MapPath("~" & iFilePath)
 
-      If Not sPath Is Nothing AndAlso File.Exists(sPath) Then
+      If Not sPath Is Nothing AndAlso IO.File.Exists(sPath) Then
 
         ' Get file type
         Dim sContentType As String = NTools.NSystem.MimeMapping.mGetMimeType(sPath, False)
