@@ -4,6 +4,7 @@
 <head runat="server"><title>BRIGHT framework example</title></head>
 <body runat="server">
   <form id="form" runat="server">
+    <asp:ScriptManager ID="scmMain" runat="server" />
     <bs:Menu ID="mnuMain" runat="server" />
     <bs:Message ID="msgResult" runat="server" />
     <bs:Group ID="grpForm" runat="server" pMode="FORM" pTitleCustom="Article">

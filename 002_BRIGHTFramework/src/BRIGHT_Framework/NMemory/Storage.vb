@@ -1,6 +1,6 @@
 Namespace BRIGHT_Framework.NMemory
   ''' <summary>
-  ''' One shared instance of each storage: the cache (Redis), the user's session (cookies) and the application.
+  ''' One shared instance of each storage: the cache (Redis), the user's session and the application.
   ''' </summary>
   Public Class Storage
     Private Shared _storages As New Generic.Dictionary(Of Type, NInterfaces.IStorage)
@@ -22,7 +22,7 @@ Namespace BRIGHT_Framework.NMemory
 
     Public Shared ReadOnly Property pSession As NInterfaces.IStorage
       Get
-        Return mGet(Of NStorages.Cookie)()
+        Return mGet(Of NStorages.Session)()
       End Get
     End Property
 
