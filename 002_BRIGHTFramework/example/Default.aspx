@@ -12,6 +12,7 @@
       <bs:Number ID="numPrice" runat="server" pTitle="Price" pDecimalEnabledYN="true" pMinValue="0" />
       <bs:Button ID="btnSave" runat="server" Text="Save" />
     </bs:Group>
+    <bs:Gridview ID="grdArticles" runat="server" pExportCsvEnabledYN="true" pExportXlsEnabledYN="true" pExportPdfEnabledYN="true" pExportTemp="~/Temp" />
   </form>
 </body>
 </html>

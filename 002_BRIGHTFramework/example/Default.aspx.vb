@@ -8,6 +8,22 @@ Public Class [Default]
     Protected txtName As BRIGHT_Framework.NWeb.NControls.NForm.NField.Textbox
     Protected numPrice As BRIGHT_Framework.NWeb.NControls.NForm.NField.Number
     Protected msgResult As BRIGHT_Framework.NWeb.NControls.NMessage.Message
+    Protected grdArticles As BRIGHT_Framework.NWeb.NControls.NGridview.Gridview
+
+    Public Class Article
+        Public Property Name As String
+        Public Property Price As Decimal
+    End Class
+
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        If grdArticles.pColumns.Count = 0 Then
+            For Each lMember In {"Name", "Price"}
+                grdArticles.pColumns.Add(New BRIGHT_Framework.NWeb.NControls.NGridview.NModels.Column With {.ID = lMember, .pRecordVisibleMember = lMember, .pHeaderTitleCustom = lMember})
+            Next
+        End If
+        grdArticles.pDataSource = Enumerable.Range(1, 60).Select(Function(i) New Article With {.Name = "Article " & i, .Price = i * 1.5D}).ToList
+        MyBase.OnLoad(e)
+    End Sub
 
     Private Sub hSave(iSender As Object, iEventArgs As EventArgs) Handles btnSave.Click
         Dim lErrors As New List(Of Exception)
