@@ -219,16 +219,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NButton
                 End If
             End If
 
-            Dim shadingStyle As String = ""
-            ' The prefixed gradient forms come before the unprefixed linear-gradient, so a browser
-            ' keeps the last form it can parse.
-            shadingStyle &= "background: -webkit-gradient(linear, 0 0, 0 bottom, from(" & _style.pBackgroundColorFrom & "), to(" & _style.pBackgroundColorUntil & "));"
-            shadingStyle &= "background: -webkit-linear-gradient(" & _style.pBackgroundColorFrom & ", " & _style.pBackgroundColorUntil & ");"
-            shadingStyle &= "background: -moz-linear-gradient(" & _style.pBackgroundColorFrom & ", " & _style.pBackgroundColorUntil & ");"
-            shadingStyle &= "background: -ms-linear-gradient(" & _style.pBackgroundColorFrom & ", " & _style.pBackgroundColorUntil & ");"
-            shadingStyle &= "background: -o-linear-gradient(" & _style.pBackgroundColorFrom & ", " & _style.pBackgroundColorUntil & ");"
-            shadingStyle &= "background: linear-gradient(" & _style.pBackgroundColorFrom & ", " & _style.pBackgroundColorUntil & ")"
-            Me.Style.Add("background", shadingStyle)
+            ' One gradient only: Mono's CssStyleCollection can't read repeated "background"
+            ' declarations back from the view state on a postback.
+            Me.Style.Add("background", "linear-gradient(" & _style.pBackgroundColorFrom & ", " & _style.pBackgroundColorUntil & ")")
             Me.Style.Add("-pie-background", "linear-gradient(" & _style.pBackgroundColorFrom & ", " & _style.pBackgroundColorUntil & ")")
             ' Legacy Internet Explorer gradient filter, fed with the same from/until colors.
             Me.Style.Add("filter", "progid:DXImageTransform.Microsoft.gradient( startColorstr='" & _style.pBackgroundColorFrom & "', endColorstr='" & _style.pBackgroundColorUntil & "',GradientType=0)")
