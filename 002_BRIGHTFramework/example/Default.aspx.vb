@@ -8,6 +8,7 @@ Public Class [Default]
     Protected txtName As BRIGHT_Framework.NWeb.NControls.NForm.NField.Textbox
     Protected numPrice As BRIGHT_Framework.NWeb.NControls.NForm.NField.Number
     Protected msgResult As BRIGHT_Framework.NWeb.NControls.NMessage.Message
+    Protected mnuMain As BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.Menu
     Protected grdArticles As BRIGHT_Framework.NWeb.NControls.NGridview.Gridview
 
     Public Class Article
@@ -16,6 +17,10 @@ Public Class [Default]
     End Class
 
     Protected Overrides Sub OnLoad(e As EventArgs)
+        If mnuMain.pItems.Count = 0 Then
+            mnuMain.pItems.Add(New BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels.Item With {.pTitleCustom = "Articles", .pUrl = "~/Default.aspx", .pActive = True})
+            mnuMain.pItems.Add(New BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels.Item With {.pTitleCustom = "Help", .pUrl = "~/Default.aspx#help"})
+        End If
         If grdArticles.pColumns.Count = 0 Then
             For Each lMember In {"Name", "Price"}
                 grdArticles.pColumns.Add(New BRIGHT_Framework.NWeb.NControls.NGridview.NModels.Column With {.ID = lMember, .pRecordVisibleMember = lMember, .pHeaderTitleCustom = lMember})

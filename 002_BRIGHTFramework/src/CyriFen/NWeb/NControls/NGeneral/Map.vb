@@ -53,7 +53,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGeneral
 
     Private Sub mInitRoot()
       'Add javascript
-      pPage.pClientScript.mAddResource(Me, "CyriFen.Map.js", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.Map.js", False)
 
 
       _divMap.ID = Me.ID & "-map"

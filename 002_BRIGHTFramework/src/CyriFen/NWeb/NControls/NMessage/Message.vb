@@ -132,8 +132,8 @@ Namespace BRIGHT_Framework.NWeb.NControls.NMessage
         End Sub
 
         Private Sub mInitMain()
-            pPage.pClientScript.mAddResource(Me, "CyriFen.Message.css", False)
-            pPage.pClientScript.mAddResource(Me, "CyriFen.Message.js", False)
+            pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.Message.css", False)
+            pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.Message.js", False)
             pIsFullWidthYN = True
             Me.Style.Add("margin", "5px")
         End Sub
@@ -231,20 +231,20 @@ Namespace BRIGHT_Framework.NWeb.NControls.NMessage
                 Case NEnums.EMessageType.CONFIRM
                     MyBase.pStyle = _style.pGroupConfirm
                     pIsPopupYN = True
-                    _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "CyriFen.MessageConfirm.png")
+                    _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.MessageConfirm.png")
                     _ttdNavigationYes.Visible = True
                     _ttdNavigationNo.Visible = True
                 Case NEnums.EMessageType.FAILED
                     MyBase.pStyle = _style.pGroupFailed
-                    _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "CyriFen.MessageFailed.png")
+                    _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.MessageFailed.png")
                     _ttdNavigationOk.Visible = pIsPopupYN
                 Case NEnums.EMessageType.INFORMATION
                     MyBase.pStyle = _style.pGroupInformation
-                    _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "CyriFen.MessageInformation.png")
+                    _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.MessageInformation.png")
                     _ttdNavigationOk.Visible = pIsPopupYN
                 Case NEnums.EMessageType.WARNING
                     MyBase.pStyle = _style.pGroupWarning
-                    _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "CyriFen.MessageWarning.png")
+                    _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.MessageWarning.png")
                     _ttdNavigationOk.Visible = pIsPopupYN
             End Select
         End Sub

@@ -123,10 +123,10 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 
         Private Sub mInitRoot()
             ' Add css resource
-            Call pPage.pClientScript.mAddResource(Me, "CyriFen.FieldColor.css", False)
+            Call pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldColor.css", False)
 
             ' Add javascript resource
-            Call pPage.pClientScript.mAddResource(Me, "CyriFen.FieldColor.js", False)
+            Call pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldColor.js", False)
         End Sub
 
         Private Sub mInitColor()
@@ -268,9 +268,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 
         Private Sub mUpdatePicker()
             ' Picker background images
-            _pnlPickerPalleteBackground.BackImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "CyriFen.ColorPallete.png")
-            _pnlPickerPalletePointer.BackImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "CyriFen.ColorCross.png")
-            _pnlPickerDarknessPointer.BackImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "CyriFen.ColorLine.png")
+            _pnlPickerPalleteBackground.BackImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.ColorPallete.png")
+            _pnlPickerPalletePointer.BackImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.ColorCross.png")
+            _pnlPickerDarknessPointer.BackImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.ColorLine.png")
         End Sub
 
 #End Region

@@ -475,12 +475,12 @@ Public Class DateTime
 #Region "Initialization"
 
     Private Sub mInitRoot()
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldDateTime.css", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldDateTimeCommon.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldDateTimeCommonDate.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldDateTimeCommonTime.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldDateTimeDatePicker.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldDateTimeDatePickerItem.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldDateTime.css", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldDateTimeCommon.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldDateTimeCommonDate.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldDateTimeCommonTime.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldDateTimeDatePicker.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldDateTimeDatePickerItem.js", False)
     End Sub
     Private Sub mInitDateTime()
         With String.Format(CultureInfo.CurrentCulture, "{0:dd-mm-yyyy}", New Date(9999, 11, 22))

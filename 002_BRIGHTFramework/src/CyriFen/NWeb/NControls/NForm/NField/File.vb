@@ -150,9 +150,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 #Region "Methodes - Init"
 
     Private Sub mInitRoot()
-      pPage.pClientScript.mAddResource(Me, "CyriFen.FieldFile.css", False)
-      pPage.pClientScript.mAddResource(Me, "CyriFen.FieldFile.js", False)
-      pPage.pClientScript.mAddResource(Me, "CyriFen.FieldFileItem.js", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldFile.css", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldFile.js", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldFileItem.js", False)
     End Sub
 
     Private Sub mInitGeneral()
@@ -182,7 +182,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
       _pnlSummaryAdd.CssClass = "sFieldFileSummaryIcon"
       _ttdSummaryAdd.Controls.Add(_pnlSummaryAdd)
       Dim zImage As New System.Web.UI.WebControls.Image
-      zImage.ImageUrl = NGeneral.Image.mGetHtmlUrl(pPage, "CyriFen.FileAdd.png")
+      zImage.ImageUrl = NGeneral.Image.mGetHtmlUrl(pPage, "BRIGHT_Framework.FileAdd.png")
       _pnlSummaryAdd.Controls.Add(zImage)
 
       _ttrSummary.Cells.Add(_ttdSummarySelection)

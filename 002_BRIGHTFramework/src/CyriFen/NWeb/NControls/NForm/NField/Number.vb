@@ -214,7 +214,7 @@ Public Class Number
         Me._btnPopupClose.ID = Me.ID & "wBtnPopupClose"
         Me._btnPopupClose.Text = ValteVio.Language.GENERAL_CANCEL
         Me._btnPopupClose.pTabStopYN = False
-        Me._btnPopupClose.pIconPath = NGeneral.Image.mGetHtmlUrl(Me.Page, "CyriFen.Cross.png")
+        Me._btnPopupClose.pIconPath = NGeneral.Image.mGetHtmlUrl(Me.Page, "BRIGHT_Framework.Cross.png")
         ' A click script that returns false cancels the browser's default action, so these buttons
         ' do not submit the form.
         Me._btnPopupClose.pScriptCustom = "return false;"
@@ -223,7 +223,7 @@ Public Class Number
         Me._btnPopupSelect.ID = Me.ID & "wBtnPopupSelect"
         Me._btnPopupSelect.Text = ValteVio.Language.GENERAL_SELECT
         Me._btnPopupSelect.pTabStopYN = False
-        Me._btnPopupSelect.pIconPath = NGeneral.Image.mGetHtmlUrl(Me.Page, "CyriFen.Check.png")
+        Me._btnPopupSelect.pIconPath = NGeneral.Image.mGetHtmlUrl(Me.Page, "BRIGHT_Framework.Check.png")
         Me._btnPopupSelect.pScriptCustom = "return false;"
         ttdPopupBottomSelect.Controls.Add(Me._btnPopupSelect)
 
@@ -275,8 +275,8 @@ Public Class Number
 #Region "Methods - Private"
 
     Private Sub mInitRoot()
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldNumber.css", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldNumber.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldNumber.css", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldNumber.js", False)
     End Sub
 
     Private Sub mInitContent()

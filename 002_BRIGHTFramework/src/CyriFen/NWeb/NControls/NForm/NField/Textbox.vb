@@ -115,11 +115,11 @@ Public Class Textbox
 
     Private Sub mInitRoot()
         'Add resource links
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextbox.css", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextbox.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextboxArray.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextboxEditor.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextboxPassword.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextbox.css", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextbox.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextboxArray.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextboxEditor.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextboxPassword.js", False)
     End Sub
 
     Private Sub mInitNavigation()

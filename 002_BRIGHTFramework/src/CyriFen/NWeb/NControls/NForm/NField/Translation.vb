@@ -288,8 +288,8 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 #Region "methods"
 
         Private Sub mInitRoot()
-            pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTranslation.css", False)
-            pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTranslation.js", False)
+            pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTranslation.css", False)
+            pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTranslation.js", False)
         End Sub
 
         Private Sub mInitDefault()

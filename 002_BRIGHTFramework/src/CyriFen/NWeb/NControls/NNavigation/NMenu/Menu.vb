@@ -116,9 +116,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu
     Private Sub mInitMain()
       Page.RegisterRequiresPostBack(Me)
 
-      pPage.pClientScript.mAddResource(Me, "CyriFen.Menu.css", False)
-      pPage.pClientScript.mAddResource(Me, "CyriFen.Menu.js", False)
-      pPage.pClientScript.mAddResource(Me, "CyriFen.MenuItem.js", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.Menu.css", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.Menu.js", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.MenuItem.js", False)
 
       CssClass = "sNavigationMenu"
 

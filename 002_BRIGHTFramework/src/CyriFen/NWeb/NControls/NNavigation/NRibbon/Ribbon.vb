@@ -55,17 +55,17 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon
 
     'Init
     Private Sub mInitResources()
-      pPage.pClientScript.mAddResource(Me, "CyriFen.Ribbon.css", False)
-      pPage.pClientScript.mAddResource(Me, "CyriFen.Ribbon.js", False)
-      pPage.pClientScript.mAddResource(Me, "CyriFen.RibbonGroup.js", False)
-      pPage.pClientScript.mAddResource(Me, "CyriFen.RibbonGroupItem.js", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.Ribbon.css", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.Ribbon.js", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.RibbonGroup.js", False)
+      pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.RibbonGroupItem.js", False)
     End Sub
     Private Sub mInitMain()
       MyBase.CssClass = "sNavigationRibbon"
 
       'Navigation Left
       _pnlNavigationLeft.CssClass = "sNavigationRibbonLeft"
-      _pnlNavigationLeft.Style.Add("background-image", "url('" & NGeneral.Image.mGetHtmlUrl(Me.Page, "CyriFen.NavigationLeft.png") & "');")
+      _pnlNavigationLeft.Style.Add("background-image", "url('" & NGeneral.Image.mGetHtmlUrl(Me.Page, "BRIGHT_Framework.NavigationLeft.png") & "');")
       MyBase.Controls.Add(_pnlNavigationLeft)
 
       'Groups
@@ -81,7 +81,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon
 
       'Navigation Right
       _pnlNavigationRight.CssClass = "sNavigationRibbonRight"
-      _pnlNavigationRight.Style.Add("background-image", "url('" & NGeneral.Image.mGetHtmlUrl(Me.Page, "CyriFen.NavigationRight.png") & "');")
+      _pnlNavigationRight.Style.Add("background-image", "url('" & NGeneral.Image.mGetHtmlUrl(Me.Page, "BRIGHT_Framework.NavigationRight.png") & "');")
       MyBase.Controls.Add(_pnlNavigationRight)
     End Sub
     Protected Sub mUpdateAttributes()
