@@ -35,7 +35,7 @@ Public Class [Default]
         lErrors.AddRange(txtName.mValidate())
         lErrors.AddRange(numPrice.mValidate())
         If lErrors.Count = 0 Then
-            msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.CONFIRM, "Saved " & txtName.pValue)
+            msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.INFORMATION, "Saved " & txtName.pValue)
         Else
             msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.FAILED, String.Join(" ", lErrors.Select(Function(e) e.Message)))
         End If

@@ -47,9 +47,14 @@ BSGlobal.mRegister('Gridview', function (iElement) {
         page = iPage;
         table.innerHTML = '<tr><td>' + ((json.Settings && json.Settings.TableState) || '') + '</td></tr>';
         var from = header ? 1 + page * pageSize : 0, count = header ? pageSize : pageSize + 1;
-        return fetch('/Grid.bs?guid=' + encodeURIComponent(guid) + '&from=' + from + '&count=' + count, { credentials: 'same-origin' })
-            .then(function (iResponse) { return iResponse.json(); })
-            .then(function (iData) { rowCount = iData.RowCount; draw(iData.Rows || []); });
+        var request = new XMLHttpRequest();
+        request.open('GET', '/Grid.bs?guid=' + encodeURIComponent(guid) + '&from=' + from + '&count=' + count);
+        request.onload = function () {
+            var data = JSON.parse(request.responseText.replace(/^\uFEFF/, '') || '{}');
+            rowCount = data.RowCount;
+            draw(data.Rows || []);
+        };
+        request.send();
     };
     /* The export buttons post back in full; the file comes back into the hidden download frame. */
     this.mExport = function () {
