@@ -77,7 +77,27 @@ Public Class Host
         HttpRuntime.ProcessRequest(lRequest)
         lRequest.pDone.WaitOne(TimeSpan.FromMinutes(2))
         lRequest.pResponse.pBody = lRequest.pOutput.ToArray
+        If lRequest.pResponse.pHeaders.Any(Function(h) h(0).ToLowerInvariant = "transfer-encoding" AndAlso h(1).ToLowerInvariant.Contains("chunked")) Then
+            lRequest.pResponse.pBody = mUnchunk(lRequest.pResponse.pBody)
+        End If
         Return lRequest.pResponse
+    End Function
+
+    ''' <summary>The body of a chunked response without its chunk sizes (HttpListener frames the answer itself).</summary>
+    Private Shared Function mUnchunk(iBody As Byte()) As Byte()
+        Dim lResult As New IO.MemoryStream
+        Dim lIndex As Integer = 0
+        Do While lIndex < iBody.Length
+            Dim lEnd As Integer = Array.IndexOf(iBody, CByte(10), lIndex)
+            If lEnd < 0 Then Exit Do
+            Dim lLine As String = Text.Encoding.ASCII.GetString(iBody, lIndex, lEnd - lIndex).Trim()
+            If lLine.Length = 0 Then lIndex = lEnd + 1 : Continue Do
+            Dim lSize As Integer = Convert.ToInt32(lLine.Split(";"c)(0), 16)
+            If lSize = 0 Then Exit Do
+            lResult.Write(iBody, lEnd + 1, lSize)
+            lIndex = lEnd + 1 + lSize
+        Loop
+        Return lResult.ToArray
     End Function
 End Class
 

@@ -233,7 +233,7 @@ Namespace BRIGHT_Framework.NMemory.NStorages.NCache
 
 #Region "Keys"
     Public Function mKeys() As Generic.IList(Of String) Implements BRIGHT_Framework.NMemory.NInterfaces.IStorage.mKeys
-      Dim iKeys As Generic.IList(Of String) = _redisClient.SearchKeys(_keyprefix)
+      Dim iKeys As Generic.IList(Of String) = _redisClient.SearchKeys(_keyprefix & "*")
       Return iKeys
     End Function
 
