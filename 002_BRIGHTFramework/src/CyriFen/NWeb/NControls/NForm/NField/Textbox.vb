@@ -47,7 +47,7 @@ Public Class Textbox
 
     'Content
     Private _pnlContent As New Panel
-    Private _txtContent As New TextBox 'Visible with the value, so it's value can be picked up postback
+    Private _txtContent As New System.Web.UI.WebControls.TextBox 'Visible with the value, so it's value can be picked up postback
     Private _hdfContent As New HtmlInputHidden 'Invisible with the value, so the javascript can copy it to the right place on the postback control
     Private _pnlContentHolder As New Panel
     Private _tblContentArray As New Table
@@ -115,11 +115,11 @@ Public Class Textbox
 
     Private Sub mInitRoot()
         'Add resource links
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextbox.css", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextbox.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextboxArray.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextboxEditor.js", False)
-        pPage.pClientScript.mAddResource(Me, "CyriFen.FieldTextboxPassword.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextbox.css", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextbox.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextboxArray.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextboxEditor.js", False)
+        pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldTextboxPassword.js", False)
     End Sub
 
     Private Sub mInitNavigation()
