@@ -118,7 +118,7 @@ Namespace Admin
             Dim lFile = IO.Path.GetTempFileName()
             Dim lTemplateFile = IO.Path.GetTempFileName()
             IO.File.WriteAllText(lTemplateFile, "^XA^FD" & lKey & "^FS^XZ")
-            Dim lPrinter = Server4.ServerFixture.mStartStandIn("ZebraPrinter.exe", "5203 """ & lFile & """", 5203)
+            Dim lPrinter = Server4.ServerFixture.mStartStandIn("ZebraPrinter.exe", "5213 """ & lFile & """", 5213)
             Try
                 mOnUi(Sub()
                           Dim lDevice = WinForms.Ui.NewHost().mGoTo(Of NWindows.NSettings.NPrint.Device)()
@@ -131,7 +131,7 @@ Namespace Admin
                           Dim lGrid = mFind(Of C.Grid)(lDevice, "wDgrOverview")
                           lGrid.pSelected = CType(lGrid.DataSource, IEnumerable).Cast(Of Object).Single(Function(q) CallByName(q, "pDescription", CallType.Get) = "Zebra " & lKey)
                           mFind(Of C.Button)(lDevice, "wBtnEdit").mClick(False)
-                          mFind(Of WF.TextBox)(lDevice, "wTxtPortValue").Text = "5203"
+                          mFind(Of WF.TextBox)(lDevice, "wTxtPortValue").Text = "5213"
                           mFind(Of C.Button)(lDevice, "wBtnSave").mClick(False)
 
                           Dim lTemplate = lDevice.mGoTo(Of NWindows.NSettings.NPrint.Template)()
@@ -145,7 +145,7 @@ Namespace Admin
                           mFind(Of C.Button)(lTest, "wBtnSend").mClick(False)
                       End Sub)
                 Dim lDevices = NApplication.Memory.pClient.mGetPrintDevices().Where(Function(q) q.pDescription = "Zebra " & lKey).ToList()
-                Assert.Equal(5203, lDevices.Single().pPort)
+                Assert.Equal(5213, lDevices.Single().pPort)
                 For lTry = 1 To 30
                     If IO.File.ReadAllText(lFile).EndsWith(Chr(12)) Then Exit For
                     Thread.Sleep(100)
@@ -159,13 +159,13 @@ Namespace Admin
         <Fact>
         Public Sub WeighDevicesShowTheLiveWeightOfTheScale()
             Dim lKey = Guid.NewGuid.ToString("N")
-            Dim lScale = Server4.ServerFixture.mStartStandIn("Scale.exe", "5202 12.5 0.5 12.0", 5202)
+            Dim lScale = Server4.ServerFixture.mStartStandIn("Scale.exe", "5212 12.5 0.5 12.0", 5212)
             Try
                 mOnUi(Sub()
                           Dim lWeigh = WinForms.Ui.NewHost().mGoTo(Of NWindows.NSettings.NWeigh.Device)()
                           mFind(Of WF.TextBox)(lWeigh, "wTxtDescriptionValue").Text = "Scale " & lKey
                           mFind(Of WF.TextBox)(lWeigh, "wTxtAddressValue").Text = "127.0.0.1"
-                          mFind(Of WF.TextBox)(lWeigh, "wTxtPortValue").Text = "5202"
+                          mFind(Of WF.TextBox)(lWeigh, "wTxtPortValue").Text = "5212"
                           mChoose(lWeigh, "wCbbBrightCodeValue", "NAWI")
                           mFind(Of C.Button)(lWeigh, "wBtnSave").mClick(False)
                           Dim lRow = CType(mFind(Of C.Grid)(lWeigh, "wDgrOverview").DataSource, IEnumerable).Cast(Of NWindows.NSettings.NWeigh.Device.SDevice).Single(Function(q) q.pDescription = "Scale " & lKey)
