@@ -626,6 +626,12 @@ Partial Public Class Language
 		End Get
 	End Property
 	
+	Public Shared ReadOnly Property FAILED_PRINT_TEMPLATENOTFOUND() As String
+		Get
+			Return ResourceManager.GetString("FAILED_PRINT_TEMPLATENOTFOUND", resourceCulture)
+		End Get
+	End Property
+	
 	Public Shared ReadOnly Property FAILED_RECORDALREADYINUSE() As String
 		Get
 			Return ResourceManager.GetString("FAILED_RECORDALREADYINUSE", resourceCulture)

@@ -1,5 +1,6 @@
 ' Stand-in for a NAWI scale on the network (the device can't be had here): listens on TCP and
-' answers each "%p" it receives with STX, the gross, tare and net weights separated by spaces, CR LF.
+' answers each "%p" it receives with STX, a status field (S), the gross, tare and net weights, all
+' separated by spaces, then CR LF (e.g. STX "S 12.5 2.5 10.0" CR LF).
 ' Start: mono Scale.exe PORT GROSS TARE NET. A line "GROSS TARE NET" on standard input changes the weights.
 Imports System.IO
 Imports System.Net
@@ -43,7 +44,7 @@ Module Scale
                     lPending &= Encoding.ASCII.GetString(lBuffer, 0, lRead)
                     Do While lPending.Contains("%p")
                         lPending = lPending.Substring(lPending.IndexOf("%p") + 2)
-                        Dim lAnswer As Byte() = Encoding.ASCII.GetBytes(Chr(2) & _weights & vbCrLf)
+                        Dim lAnswer As Byte() = Encoding.ASCII.GetBytes(Chr(2) & "S " & _weights & vbCrLf)
                         lStream.Write(lAnswer, 0, lAnswer.Length)
                     Loop
                     lRead = lStream.Read(lBuffer, 0, lBuffer.Length)

@@ -114,23 +114,23 @@ Public Class WeighDevice
             __measurement.pDateTime = System.DateTime.Now
 
 
-            If Not __sectionsTrimmed(0).EndsWith("-") Then
-                __measurement.pWeightGross = CDec(__sectionsTrimmed(0).TrimStart("-"c).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                If (__sectionsTrimmed(0).StartsWith("-")) Then
+            If Not __sectionsTrimmed(1).EndsWith("-") Then
+                __measurement.pWeightGross = CDec(__sectionsTrimmed(1).TrimStart("-"c).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                If (__sectionsTrimmed(1).StartsWith("-")) Then
                     __measurement.pWeightGross = 0 - __measurement.pWeightGross
                 End If
             End If
 
-            If Not __sectionsTrimmed(1).EndsWith("-") Then
-                __measurement.pWeightTare = CDec(__sectionsTrimmed(1).TrimStart("-"c).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                If (__sectionsTrimmed(1).StartsWith("-")) Then
+            If Not __sectionsTrimmed(2).EndsWith("-") Then
+                __measurement.pWeightTare = CDec(__sectionsTrimmed(2).TrimStart("-"c).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                If (__sectionsTrimmed(2).StartsWith("-")) Then
                     __measurement.pWeightTare = 0 - __measurement.pWeightTare
                 End If
             End If
 
-            If Not __sectionsTrimmed(2).EndsWith("-") Then
-                __measurement.pWeightNet = CDec(__sectionsTrimmed(2).TrimStart("-"c).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-                If (__sectionsTrimmed(2).StartsWith("-")) Then
+            If Not __sectionsTrimmed(3).EndsWith("-") Then
+                __measurement.pWeightNet = CDec(__sectionsTrimmed(3).TrimStart("-"c).Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+                If (__sectionsTrimmed(3).StartsWith("-")) Then
                     __measurement.pWeightNet = 0 - __measurement.pWeightNet
                 End If
             End If

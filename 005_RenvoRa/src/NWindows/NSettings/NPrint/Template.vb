@@ -48,7 +48,7 @@ Public Class Template
             Return
         End If
         If Not File.Exists(wTxtTemplateValue.Text) Then
-            MsgBox("$Template file doesn`t exist", MsgBoxStyle.Critical)
+            MsgBox(FAILED_PRINT_TEMPLATENOTFOUND, MsgBoxStyle.Critical)
             Return
         End If
         ' A non-Nothing _current means the save updates that entry, while Nothing adds a new one.

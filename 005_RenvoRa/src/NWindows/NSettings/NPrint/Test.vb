@@ -122,7 +122,7 @@ Public Class Test
         ' On failure the choices stay selected, so the same job can be sent again.
         If _result = False Then
 
-            MsgBox("$Failed sending print job", MsgBoxStyle.Critical)
+            MsgBox(FAILED_PRINT_FAILEDSENDING, MsgBoxStyle.Critical)
 
         End If
 
