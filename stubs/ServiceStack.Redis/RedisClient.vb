@@ -7,7 +7,7 @@ Public Interface IRedisClient
     Property Password As String
     ReadOnly Property DbSize As Long
     Function [Get](Of T)(key As String) As T
-    Function Add(Of T)(key As String, value As T, expiresIn As TimeSpan) As Boolean
+    Function [Set](Of T)(key As String, value As T, expiresIn As TimeSpan) As Boolean
     Function Remove(key As String) As Boolean
     Function ExecLuaAsString(body As String, ParamArray args As String()) As String
     Function [As](Of T)() As Generic.IRedisTypedClient(Of T)
@@ -72,9 +72,9 @@ Public Class RedisClient
         Return mFromValue(Of T)(pDatabase.StringGet(key))
     End Function
 
-    ''' <summary>Sets the value only when the key does not exist yet.</summary>
-    Public Function Add(Of T)(key As String, value As T, expiresIn As TimeSpan) As Boolean Implements IRedisClient.Add
-        Return pDatabase.StringSet(key, mToValue(value), expiresIn, [When].NotExists)
+    ''' <summary>Sets the value, over one the key already holds, with its expiry.</summary>
+    Public Function [Set](Of T)(key As String, value As T, expiresIn As TimeSpan) As Boolean Implements IRedisClient.Set
+        Return pDatabase.StringSet(key, mToValue(value), expiresIn)
     End Function
 
     Public Function Remove(key As String) As Boolean Implements IRedisClient.Remove

@@ -4,10 +4,10 @@ Namespace Reports
     ''' </summary>
     Friend Module Pdf
         ''' <summary>
-        ''' The text of all pages, each ended by a form feed, or of page iPage alone.
+        ''' The text of all pages, each ended by a form feed, or of page iPage alone; iMode "-bbox" gives each word with its box.
         ''' </summary>
-        Friend Function mText(ByVal iPath As String, Optional ByVal iPage As Integer = 0) As String
-            Dim lInfo As New ProcessStartInfo("pdftotext", If(iPage > 0, "-f " & iPage & " -l " & iPage & " ", "") & "-layout """ & iPath & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Friend Function mText(ByVal iPath As String, Optional ByVal iPage As Integer = 0, Optional ByVal iMode As String = "-layout") As String
+            Dim lInfo As New ProcessStartInfo("pdftotext", If(iPage > 0, "-f " & iPage & " -l " & iPage & " ", "") & iMode & " """ & iPath & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}
             Using lProcess As Process = Process.Start(lInfo)
                 Dim lText As String = lProcess.StandardOutput.ReadToEnd()
                 lProcess.WaitForExit()

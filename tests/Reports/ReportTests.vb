@@ -35,5 +35,36 @@ Namespace Reports
             Assert.Matches("Sheep\s+71\.0", lText)
         End Sub
 
+        ''' <summary>The top (yMin) and bottom (yMax) of the first word iWord on page iPage.</summary>
+        Private Shared Function mBox(ByVal iPath As String, ByVal iPage As Integer, ByVal iWord As String) As Decimal()
+            Dim lMatch = Text.RegularExpressions.Regex.Match(Pdf.mText(iPath, iPage, "-bbox"), "yMin=""([\d.]+)"" xMax=""[\d.]+"" yMax=""([\d.]+)"">" & iWord & "<")
+            Return {Decimal.Parse(lMatch.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), Decimal.Parse(lMatch.Groups(2).Value, Globalization.CultureInfo.InvariantCulture)}
+        End Function
+
+        <Fact>
+        Public Sub TitleStaysAboveATableThatRunsOntoPage2()
+            Dim lPath As String = Pdf.mTempPath(".pdf")
+            Dim lDocument As New Document()
+            lDocument.mAdd(New Label With {.pText = "Title"})
+            Dim lTable As New Table() With {.pWidth = BRIGHT_Framework.NControls.NBase.NModels.Unit.mPercentage(100)}
+            Dim lHeader As TableRow = lTable.mAddTableRow()
+            lHeader.pRepeatMode = ERepeatMode.ALL
+            lHeader.mAddTableCell().mAddLabel().pText = "Animal"
+            For i As Integer = 1 To 100
+                lTable.mAddTableRow().mAddTableCell().mAddLabel().pText = "Row" & i
+            Next
+            lDocument.mAdd(lTable)
+
+            lDocument.mSave(lPath)
+
+            Assert.Equal(2, lDocument.pPageCount)
+            ' Page 1: the title, the header under it, the first row under the header.
+            Assert.True(mBox(lPath, 1, "Animal")(0) >= mBox(lPath, 1, "Title")(1))
+            Assert.True(mBox(lPath, 1, "Row1")(0) >= mBox(lPath, 1, "Animal")(1))
+            ' Page 2: the rows that moved there start under the repeated header.
+            Dim lFirstRow As String = Text.RegularExpressions.Regex.Match(Pdf.mText(lPath, 2), "Row\d+").Value
+            Assert.True(mBox(lPath, 2, lFirstRow)(0) >= mBox(lPath, 2, "Animal")(1))
+        End Sub
+
     End Class
 End Namespace

@@ -42,5 +42,18 @@ Namespace Web
             End Using
         End Sub
 
+        <Fact>
+        Public Sub ExportPdfDownloadsTheGridsRows()
+            Dim lPath As String = Reports.Pdf.mTempPath(".pdf")
+            Using lResponse = WebHost.mPostBack("grdArticles$grdArticles-export-pdf$grdArticles-export-pdfbtn"), lFile = IO.File.Create(lPath)
+                Assert.Equal("application/pdf", lResponse.ContentType)
+                lResponse.GetResponseStream().CopyTo(lFile)
+            End Using
+            Dim lText As String = Reports.Pdf.mText(lPath)
+            Assert.Matches("Name\s+Price", lText)
+            Assert.Matches("Article 1\s+1\.5", lText)
+            Assert.Contains("Article 60", lText)
+        End Sub
+
     End Class
 End Namespace

@@ -20,6 +20,11 @@ Namespace Web
             Assert.Equal("Cow", lRead.Name)
             Assert.Equal(612.5D, lRead.Weight)
             Assert.Equal(7, lCache.mGet(Of Integer)(lKey & "-count"))
+            ' A new value replaces the one the key holds.
+            lCache.mSet(Of Animal)(lKey, New Animal With {.Name = "Cow", .Weight = 640D})
+            lCache.mSet(Of Integer)(lKey & "-count", 8)
+            Assert.Equal(640D, lCache.mGet(Of Animal)(lKey).Weight)
+            Assert.Equal(8, lCache.mGet(Of Integer)(lKey & "-count"))
             Assert.Contains(lCache.mKeys(), Function(k) k.EndsWith(lKey))
 
             lCache.mSet(Of Animal)(lKey, Nothing)

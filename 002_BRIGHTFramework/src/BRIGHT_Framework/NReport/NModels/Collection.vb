@@ -279,9 +279,9 @@ Public MustInherit Class Collection(Of GControl As Control)
                 Select Case Me.pLayout.pAlignVertical
                     Case EAlignVertical.TOP
                         ' Each control sits directly under the previous sibling, found
-                        ' recursively. The first control of a later column starts under the
-                        ' controls repeated above it on that page.
-                        If _columnPosition > 0 AndAlso Me.mGetRepeatColumn(Me.pControls(_columnPosition - 1)) <> _repeatColumn Then
+                        ' recursively. A table row that starts a later column (a later page)
+                        ' begins under the rows repeated above it there.
+                        If TypeOf iControl Is TableRow AndAlso _columnPosition > 0 AndAlso Me.mGetRepeatColumn(Me.pControls(_columnPosition - 1)) <> _repeatColumn Then
                             _return = Me(Me.mGetRepeatType(_repeatColumn))
                         ElseIf _columnPosition > 0 Then
                             Dim _current As Control = Me.pControls(_columnPosition - 1)

@@ -115,11 +115,11 @@ Namespace BRIGHT_Framework.NMemory.NStorages.NCache
             _binaryFormatter.Serialize(mStream, iValue)
 
             Dim serialized As Byte() = mStream.ToArray()
-            _redisClient.Add(Of Byte())(_keyprefix & iKey, serialized, _defaultExpiration)
+            _redisClient.[Set](Of Byte())(_keyprefix & iKey, serialized, _defaultExpiration)
           End Using
         End If
         If _primitive = False Then
-          _redisClient.Add(Of GType)(_keyprefix & iKey, iValue, _defaultExpiration)
+          _redisClient.[Set](Of GType)(_keyprefix & iKey, iValue, _defaultExpiration)
         End If
       End SyncLock
     End Sub

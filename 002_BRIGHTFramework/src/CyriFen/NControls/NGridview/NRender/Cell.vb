@@ -83,8 +83,8 @@ Public Class Cell
             'nothing
         End Try
 
-        'layout & content
-        resultCell.pLayout = iTableCell.pLayout
+        'layout (a column without one keeps the report's default) & content
+        If iTableCell.pLayout IsNot Nothing Then resultCell.pLayout = iTableCell.pLayout
         Dim tableLabel = New Label
         tableLabel.pText = CStr(iTableCell.pContent)
         resultCell.mAdd(tableLabel)
