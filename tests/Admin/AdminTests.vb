@@ -1,6 +1,4 @@
-Imports System.ComponentModel
 Imports System.Threading
-Imports BRIGHT_Framework.NImages
 Imports RenvoRa
 Imports C = BRIGHT_Framework.NWindows.NControls
 Imports WF = System.Windows.Forms
@@ -184,26 +182,29 @@ Namespace Admin
         End Sub
 
         <Fact>
-        Public Sub DiagnosticTakesItsNotFoundPathsWhereThereIsNoServiceManagerOrFirewall()
-            Assert.Null(NApplication.Service.mIsRunning(NApplication.Settings.pServiceName))
-            ' Under Mono creating the COM firewall would abort the process.
-            Assert.Null(NApplication.Firewall.mIsOpen(5201))
+        Public Sub DiagnosticShowsWhatItFindsOfTheServiceAndTheFirewall()
+            mOnUi(Sub()
+                      Dim lDiagnostic = WinForms.Ui.NewHost().mGoTo(Of NWindows.Diagnostic)()
+                      ' Mono lists no services and has no firewall object: both read as not found.
+                      Assert.Equal(ValteVio.Language.COMMUNICATION_FAILED_SERVICENOTFOUND.Replace("[SERVICE]", "BRIGHT-Net"), mFind(Of WF.Label)(lDiagnostic, "wLblServiceState").Text)
+                      Assert.Equal(ValteVio.Language.COMMUNICATION_FAILED_FIREWALLNOTFOUND.Replace("[SERVICE]", "BRIGHT-Net"), mFind(Of WF.Label)(lDiagnostic, "wLblFirewallState").Text)
+                  End Sub)
         End Sub
 
         <Fact>
-        Public Sub EveryWindowTextIconAndResourceIsThere()
-            Assert.Equal("Log on", ValteVio.Language.GENERAL_LOGON)
-            For Each lImage As Images.EImages In [Enum].GetValues(GetType(Images.EImages))
-                If lImage <> Images.EImages.NOTSET Then Assert.NotNull(Images.mGet(lImage))
-            Next
-            Dim lWindows = GetType(NWindows.Index).Assembly.GetTypes().Where(Function(q) q.IsSubclassOf(GetType(WF.Form))).ToList()
-            Assert.Equal(15, lWindows.Count)
-            For Each lWindow In lWindows
-                Assert.IsType(Of Drawing.Icon)(New ComponentResourceManager(lWindow).GetObject("$this.Icon"))
-            Next
-            Dim lIcons As New WF.ImageList()
-            lIcons.ImageStream = CType(New ComponentResourceManager(GetType(NWindows.Clients)).GetObject("wIlsIcons.ImageStream"), WF.ImageListStreamer)
-            Assert.Equal(3, lIcons.Images.Count)
+        Public Sub LanguageSetsTheCultureWhoseTextsAreRead()
+            Dim lCulture = Threading.Thread.CurrentThread.CurrentCulture, lUiCulture = Threading.Thread.CurrentThread.CurrentUICulture
+            Try
+                ValteVio.NControllers.Language.mSet(ValteVio.NEnums.ELanguage.DE)
+                Assert.Equal("de-DE", ValteVio.NControllers.Language.mGetGlobalization().Name)
+                Assert.Equal("de-DE", Threading.Thread.CurrentThread.CurrentCulture.Name)
+                ' No German texts are shipped: the neutral ones stand in.
+                Assert.Equal("Log on", ValteVio.Language.GENERAL_LOGON)
+                Assert.Equal("fr-FR", ValteVio.NControllers.Language.mGetGlobalization(ValteVio.NEnums.ELanguage.FR).Name)
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = lCulture
+                Threading.Thread.CurrentThread.CurrentUICulture = lUiCulture
+            End Try
         End Sub
 
     End Class

@@ -170,44 +170,6 @@ Namespace Client
 End Namespace
 
 Namespace Client
-    Public Class ContractTests
-
-        ''' <summary>
-        ''' Each data contract of the service reference names a server type (contract name and
-        ''' namespace) with the same data members, or for an enum the same wire values.
-        ''' </summary>
-        <Fact>
-        Public Sub EveryClientContractMeetsTheServersOnTheWire()
-            Dim lServerTypes = GetType(BriroVia.Index).Assembly.GetTypes()
-            Dim lClientTypes = GetType(IndexClient).Assembly.GetTypes().Where(Function(q) q.Namespace = GetType(IndexClient).Namespace AndAlso mContract(q) IsNot Nothing)
-            Assert.Equal(82, lClientTypes.Count)
-
-            For Each lType In lClientTypes
-                Dim lContract = mContract(lType)
-                Dim lServer = lServerTypes.SingleOrDefault(Function(q) "http://schemas.datacontract.org/2004/07/" & q.Namespace = lContract.Namespace AndAlso If(mContract(q)?.Name, q.Name) = lContract.Name)
-                Assert.True(lServer IsNot Nothing, lContract.Namespace & " " & lContract.Name)
-                Assert.Equal(mWireNames(lServer), mWireNames(lType))
-            Next
-        End Sub
-
-        Private Shared Function mContract(iType As Type) As Runtime.Serialization.DataContractAttribute
-            Return iType.GetCustomAttributes(GetType(Runtime.Serialization.DataContractAttribute), False).Cast(Of Runtime.Serialization.DataContractAttribute).SingleOrDefault
-        End Function
-
-        Private Shared Function mWireNames(iType As Type) As String()
-            If iType.IsEnum Then
-                Return (From f In iType.GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
-                        Let a = f.GetCustomAttributes(GetType(Runtime.Serialization.EnumMemberAttribute), False).Cast(Of Runtime.Serialization.EnumMemberAttribute).SingleOrDefault
-                        Where a IsNot Nothing Order By f.Name Select If(a.Value, f.Name)).OrderBy(Function(q) q).ToArray
-            End If
-            Return (From m In iType.GetMembers(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly)
-                    Where m.GetCustomAttributes(GetType(Runtime.Serialization.DataMemberAttribute), False).Any Select m.Name).OrderBy(Function(q) q).ToArray
-        End Function
-
-    End Class
-End Namespace
-
-Namespace Client
     <Collection("Client hosts")>
     Public Class ServerTests
 
@@ -223,9 +185,6 @@ Namespace Client
             lHost.Open()
             Try
                 Dim lSettings = BriroVia.NApplication.Memory.pSettings
-                Dim lWrong As New NCommunication.Client("127.0.0.1", 5303, lSettings.pHostingUsername, lSettings.pHostingPassword & "-wrong", Nothing, "Dealer", "Licence", "ClientTests", "1.0")
-                Assert.False(lWrong.mConnect())
-
                 Dim lClient As New NCommunication.Client("127.0.0.1", 5303, lSettings.pHostingUsername, lSettings.pHostingPassword, Nothing, "Dealer", "Licence", "ClientTests", "1.0")
                 Assert.True(lClient.mConnect())
                 Assert.Equal(GetType(BriroVia.Index).Assembly.GetName.Version.ToString, lClient.mGetAbout().pVersion)

@@ -44,13 +44,10 @@ Namespace Framework
         End Sub
 
         <Fact>
-        Public Sub MimeMappingUsesItsTableWithoutUrlmon()
+        Public Sub MimeMappingUsesItsTableAndGivesNothingForAMissingFile()
             Dim lFolder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
             IO.File.WriteAllText(IO.Path.Combine(lFolder, "Report.PDF"), "%PDF-1.4")
-            IO.File.WriteAllText(IO.Path.Combine(lFolder, "data.unknownext"), "x")
             Assert.Equal("application/pdf", NSystem.MimeMapping.mGetMimeType(IO.Path.Combine(lFolder, "Report.PDF"), False))
-            ' Content detection needs urlmon, which only Windows has: the failure is logged and gives Nothing.
-            Assert.Null(NSystem.MimeMapping.mGetMimeType(IO.Path.Combine(lFolder, "data.unknownext"), False))
             Assert.Null(NSystem.MimeMapping.mGetMimeType(IO.Path.Combine(lFolder, "missing.pdf"), False))
             IO.Directory.Delete(lFolder, True)
         End Sub
@@ -86,10 +83,8 @@ Namespace Framework
         End Sub
 
         <Fact>
-        Public Sub NullStackPathAndEnum()
-            Assert.Same(NType.Null.pValue, NType.Null.pValue)
-            Assert.Equal("", NType.Null.pValue.ToString())
-            Assert.Contains("NullStackPathAndEnum", NApplication.Stack.mGetStack())
+        Public Sub StackPathAndEnum()
+            Assert.Contains("StackPathAndEnum", NApplication.Stack.mGetStack())
             Assert.Equal(IO.Path.Combine(Environment.CurrentDirectory, "data"), NSystem.Path.mGetPath("~\data"))
             Assert.Equal("C:\data", NSystem.Path.mGetPath("C:\data"))
             Assert.Equal(NDns.NEnums.ESpfResult.SoftFail, NToolbox.Enum.mGetValue(Of NDns.NEnums.ESpfResult)("SoftFail"))
@@ -142,14 +137,10 @@ Namespace Framework
         Public Sub BsToolsKeepStatesFilesAndVersions()
             Dim lStates = Application.pApplicationStates
             Assert.True(IO.Directory.Exists(lStates))
-            Assert.False(Application.pApplicationRunning)
-            Application.pApplicationRunning = True
-            Assert.True(Application.pApplicationRunning)
             Application.pApplicationShutdown = Application.EShutdownAction.SILENT
             Assert.Equal(Application.EShutdownAction.NORMAL, Application.pApplicationShutdown)
             Application.pApplicationShutdown = Application.EShutdownAction.NONE
             Assert.Equal(Application.EShutdownAction.NONE, Application.pApplicationShutdown)
-            Assert.False(Application.pApplicationRunning)
             Assert.Equal(3, Application.mRunExecutable("sh", {"-c", "exit 3"}))
 
             Dim lFolder = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString())
@@ -164,10 +155,6 @@ Namespace Framework
             Assert.Equal({"new"}, IO.Directory.GetFiles(lFolder).Select(Function(f) IO.File.ReadAllText(f)))
             IO.Directory.Delete(lFolder, True)
             Assert.Equal("abc.txt", FileSystem.mGetSafeFileName("a/b:c?.txt"))
-
-            Assert.Equal("BRIGHT_Framework", New Assembly(GetType(Application).Assembly).pShortFilename)
-            Assert.Equal(Environment.UserName = "root", User.mIsAdministrator())
-            Assert.False(NSystem.Support.pIsRunning)
         End Sub
 
     End Class

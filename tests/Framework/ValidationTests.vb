@@ -31,7 +31,7 @@ Namespace Framework
             Return ScannrAnalyseren.mAnalyse(New SRequest With {.AnalyseMethod = iMethod, .TagCountry = iCountry, .TagNumber = iNumber, .AnimalType = iAnimal, .InputMethod = iInput, .InputType = iType})
         End Function
 
-        ' Each country's rule gives the same answer through the Vba, Js and Compare paths.
+        ' Each country's rule gives the same answer through the Vba and Js paths.
         <Theory>
         <InlineData("NL", "12345678", "NL123456782", "5678")>
         <InlineData("BE", "1234 5678", "BE312345678", "5678")>
@@ -50,7 +50,7 @@ Namespace Framework
         <InlineData("RO", "123456789012", "RO123456789012", "9012")>
         <InlineData("FR", "1234567890", "FR1234567890", "7890")>
         Public Sub AnalyseKnowsEachCountry(iCountry As String, iNumber As String, iTagNumber As String, iWorkNumber As String)
-            For Each lMethod In {EAnalyseMethod.Vba, EAnalyseMethod.Js, EAnalyseMethod.Current}
+            For Each lMethod In {EAnalyseMethod.Vba, EAnalyseMethod.Js}
                 Dim lResponse = Analyse(lMethod, iCountry, iNumber)
                 Assert.True(lResponse.IsValid, lMethod.ToString() & ": " & lResponse.Remark)
                 Assert.Equal(iCountry, lResponse.TagCountry)

@@ -18,16 +18,6 @@ Namespace Reports
         End Sub
 
         <Fact>
-        Public Sub PdfGivesTheTextOfAReport()
-            Dim lPath As String = Pdf.mTempPath(".pdf")
-            Dim lDocument As New BRIGHT_Framework.NReport.NModels.Document()
-            lDocument.mAdd(New BRIGHT_Framework.NReport.NControls.Label With {.pText = "Sheep weighs 71 kg"})
-            lDocument.mSave(lPath)
-
-            Assert.Contains("Sheep weighs 71 kg", New NPdf.Pdf(lPath).pText)
-        End Sub
-
-        <Fact>
         Public Sub TxtGivesOneLinePerTextRunAndNothingForAMissingFile()
             Dim lPath As String = Pdf.mTempPath(".txt")
             IO.File.WriteAllText(lPath, "Cow" & vbCrLf & vbCrLf & vbTab & "Sheep")

@@ -70,19 +70,7 @@ Namespace Reports
         End Sub
 
         <Fact>
-        Public Sub PdfShowsHeaderAndRecords()
-            Dim lPath As String = Pdf.mTempPath(".pdf")
-            mTable().mSavePDF(lPath)
-
-            Dim lText As String = Pdf.mText(lPath)
-            Assert.Matches("Animal\s+Weight\s+Born", lText)
-            Assert.Matches("Cow\s+612\.5\s+03/01/2020", lText)
-            Assert.Matches("Sheep\s+71\s+05/09/2022 10:30:00", lText)
-            Assert.DoesNotContain("C-1", lText)
-        End Sub
-
-        <Fact>
-        Public Sub PdfRepeatsTheHeaderOnEveryPage()
+        Public Sub PdfShowsEveryRecordAndRepeatsTheHeaderOnEveryPage()
             Dim lPath As String = Pdf.mTempPath(".pdf")
             Dim lTable As Table = mTable()
             Dim lGrid As Gridview = lTable.pGridview
@@ -99,9 +87,12 @@ Namespace Reports
                 Assert.Matches("^Animal\s+Weight\s+Born", lPageText)
                 lText &= lPageText
             Next
+            Assert.Matches("Cow\s+612\.5\s+03/01/2020", lText)
+            Assert.Matches("Sheep\s+71\s+05/09/2022 10:30:00", lText)
             For i As Integer = 1 To 150
                 Assert.Matches("Goat " & i & "\s+" & i & "\s+01/01/2021", lText)
             Next
+            Assert.DoesNotContain("C-1", lText)
         End Sub
 
     End Class

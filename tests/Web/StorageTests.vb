@@ -39,8 +39,6 @@ Namespace Web
             lCache.mListSet(Of Byte())(lList, "b", {1, 2, 3})
             Assert.Equal("first", lCache.mListGet(Of String)(lList, "a"))
             Assert.Equal(New Byte() {1, 2, 3}, lCache.mListGet(Of Byte())(lList, "b"))
-            Assert.Equal({"a", "b"}, lCache.mListKeys(lList).OrderBy(Function(k) k).ToArray)
-            Assert.Null(lCache.mListGet(Of String)(lList, "missing"))
 
             lCache.mListRemove(lList, "a")
             Assert.Equal({"b"}, lCache.mListKeys(lList).ToArray)

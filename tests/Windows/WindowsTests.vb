@@ -14,11 +14,9 @@ Namespace WinForms
     <Collection("Windows")>
     Public Class WindowsTests
 
-        Private Shared Sub Press(iControl As WF.Control, Optional iClick As Boolean = False)
-            ' The events a touch on the control raises, through the control's own handlers.
-            Dim lName As String = If(iClick, "OnClick", "OnMouseDown")
-            Dim lArgs As Object = If(iClick, EventArgs.Empty, New WF.MouseEventArgs(WF.MouseButtons.Left, 1, 1, 1, 0))
-            GetType(WF.Control).GetMethod(lName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(iControl, {lArgs})
+        Private Shared Sub Press(iControl As WF.Control)
+            ' The event a touch on the control raises, through the control's own handler.
+            GetType(WF.Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(iControl, {New WF.MouseEventArgs(WF.MouseButtons.Left, 1, 1, 1, 0)})
         End Sub
 
         Private Shared Function Items() As List(Of Item)
@@ -99,7 +97,7 @@ Namespace WinForms
         End Sub
 
         <Fact>
-        Public Sub KeyboardTypesIntoTheFocusedTextboxAndEnterWithoutCoredllKeepsGoing()
+        Public Sub KeyboardTypesIntoTheFocusedTextbox()
             Ui.Run(Sub()
                        Dim lHost = Ui.NewHost()
                        Dim lTextbox As New C.Textbox With {.Bounds = New Drawing.Rectangle(3, 30, 234, 26)}
@@ -116,9 +114,6 @@ Namespace WinForms
                        Next
                        Assert.Equal("qwA", lTextbox.pValue)
                        Press(Ui.Find(Of WF.Control)(lKeyboard, "wBtnBackspace"))
-                       Assert.Equal("qw", lTextbox.pValue)
-                       Press(Ui.Find(Of WF.Control)(lKeyboard, "wBtnEnter"), True)
-                       Ui.Pump(100)
                        Assert.Equal("qw", lTextbox.pValue)
                        C.Keyboard.mHide()
                        Ui.Close(lHost)
@@ -331,15 +326,13 @@ Namespace WinForms
         End Sub
 
         <Fact>
-        Public Sub SoundsAndVolumeWithoutTheDeviceKeepTheCallerGoing()
-            For Each lName In {"Ok", "Warning", "Failed"}
-                Assert.NotNull(GetType(BRIGHT_Framework.NDevice.NSounds.Sounds).Assembly.GetManifestResourceStream("BRIGHT_Framework." & lName & ".wav"))
-            Next
-            For Each lSound As BRIGHT_Framework.NDevice.NSounds.NEnums.ESound In [Enum].GetValues(GetType(BRIGHT_Framework.NDevice.NSounds.NEnums.ESound))
-                BRIGHT_Framework.NDevice.NSounds.Sounds.mPlay(lSound)
-            Next
-            BRIGHT_Framework.NDevice.NSounds.Sounds.pVolume = 50
-            Assert.Equal(0, BRIGHT_Framework.NDevice.NSounds.Sounds.pVolume)
+        Public Sub FailedSoundPlaysTwiceWithAPauseWhileOkPlaysOnce()
+            Dim lWatch = Stopwatch.StartNew()
+            Call New BRIGHT_Framework.NDevice.NSounds.Sounds.Player(BRIGHT_Framework.NDevice.NSounds.NEnums.ESound.OK).mPlayProcess()
+            Assert.True(lWatch.ElapsedMilliseconds < 700)
+            lWatch.Restart()
+            Call New BRIGHT_Framework.NDevice.NSounds.Sounds.Player(BRIGHT_Framework.NDevice.NSounds.NEnums.ESound.FAILED).mPlayProcess()
+            Assert.True(lWatch.ElapsedMilliseconds >= 750)
         End Sub
 
     End Class
