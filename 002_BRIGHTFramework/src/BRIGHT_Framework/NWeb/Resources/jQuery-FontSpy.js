@@ -1,1 +1,0 @@
-/* jQuery-FontSpy: an outside library, not shipped; the framework's plain scripts use the browser's DOM instead. */

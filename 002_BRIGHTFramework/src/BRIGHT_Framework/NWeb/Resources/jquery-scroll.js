@@ -1,1 +1,0 @@
-/* jquery-scroll: an outside library, not shipped; the framework's plain scripts use the browser's DOM instead. */
