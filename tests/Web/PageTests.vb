@@ -16,6 +16,7 @@ Namespace Web
             Assert.Contains("BSGlobal", lScripts)
             Assert.Contains("sGridviewTable", lScripts)
             Assert.Contains(".sDefaultHide", lScripts)
+            Assert.Contains("jQuery v1.11.2", lScripts)
         End Sub
 
         <Fact>
