@@ -126,32 +126,16 @@ Namespace BRIGHT_Framework.NWeb.NControls.NLoader
         Private Sub mUpdateSlider()
             MyBase.pStyle = _style.pGroup
 
-            ' The whole string becomes one value of the background key. It renders as a solid
-            ' colour followed by a chain of background declarations, and the browser keeps the
-            ' last one it understands. The gradient runs from pSliderBackgroundColorUntil at the
-            ' top to pSliderBackgroundColorFrom at the bottom.
-            Dim lSliderBackgroundCSS As String = _style.pSliderBackgroundColorFrom & ";"
-            lSliderBackgroundCSS &= "background: -webkit-gradient(linear, 0 0, 0 bottom, from(" & _style.pSliderBackgroundColorUntil & "), to(" & _style.pSliderBackgroundColorFrom & "));"
-            lSliderBackgroundCSS &= "background: -webkit-linear-gradient(" & _style.pSliderBackgroundColorUntil & ", " & _style.pSliderBackgroundColorFrom & ");"
-            lSliderBackgroundCSS &= "background: -moz-linear-gradient(" & _style.pSliderBackgroundColorUntil & ", " & _style.pSliderBackgroundColorFrom & ");"
-            lSliderBackgroundCSS &= "background: -ms-linear-gradient(" & _style.pSliderBackgroundColorUntil & ", " & _style.pSliderBackgroundColorFrom & ");"
-            lSliderBackgroundCSS &= "background: -o-linear-gradient(" & _style.pSliderBackgroundColorUntil & ", " & _style.pSliderBackgroundColorFrom & ");"
-            lSliderBackgroundCSS &= "background: linear-gradient(" & _style.pSliderBackgroundColorUntil & ", " & _style.pSliderBackgroundColorFrom & ")"
-            _pnlSliderBackground.Style.Add("background", lSliderBackgroundCSS) 'IE9 and other non-ie browsers
+            ' One gradient only: Mono's CssStyleCollection can't read repeated "background"
+            ' declarations back from the view state on a postback. The gradient runs from
+            ' pSliderBackgroundColorUntil at the top to pSliderBackgroundColorFrom at the bottom.
+            _pnlSliderBackground.Style.Add("background", "linear-gradient(" & _style.pSliderBackgroundColorUntil & ", " & _style.pSliderBackgroundColorFrom & ")")
             _pnlSliderBackground.Style.Add("-pie-background", "linear-gradient(" & _style.pSliderBackgroundColorUntil & ", " & _style.pSliderBackgroundColorFrom & ")") 'IE<9 with PIE
             _pnlSliderBackground.Style.Add("filter", "progid:DXImageTransform.Microsoft.gradient( startColorstr='" & _style.pSliderBackgroundColorUntil & "', endColorstr='" & _style.pSliderBackgroundColorFrom & "',GradientType=0)") 'IE<9 without PIE (filter not support remove color transparency)
             _pnlSliderBackground.Style.Add("border-color", _style.pSliderBorderColor)
 
-            ' This is the same fallback chain for the bar itself. Its gradient colours are first
-            ' passed through ColorConverter.mGetColor with 10.
-            Dim lSliderContentCSS As String = _style.pSliderBackgroundColorUntil & ";"
-            lSliderContentCSS &= "background: -webkit-gradient(linear, 0 0, 0 bottom, from(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & "), to(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & "));"
-            lSliderContentCSS &= "background: -webkit-linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ");"
-            lSliderContentCSS &= "background: -moz-linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ");"
-            lSliderContentCSS &= "background: -ms-linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ");"
-            lSliderContentCSS &= "background: -o-linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ");"
-            lSliderContentCSS &= "background: linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ")"
-            _pnlSliderState.Style.Add("background", lSliderContentCSS) 'IE9 and other non-ie browsers
+            ' The bar's gradient, its colours first passed through ColorConverter.mGetColor with 10.
+            _pnlSliderState.Style.Add("background", "linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ")")
             _pnlSliderState.Style.Add("-pie-background", "linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ")") 'IE<9 with PIE
             _pnlSliderState.Style.Add("filter", "progid:DXImageTransform.Microsoft.gradient( startColorstr='" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & "', endColorstr='" & _style.pSliderBackgroundColorUntil & "',GradientType=0)") 'IE<9 without PIE (filter not support remove color transparency)
             _pnlSliderState.Style.Add("border-color", _style.pSliderBorderColor)

@@ -224,9 +224,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NMessage
         End Sub
 
         Private Sub mUpdateType()
-            ' A confirmation always turns on popup mode and shows Yes and No. The other types show
-            ' OK only when the message is already a popup. NOTSET has no case, so style, icon and
-            ' buttons keep their earlier values.
+            ' A confirmation always turns on popup mode and shows Yes and No instead of OK. The
+            ' other types hide Yes and No and show OK only when the message is already a popup.
+            ' NOTSET has no case, so style, icon and buttons keep their earlier values.
             Select Case _type
                 Case NEnums.EMessageType.CONFIRM
                     MyBase.pStyle = _style.pGroupConfirm
@@ -234,18 +234,22 @@ Namespace BRIGHT_Framework.NWeb.NControls.NMessage
                     _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.MessageConfirm.png")
                     _ttdNavigationYes.Visible = True
                     _ttdNavigationNo.Visible = True
+                    _ttdNavigationOk.Visible = False
                 Case NEnums.EMessageType.FAILED
                     MyBase.pStyle = _style.pGroupFailed
                     _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.MessageFailed.png")
                     _ttdNavigationOk.Visible = pIsPopupYN
+                    _ttdNavigationYes.Visible = False : _ttdNavigationNo.Visible = False
                 Case NEnums.EMessageType.INFORMATION
                     MyBase.pStyle = _style.pGroupInformation
                     _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.MessageInformation.png")
                     _ttdNavigationOk.Visible = pIsPopupYN
+                    _ttdNavigationYes.Visible = False : _ttdNavigationNo.Visible = False
                 Case NEnums.EMessageType.WARNING
                     MyBase.pStyle = _style.pGroupWarning
                     _imgIcon.ImageUrl = NGeneral.Image.mGetHtmlUrl(Page, "BRIGHT_Framework.MessageWarning.png")
                     _ttdNavigationOk.Visible = pIsPopupYN
+                    _ttdNavigationYes.Visible = False : _ttdNavigationNo.Visible = False
             End Select
         End Sub
 

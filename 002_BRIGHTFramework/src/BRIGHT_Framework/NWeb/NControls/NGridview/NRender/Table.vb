@@ -126,9 +126,8 @@ Public Class Table
 #Region " Methods - Public "
 
   ''' <summary>
-  ''' RowCount is always the full row count, not the filtered count. iFilter is compared against
-  ''' lowercased cell text, so callers must pass it lowercase. iGroupIndexes must not be Nothing
-  ''' when any row has a parent.
+  ''' RowCount is always the full row count, not the filtered count. iFilter and the cell text are
+  ''' compared in lower case. iGroupIndexes must not be Nothing when any row has a parent.
   ''' </summary>
   Public Sub mGetJSON(iJson As JsonTextWriter, Optional iWithObject As Boolean = True, Optional iIndexFrom As Long = -1, Optional iIndexCount As Long = -1, Optional iFilter As String = Nothing, Optional iGroupIndexes As Integer() = Nothing)
 
@@ -226,7 +225,7 @@ Public Class Table
       If oRow.pRowType = BRIGHT_Framework.NControls.NGridview.NEnums.ERowType.RECORD AndAlso Not String.IsNullOrEmpty(iFilter) Then
 
         ' Skip, because the content does not yet meet the filter
-        If Not String.Join(vbNewLine, oRow.pCells.Where(Function(q) q.pContentValue IsNot Nothing).[Select](Function(q) q.pContentValue)).ToLower.Contains(iFilter) Then
+        If Not String.Join(vbNewLine, oRow.pCells.Where(Function(q) q.pContentValue IsNot Nothing).[Select](Function(q) q.pContentValue)).ToLower.Contains(iFilter.ToLower) Then
           Continue For
         End If
 

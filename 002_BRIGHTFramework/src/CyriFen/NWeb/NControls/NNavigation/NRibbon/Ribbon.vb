@@ -100,19 +100,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon
       _pnlNavigationRight.Attributes.Add("bs-id", "navigation-right")
     End Sub
     Private Sub mUpdateColor()
-      ' The first segment is the plain Until colour, used as a fallback. Further complete
-      ' "background:" declarations follow in the same value, and the last has no trailing ";". For
-      ' example, From "#fff" and Until "#ccc" give "#ccc;background:
-      ' -webkit-gradient(...);...;background: linear-gradient(#fff, #ccc)".
-      Dim lNewBackgroundColor As String = _style.pBackgroundColorUntil + ";"
-      lNewBackgroundColor += "background: -webkit-gradient(linear, 0 0, 0 bottom, from(" + _style.pBackgroundColorFrom + "), to(" + _style.pBackgroundColorUntil + "));"
-      lNewBackgroundColor += "background: -webkit-linear-gradient(" + _style.pBackgroundColorFrom + ", " + _style.pBackgroundColorUntil + ");"
-      lNewBackgroundColor += "background: -moz-linear-gradient(" + _style.pBackgroundColorFrom + ", " + _style.pBackgroundColorUntil + ");"
-      lNewBackgroundColor += "background: -ms-linear-gradient(" + _style.pBackgroundColorFrom + ", " + _style.pBackgroundColorUntil + ");"
-      lNewBackgroundColor += "background: -o-linear-gradient(" + _style.pBackgroundColorFrom + ", " + _style.pBackgroundColorUntil + ");"
-      lNewBackgroundColor += "background: linear-gradient(" + _style.pBackgroundColorFrom + ", " + _style.pBackgroundColorUntil + ")"
-
-      MyBase.Style.Add("background", lNewBackgroundColor)
+      ' One gradient only: Mono's CssStyleCollection can't read repeated "background"
+      ' declarations back from the view state on a postback.
+      MyBase.Style.Add("background", "linear-gradient(" + _style.pBackgroundColorFrom + ", " + _style.pBackgroundColorUntil + ")")
       ' The same gradient is repeated for renderers that honour -pie-background or the gradient
       ' filter instead of linear-gradient.
       MyBase.Style.Add("-pie-background", "linear-gradient(" + _style.pBackgroundColorFrom + ", " + _style.pBackgroundColorUntil + ")")
