@@ -1,1 +1,11 @@
-/* BSEvent: no client behaviour of its own in this plain form; the server-rendered control posts back as it is. */
+/* BSEvent: mCancel stops an event (its default action and its way up the page) and gives false,
+   so a button's custom script "return BSEvent.mCancel(event);" ends the click there. */
+var BSEvent = {
+    mCancel: function (iEvent) {
+        if (iEvent) {
+            iEvent.preventDefault();
+            iEvent.stopPropagation();
+        }
+        return false;
+    }
+};

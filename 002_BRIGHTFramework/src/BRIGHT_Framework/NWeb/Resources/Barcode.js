@@ -1,1 +1,1 @@
-/* Barcode: no client behaviour of its own in this plain form; the server-rendered control posts back as it is. */
+/* Barcode: no client behaviour of its own: the label's text is drawn in the Code128 font the page declares (its font files are not among the project's files, so the text shows in the page's font). */

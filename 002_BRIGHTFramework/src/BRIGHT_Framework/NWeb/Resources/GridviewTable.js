@@ -1,1 +1,1 @@
-/* GridviewTable: no client behaviour of its own in this plain form; the server-rendered control posts back as it is. */
+/* GridviewTable: drawn by Gridview.js (table, rows, cells and their tooltips from the grid handler's JSON). */

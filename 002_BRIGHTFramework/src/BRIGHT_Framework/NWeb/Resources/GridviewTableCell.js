@@ -1,1 +1,1 @@
-/* GridviewTableCell: no client behaviour of its own in this plain form; the server-rendered control posts back as it is. */
+/* GridviewTableCell: drawn by Gridview.js (table, rows, cells and their tooltips from the grid handler's JSON). */

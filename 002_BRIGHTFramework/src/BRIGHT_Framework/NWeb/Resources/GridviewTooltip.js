@@ -1,1 +1,1 @@
-/* GridviewTooltip: no client behaviour of its own in this plain form; the server-rendered control posts back as it is. */
+/* GridviewTooltip: drawn by Gridview.js (table, rows, cells and their tooltips from the grid handler's JSON). */
