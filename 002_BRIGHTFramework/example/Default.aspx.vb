@@ -1,5 +1,6 @@
 ''' <summary>
-''' The example page: a menu, a message, a form group with two validated fields and a save button.
+''' The example page: a loader, a menu, a ribbon, a message, a form group with its fields and a save
+''' button, and a grid.
 ''' </summary>
 Public Class [Default]
     Inherits BRIGHT_Framework.NWeb.NControls.NPage.Page
@@ -7,8 +8,11 @@ Public Class [Default]
     Protected WithEvents btnSave As BRIGHT_Framework.NWeb.NControls.NNavigation.NButton.Button
     Protected txtName As BRIGHT_Framework.NWeb.NControls.NForm.NField.Textbox
     Protected numPrice As BRIGHT_Framework.NWeb.NControls.NForm.NField.Number
-    Protected msgResult As BRIGHT_Framework.NWeb.NControls.NMessage.Message
+    Protected lstColours As BRIGHT_Framework.NWeb.NControls.NForm.NField.List
+    Protected filPhoto As BRIGHT_Framework.NWeb.NControls.NForm.NField.File
+    Protected WithEvents msgResult As BRIGHT_Framework.NWeb.NControls.NMessage.Message
     Protected mnuMain As BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.Menu
+    Protected WithEvents rbnMain As BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.Ribbon
     Protected grdArticles As BRIGHT_Framework.NWeb.NControls.NGridview.Gridview
 
     Public Class Article
@@ -16,7 +20,15 @@ Public Class [Default]
         Public Property Price As Decimal
     End Class
 
+    Protected Overrides Sub OnInit(e As EventArgs)
+        For Each lColour In {"Red", "Green", "Blue"}
+            lstColours.mAdd(lColour, lColour)
+        Next
+        MyBase.OnInit(e)
+    End Sub
+
     Protected Overrides Sub OnLoad(e As EventArgs)
+        pEnableKeepAlive = True
         If mnuMain.pItems.Count = 0 Then
             mnuMain.pItems.Add(New BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels.Item With {.pTitleCustom = "Articles", .pUrl = "~/Default.aspx", .pActive = True})
             mnuMain.pItems.Add(New BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels.Item With {.pTitleCustom = "Help", .pUrl = "~/Default.aspx#help"})
@@ -34,10 +46,22 @@ Public Class [Default]
         Dim lErrors As New List(Of Exception)
         lErrors.AddRange(txtName.mValidate())
         lErrors.AddRange(numPrice.mValidate())
+        lErrors.AddRange(filPhoto.mValidate())
         If lErrors.Count = 0 Then
-            msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.INFORMATION, "Saved " & txtName.pValue)
+            Dim lSaved As String = "Saved " & txtName.pValue
+            If lstColours.pValue.Count > 0 Then lSaved &= ", colours " & String.Join(" ", lstColours.pValue.Cast(Of Object)) & If(TypeOf lstColours.pSelected Is String, " (selected " & CStr(lstColours.pSelected) & ")", "")
+            If filPhoto.pValue.Count > 0 Then lSaved &= ", photo " & String.Join(" ", filPhoto.pValue.Values)
+            msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.INFORMATION, lSaved)
         Else
             msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.FAILED, String.Join(" ", lErrors.Select(Function(e) e.Message)))
         End If
+    End Sub
+
+    Private Sub hRibbon(iSender As Object, iEventArgs As EventArgs) Handles rbnMain.Click
+        msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.CONFIRM, "Delete the article?")
+    End Sub
+
+    Private Sub hYes(iSender As Object, iEventArgs As EventArgs) Handles msgResult.eYes
+        msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.INFORMATION, "Deleted")
     End Sub
 End Class

@@ -56,18 +56,28 @@ Namespace Web
         ''' <summary>Loads the page, then posts it back as a browser does when iButton is clicked, with iFields filled in.</summary>
         Public Shared Function mPostBack(iButton As String, ParamArray iFields As String()) As HttpWebResponse
             Dim lCookies As New CookieContainer
-            Dim lPage As String = mText(mRequest("/Default.aspx", "demo:demo", Nothing, lCookies))
-            Dim lForm As New Dictionary(Of String, String)
-            For Each lInput As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(lPage, "<input([^>]*)>")
-                Dim lName = Text.RegularExpressions.Regex.Match(lInput.Value, "name=""([^""]*)""")
-                Dim lValue = Text.RegularExpressions.Regex.Match(lInput.Value, "value=""([^""]*)""")
-                If lName.Success AndAlso Not lInput.Value.Contains("type=""submit""") Then lForm(lName.Groups(1).Value) = Net.WebUtility.HtmlDecode(lValue.Groups(1).Value)
-            Next
+            Return mPostBackFrom(mText(mRequest("/Default.aspx", "demo:demo", Nothing, lCookies)), lCookies, iButton, iFields)
+        End Function
+
+        ''' <summary>Posts iPage (in the session of iCookies) back as a browser does when iButton is clicked, with iFields filled in.</summary>
+        Public Shared Function mPostBackFrom(iPage As String, iCookies As CookieContainer, iButton As String, ParamArray iFields As String()) As HttpWebResponse
+            Dim lForm = mFields(iPage)
             For Each lField In iFields
                 lForm(lField.Split({"="c}, 2)(0)) = lField.Split({"="c}, 2)(1)
             Next
             lForm(iButton) = ""
-            Return mRequest("/Default.aspx", "demo:demo", String.Join("&", lForm.Select(Function(f) Uri.EscapeDataString(f.Key) & "=" & Uri.EscapeDataString(f.Value))), lCookies)
+            Return mRequest("/Default.aspx", "demo:demo", String.Join("&", lForm.Select(Function(f) Uri.EscapeDataString(f.Key) & "=" & Uri.EscapeDataString(f.Value))), iCookies)
+        End Function
+
+        ''' <summary>The fields a browser posts from iPage: its named inputs, but no buttons and no file inputs.</summary>
+        Public Shared Function mFields(iPage As String) As Dictionary(Of String, String)
+            Dim lForm As New Dictionary(Of String, String)
+            For Each lInput As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(iPage, "<input([^>]*)>")
+                Dim lName = Text.RegularExpressions.Regex.Match(lInput.Value, "name=""([^""]*)""")
+                Dim lValue = Text.RegularExpressions.Regex.Match(lInput.Value, "value=""([^""]*)""")
+                If lName.Success AndAlso Not Text.RegularExpressions.Regex.IsMatch(lInput.Value, "type=""(submit|button|image|file)""") Then lForm(lName.Groups(1).Value) = Net.WebUtility.HtmlDecode(lValue.Groups(1).Value)
+            Next
+            Return lForm
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
