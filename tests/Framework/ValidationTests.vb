@@ -6,8 +6,8 @@ Namespace Framework
 
         <Fact>
         Public Sub RelationNumberBtwChecksCountryAndDigits()
-            Assert.True(RelationNumberBtw.mIsValid("NL123456781B01"))
-            Assert.False(RelationNumberBtw.mIsValid("NL123456789B01"))
+            Assert.True(RelationNumberBtw.mIsValid("NL123456782B01"))
+            Assert.False(RelationNumberBtw.mIsValid("NL123456781B01"))
             Assert.False(RelationNumberBtw.mIsValid("XX123456781B01"))
             Assert.False(RelationNumberBtw.mIsValid("NL12"))
         End Sub

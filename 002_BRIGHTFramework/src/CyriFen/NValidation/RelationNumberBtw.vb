@@ -71,10 +71,9 @@ ErrorHandler:
         And (Mid$(In_BtwNr, 3, 3) <> "000") _
         And (Right$(In_BtwNr, 2) <> "00") _
         And (Mid$(In_BtwNr, 12, 1) = "B") Then
-        ' Digits 3 to 10 are weighted 9 down to 2, then 11 is added, and the total must divide
-        ' evenly by digit 11. For NL123456789B01 this is 156 + 11 = 167, and 167 Mod 9 = 5, so it
-        ' fails. A 0 at position 11 makes the Double Mod return NaN, which never equals 0.
-        If ((9 * Val(Mid(In_BtwNr, 3, 1))) + (8 * Val(Mid(In_BtwNr, 4, 1))) + (7 * Val(Mid(In_BtwNr, 5, 1))) + (6 * Val(Mid(In_BtwNr, 6, 1))) + (5 * Val(Mid(In_BtwNr, 7, 1))) + (4 * Val(Mid(In_BtwNr, 8, 1))) + (3 * Val(Mid(In_BtwNr, 9, 1))) + (2 * Val(Mid(In_BtwNr, 10, 1))) + 11) Mod Val(Mid(In_BtwNr, 11, 1)) = 0 Then
+        ' Digits 3 to 10 are weighted 9 down to 2, less digit 11, and the total must divide
+        ' evenly by 11. For NL123456782B01 this is 156 - 2 = 154 = 14 * 11.
+        If ((9 * Val(Mid(In_BtwNr, 3, 1))) + (8 * Val(Mid(In_BtwNr, 4, 1))) + (7 * Val(Mid(In_BtwNr, 5, 1))) + (6 * Val(Mid(In_BtwNr, 6, 1))) + (5 * Val(Mid(In_BtwNr, 7, 1))) + (4 * Val(Mid(In_BtwNr, 8, 1))) + (3 * Val(Mid(In_BtwNr, 9, 1))) + (2 * Val(Mid(In_BtwNr, 10, 1))) - Val(Mid(In_BtwNr, 11, 1))) Mod 11 = 0 Then
 
           BS_ControleBtwNr_NL = True
 

@@ -45,10 +45,14 @@ Namespace BRIGHT_Framework.NReport.NControls
             If pSize.pHeight Is Nothing Then
                 pSize.pHeight = mGetContentSize.pHeight
             End If
-            ' The height is capped at the document height, whether it was set explicitly or taken
-            ' from the content.
-            If (pSize.pHeight > pDocument.pHeight.pValue) Then
-                pSize.pHeight = pDocument.pHeight.pValue
+            ' The height is capped at the room the document leaves under the controls above the
+            ' table, whether it was set explicitly or taken from the content.
+            Dim lAbove As Decimal = 0
+            If TypeOf pParent Is NInterfaces.ICollection AndAlso CType(pParent, NInterfaces.ICollection).pRepeatDirection = ERepeatDirection.VERTICAL Then
+                lAbove = CType(pParent, NInterfaces.ICollection).pControls.TakeWhile(Function(p) p IsNot Me).Sum(Function(p) p.pSize.pHeight.Value)
+            End If
+            If (pSize.pHeight > pDocument.pHeight.pValue - lAbove) Then
+                pSize.pHeight = pDocument.pHeight.pValue - lAbove
             End If
         End Sub
 
