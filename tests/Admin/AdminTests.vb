@@ -1,5 +1,6 @@
 Imports System.Threading
 Imports RenvoRa
+Imports ERequestAction = BriroVia.NData.NEnums.ERequestAction
 Imports C = BRIGHT_Framework.NWindows.NControls
 Imports WF = System.Windows.Forms
 
@@ -12,7 +13,10 @@ Namespace Admin
     <Collection("Server")>
     Public Class AdminTests
 
+        Private ReadOnly _server As Server4.ServerFixture
+
         Public Sub New(iServer As Server4.ServerFixture)
+            _server = iServer
             ' As Login stores them, beside the program; the server runs without SSL. Here the server
             ' shares that Settings.ini, and applies [Hosting] when it first loads its settings.
             NApplication.Settings.pServerAddress = "127.0.0.1"
@@ -40,14 +44,114 @@ Namespace Admin
                             End Sub)
         End Sub
 
+        ''' <summary>Answers the next message box titled iTitle with its button iButton (Mono's texts), once it shows; iSeen gets its title.</summary>
+        Private Shared Sub mAnswer(iTitle As String, iButton As String, iSeen As List(Of String))
+            WinForms.Ui.Later(100, Sub()
+                                       For lTry = 1 To 100
+                                           Dim lBox = WF.Application.OpenForms.Cast(Of WF.Form).FirstOrDefault(Function(q) q.Visible AndAlso q.Text = iTitle)
+                                           If lBox IsNot Nothing Then
+                                               iSeen.Add(lBox.Text)
+                                               lBox.Controls.OfType(Of WF.Button).First(Function(q) q.Text = iButton).PerformClick()
+                                               Return
+                                           End If
+                                           WinForms.Ui.Pump(100)
+                                       Next
+                                   End Sub)
+        End Sub
+
+        ''' <summary>The program's end closes every window and is not run twice; the next test starts the program anew.</summary>
+        Private Shared Sub mStartAnew()
+            GetType(BRIGHT_Framework.NWindows.NForms.Handler).GetField("_closing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
+        End Sub
+
         <Fact>
-        Public Sub LoginConnectsWithTheCredentialsTheServerChecksAndFailsWhereNoServerIs()
-            Assert.True(NApplication.Memory.pClient(True).mConnect())
+        Public Sub StartShowsTheSplashThenLoginAndWithMonitorConnectsAtOnce()
+            ' Sub Main as the program starts: the splash leads to Login, and its closing ends the program.
+            mOnUi(Sub()
+                      Dim lShown As WF.Form = Nothing
+                      Dim lTimer As New WF.Timer With {.Interval = 200, .Tag = 0}
+                      AddHandler lTimer.Tick, Sub()
+                                                  lTimer.Tag += 1
+                                                  If TypeOf BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent() Is NWindows.Login OrElse lTimer.Tag > 300 Then
+                                                      lTimer.Stop()
+                                                      lShown = BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent()
+                                                      BRIGHT_Framework.NWindows.NForms.Handler.mGetForm(Of NWindows.Index)().Close()
+                                                  End If
+                                              End Sub
+                      lTimer.Start()
+                      NApplication.Program.Main()
+                      Assert.IsType(Of NWindows.Login)(lShown)
+                  End Sub)
+            ' With /monitor it connects at once to the server its Settings.ini names and shows Monitor.
+            Dim lRequests = Function(iFrom As Integer) _server.pIndex.mAgentGetRequests(_server.mSign(New BriroVia.NActions.NAgentGetRequests.NModels.Request With {.pFromSerialno = iFrom})).pRequests
+            Dim lFrom = lRequests(0).Max(Function(q) q.pSerialno)
+            Using lProgram = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RenvoRa.exe") & """ /monitor") With {.UseShellExecute = False})
+                Try
+                    ' Connected, the Monitor window loads and asks for the settings (these tests' calls ask for requests only).
+                    Dim lSeen As ERequestAction() = {}
+                    For lTry = 1 To 90
+                        lSeen = lRequests(lFrom).Select(Function(q) q.pAction).ToArray
+                        If lSeen.Contains(ERequestAction.AGENT_GETSETTINGS) Then Exit For
+                        Thread.Sleep(1000)
+                    Next
+                    Assert.Contains(ERequestAction.AGENT_GETSETTINGS, lSeen)
+                Finally
+                    lProgram.Kill()
+                End Try
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub LoginConnectsToTheAddressAndPortTypedInItAndCancelEndsTheProgram()
             NApplication.Settings.pServerPort = "5209"
             Try
-                Assert.False(NApplication.Memory.pClient(True).mConnect())
+                mOnUi(Sub()
+                          Dim lLogin = WinForms.Ui.NewHost().mGoTo(Of NWindows.Login)()
+                          Assert.Equal("5209", mFind(Of WF.TextBox)(lLogin, "wTxtPortValue").Text)
+                          ' No server answers there: a message says so and Login stays.
+                          Dim lSeen As New List(Of String)
+                          mAnswer(ValteVio.Language.GENERAL_FAILED, "OK", lSeen)
+                          mFind(Of C.Button)(lLogin, "wBtnLogin").mClick(False)
+                          Assert.Equal({ValteVio.Language.GENERAL_FAILED}, lSeen)
+                          Assert.Same(lLogin, BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent())
+
+                          mFind(Of WF.TextBox)(lLogin, "wTxtPortValue").Text = "5201"
+                          mFind(Of C.Button)(lLogin, "wBtnLogin").mClick(False)
+                          Assert.IsType(Of NWindows.Menu)(BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent())
+                          Assert.Equal("5201", NApplication.Settings.pServerPort)
+
+                          lLogin = CType(BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent(), BRIGHT_Framework.NWindows.NForms.Form).mGoTo(Of NWindows.Login)()
+                          mFind(Of C.Button)(lLogin, "wBtnCancel").mClick(False)
+                          Assert.True(lLogin.IsDisposed)
+                      End Sub)
             Finally
+                mStartAnew()
                 NApplication.Settings.pServerPort = "5201"
+            End Try
+        End Sub
+
+        <Fact>
+        Public Sub MenuLeadsToItsWindowsAndExitsOnlyAfterYes()
+            Try
+                mOnUi(Sub()
+                          Dim lMenu = WinForms.Ui.NewHost().mGoTo(Of NWindows.Menu)()
+                          For Each lButton In {"wBtnMonitor", "wBtnClients", "wBtnSettings", "wBtnAbout"}
+                              mFind(Of C.Button)(lMenu, lButton).mClick(False)
+                              Assert.Equal(lButton.Substring(4), BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent().GetType.Name)
+                              lMenu = CType(BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent(), BRIGHT_Framework.NWindows.NForms.Form).mGoTo(Of NWindows.Menu)()
+                          Next
+                          Dim lSeen As New List(Of String)
+                          mAnswer(ValteVio.Language.BRIGHT_GUI_CLOSE, "No", lSeen)
+                          mFind(Of C.Button)(lMenu, "wBtnExit").mClick(False)
+                          Assert.Equal(1, lSeen.Count)
+                          Assert.False(lMenu.IsDisposed)
+                          mAnswer(ValteVio.Language.BRIGHT_GUI_CLOSE, "Yes", lSeen)
+                          mFind(Of C.Button)(lMenu, "wBtnExit").mClick(False)
+                          Assert.Equal(2, lSeen.Count)
+                          Assert.True(lMenu.IsDisposed)
+                      End Sub)
+            Finally
+                mStartAnew()
             End Try
         End Sub
 
@@ -106,7 +210,8 @@ Namespace Admin
                       Assert.Contains(CType(lClients.DataSource, IEnumerable).Cast(Of Object), Function(q) CallByName(q, "pGuid", CallType.Get) = lClient.pClientGUID)
                       Assert.Equal(GetType(BriroVia.Index).Assembly.GetName.Version.ToString, mFind(Of WF.Label)(lHost.mGoTo(Of NWindows.About)(), "wLblServerValue").Text)
                       Dim lDatabases = mFind(Of C.Grid)(lHost.mGoTo(Of NWindows.NSettings.Databases)(), "wDgrOverview")
-                      Assert.Equal(lClient.mGetDatabases().Count, CType(lDatabases.DataSource, IList).Count)
+                      ' The data sources copied into the registry before the server started (ServerFixture).
+                      Assert.Contains(CType(lDatabases.DataSource, IEnumerable).Cast(Of Object), Function(q) CallByName(q, "pName", CallType.Get) = "BrightTest")
                   End Sub)
         End Sub
 
@@ -182,24 +287,51 @@ Namespace Admin
         End Sub
 
         <Fact>
-        Public Sub DiagnosticShowsWhatItFindsOfTheServiceAndTheFirewall()
-            mOnUi(Sub()
-                      Dim lDiagnostic = WinForms.Ui.NewHost().mGoTo(Of NWindows.Diagnostic)()
-                      ' Mono lists no services and has no firewall object: both read as not found.
-                      Assert.Equal(ValteVio.Language.COMMUNICATION_FAILED_SERVICENOTFOUND.Replace("[SERVICE]", "BRIGHT-Net"), mFind(Of WF.Label)(lDiagnostic, "wLblServiceState").Text)
-                      Assert.Equal(ValteVio.Language.COMMUNICATION_FAILED_FIREWALLNOTFOUND.Replace("[SERVICE]", "BRIGHT-Net"), mFind(Of WF.Label)(lDiagnostic, "wLblFirewallState").Text)
-                  End Sub)
+        Public Sub DiagnosticProbesTheAddressAndPortTypedInLogin()
+            ' Mono's service pages are WSDL; a page of the .NET kind, naming svcutil.exe, answers on 5206 instead.
+            Dim lListener As New Net.HttpListener
+            lListener.Prefixes.Add("http://127.0.0.1:5206/")
+            lListener.Start()
+            Task.Run(Sub()
+                     While lListener.IsListening
+                         Try
+                             Dim lContext = lListener.GetContext()
+                             Dim lPage = Text.Encoding.UTF8.GetBytes("svcutil.exe http://127.0.0.1:5206" & lContext.Request.Url.AbsolutePath & "?wsdl")
+                             lContext.Response.OutputStream.Write(lPage, 0, lPage.Length)
+                             lContext.Response.Close()
+                         Catch ex As Net.HttpListenerException
+                         End Try
+                     End While
+                 End Sub)
+            Try
+                mOnUi(Sub()
+                          Dim lLogin = WinForms.Ui.NewHost().mGoTo(Of NWindows.Login)()
+                          mFind(Of WF.TextBox)(lLogin, "wTxtPortValue").Text = "5206"
+                          mFind(Of C.Button)(lLogin, "wBtnDiagnostic").mClick(False)
+                          Dim lDiagnostic = BRIGHT_Framework.NWindows.NForms.Handler.mGetForm(Of NWindows.Diagnostic)()
+                          Assert.Equal({"Version 01 running without SSL", "Version 02 running without SSL", "Version 03+ running without SSL"},
+                                       {mFind(Of WF.Label)(lDiagnostic, "wLblVersion01State").Text, mFind(Of WF.Label)(lDiagnostic, "wLblVersion02State").Text, mFind(Of WF.Label)(lDiagnostic, "wLblVersion03State").Text})
+                          ' Mono lists no services and has no firewall object: both read as not found.
+                          Assert.Equal(ValteVio.Language.COMMUNICATION_FAILED_SERVICENOTFOUND.Replace("[SERVICE]", "BRIGHT-Net"), mFind(Of WF.Label)(lDiagnostic, "wLblServiceState").Text)
+                          Assert.Equal(ValteVio.Language.COMMUNICATION_FAILED_FIREWALLNOTFOUND.Replace("[SERVICE]", "BRIGHT-Net"), mFind(Of WF.Label)(lDiagnostic, "wLblFirewallState").Text)
+                      End Sub)
+            Finally
+                lListener.Stop()
+                NApplication.Settings.pServerPort = "5201"
+            End Try
         End Sub
 
         <Fact>
-        Public Sub LanguageSetsTheCultureWhoseTextsAreRead()
+        Public Sub LanguageSetsTheCultureOfTheTextsAndTheNumbers()
             Dim lCulture = Threading.Thread.CurrentThread.CurrentCulture, lUiCulture = Threading.Thread.CurrentThread.CurrentUICulture
             Try
                 ValteVio.NControllers.Language.mSet(ValteVio.NEnums.ELanguage.DE)
+                ' The texts are read in the UI culture, numbers written in the culture.
                 Assert.Equal("de-DE", ValteVio.NControllers.Language.mGetGlobalization().Name)
-                Assert.Equal("de-DE", Threading.Thread.CurrentThread.CurrentCulture.Name)
-                ' No German texts are shipped: the neutral ones stand in.
-                Assert.Equal("Log on", ValteVio.Language.GENERAL_LOGON)
+                Assert.Equal("1,5", 1.5D.ToString())
+                ValteVio.NControllers.Language.mSet(ValteVio.NEnums.ELanguage.EN)
+                Assert.Equal("en-GB", ValteVio.NControllers.Language.mGetGlobalization().Name)
+                Assert.Equal("1.5", 1.5D.ToString())
                 Assert.Equal("fr-FR", ValteVio.NControllers.Language.mGetGlobalization(ValteVio.NEnums.ELanguage.FR).Name)
             Finally
                 Threading.Thread.CurrentThread.CurrentCulture = lCulture

@@ -19,11 +19,18 @@ Namespace Server4
         Public ReadOnly pSession As String
 
         Public Sub New()
+            ' As the README says, the ODBC data sources go into Mono's registry before the server starts: a
+            ' process reads the registry once. The SQLite data source BrightTest is defined in /etc/odbc.ini by .ci/run.
+            Using lProgram = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "OdbcDataSources.exe") & """") With {.UseShellExecute = False})
+                lProgram.WaitForExit()
+            End Using
             Dim lSettings = NApplication.Memory.pSettings
             lSettings.pHostingAddress = "127.0.0.1"
             lSettings.pHostingPort = 5201
             lSettings.pHostingSsl = False
             NApplication.Memory.pServer = New BriroVia.Server
+            ' As the client library does: idle connections go before the server closes them (15 s).
+            Net.ServicePointManager.FindServicePoint(New Uri("http://127.0.0.1:5201/")).MaxIdleTime = 10000
             Assert.True(NApplication.Memory.pServer.mStart())
             pIndex = mChannel(Of IIndex)("")
             pSession = pIndex.mSessionOpen(mSign(New NSessionOpen.NModels.Request With {.pClientProduct = "Server4", .pClientVersion = "1.0", .pClientDealer = "Dealer", .pClientLicense = "Licence"})).pSessionGUID
@@ -120,8 +127,8 @@ Namespace Server4
 
                 lWeight = mWeigh(lRandom)
                 Assert.Equal(EResponseState.OK, lWeight.pState)
-                Assert.Equal(lWeight.pWeightGross, lWeight.pWeightNet)
-                Assert.InRange(lWeight.pWeightGross.Value, 0D, 320D)
+                Assert.Equal({0D, lWeight.pWeightGross.Value}, {lWeight.pWeightTare.Value, lWeight.pWeightNet.Value})
+                Assert.InRange(lWeight.pWeightGross.Value, 0.1D, 319.9D)
             Finally
                 lScale.Kill()
             End Try
@@ -192,10 +199,6 @@ Namespace Server4
 
         <Fact>
         Public Sub OdbcListsTheDataSourcesAndRunsTheTableActionsInOneTransaction()
-            ' The SQLite data source BrightTest is defined in /etc/odbc.ini by .ci/run; the stand-in copies its name into Mono's registry.
-            Using lProgram = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "OdbcDataSources.exe") & """") With {.UseShellExecute = False})
-                lProgram.WaitForExit()
-            End Using
             Assert.Contains(_index.mAgentGetDatabases(_server.mSign(New NAgentGetDatabases.NModels.Request)).pDatabases, Function(q) q.pName = "BrightTest")
 
             Dim lTable = "Item" & Guid.NewGuid.ToString("N")

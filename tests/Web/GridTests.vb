@@ -26,6 +26,7 @@ Namespace Web
         <Fact>
         Public Sub GridHandlerUnloadRemovesTheTable()
             Dim lGuid As String = mGuid()
+            Assert.Equal(61, CInt(JObject.Parse(WebHost.mText(WebHost.mRequest("/Grid.bs?guid=" & lGuid & "&from=0&count=3", "demo:demo")))("RowCount")))
             WebHost.mText(WebHost.mRequest("/Grid.bs?unload=" & lGuid, "demo:demo"))
             Assert.Equal("", WebHost.mText(WebHost.mRequest("/Grid.bs?guid=" & lGuid & "&from=0&count=3", "demo:demo")))
         End Sub

@@ -20,8 +20,13 @@ Namespace Web
         End Sub
 
         <Fact>
-        Public Sub PageHandlerAnswersTheKeepAlive()
-            Assert.Equal("{""Success"":true}", WebHost.mText(WebHost.mRequest("/Page.bs", "demo:demo", "cdt=1")))
+        Public Sub PageHandlerAnswersTheKeepAliveAndKeepsTheDeviceTypeInTheSession()
+            Dim lCookies As New CookieContainer
+            Assert.Contains("bs-settings-client-devicefixed=""false""", WebHost.mText(WebHost.mRequest("/Default.aspx", "demo:demo", Nothing, lCookies)))
+            Assert.Equal("{""Success"":true}", WebHost.mText(WebHost.mRequest("/Page.bs", "demo:demo", "cdt=3", lCookies)))
+            Dim lPage As String = WebHost.mText(WebHost.mRequest("/Default.aspx", "demo:demo", Nothing, lCookies))
+            Assert.Contains("bs-settings-client-devicefixed=""true""", lPage)
+            Assert.Contains("bs-settings-client-devicetype=""3""", lPage)
         End Sub
 
         <Fact>

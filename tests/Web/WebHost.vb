@@ -32,6 +32,8 @@ Namespace Web
         Public Shared Function mRequest(iPath As String, iCredentials As String, Optional iForm As String = Nothing, Optional iCookies As CookieContainer = Nothing) As HttpWebResponse
             Dim lRequest As HttpWebRequest = WebRequest.Create(ADDRESS & iPath)
             lRequest.Timeout = 60000
+            ' A new connection each time: the host's HttpListener closes idle ones after 15 s.
+            lRequest.KeepAlive = False
             lRequest.CookieContainer = If(iCookies, New CookieContainer)
             If iCredentials IsNot Nothing Then lRequest.Headers("Authorization") = "Basic " & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(iCredentials))
             If iForm IsNot Nothing Then

@@ -327,12 +327,29 @@ Namespace WinForms
 
         <Fact>
         Public Sub FailedSoundPlaysTwiceWithAPauseWhileOkPlaysOnce()
-            Dim lWatch = Stopwatch.StartNew()
-            Call New BRIGHT_Framework.NDevice.NSounds.Sounds.Player(BRIGHT_Framework.NDevice.NSounds.NEnums.ESound.OK).mPlayProcess()
-            Assert.True(lWatch.ElapsedMilliseconds < 700)
-            lWatch.Restart()
-            Call New BRIGHT_Framework.NDevice.NSounds.Sounds.Player(BRIGHT_Framework.NDevice.NSounds.NEnums.ESound.FAILED).mPlayProcess()
-            Assert.True(lWatch.ElapsedMilliseconds >= 750)
+            ' ALSA's default device, which Mono's SoundPlayer opens for each sound it plays, notes each opening in a file.
+            Dim lOpened = IO.Path.GetTempFileName(), lConfig = IO.Path.GetTempFileName()
+            IO.File.WriteAllText(lConfig, "pcm.!default { type file slave.pcm { type null } file ""|echo >> " & lOpened & "; cat > /dev/null"" format raw }")
+            Dim lBefore = Environment.GetEnvironmentVariable("ALSA_CONFIG_PATH")
+            Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", lConfig)
+            Dim lPlays = Function(iCount As Integer) As Integer
+                             For lTry = 1 To 50
+                                 If IO.File.ReadAllLines(lOpened).Length >= iCount Then Exit For
+                                 Threading.Thread.Sleep(100)
+                             Next
+                             Threading.Thread.Sleep(300)
+                             Return IO.File.ReadAllLines(lOpened).Length
+                         End Function
+            Try
+                Call New BRIGHT_Framework.NDevice.NSounds.Sounds.Player(BRIGHT_Framework.NDevice.NSounds.NEnums.ESound.OK).mPlayProcess()
+                Assert.Equal(1, lPlays(1))
+                Dim lWatch = Stopwatch.StartNew()
+                Call New BRIGHT_Framework.NDevice.NSounds.Sounds.Player(BRIGHT_Framework.NDevice.NSounds.NEnums.ESound.FAILED).mPlayProcess()
+                Assert.True(lWatch.ElapsedMilliseconds >= 750)
+                Assert.Equal(3, lPlays(3))
+            Finally
+                Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", lBefore)
+            End Try
         End Sub
 
     End Class

@@ -40,6 +40,9 @@ Namespace NCommunication
             If iTimeoutClose.HasValue Then lBinding.CloseTimeout = TimeSpan.FromSeconds(iTimeoutClose.Value)
 
             Dim lAddress As New EndpointAddress(String.Format("{0}://{1}:{2}/", If(lSsl, "https", "http"), _address, _port))
+            ' The server's HTTP listener closes a kept-alive connection after 15 s without a request; the
+            ' client lets its idle connections go sooner, so no call is sent on one the server is closing.
+            Net.ServicePointManager.FindServicePoint(lAddress.Uri).MaxIdleTime = 10000
             Return New IndexClient(lBinding, lAddress)
         End Function
 
