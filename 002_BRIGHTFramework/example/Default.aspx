@@ -22,6 +22,7 @@
       <bs:Button ID="btnSave" runat="server" Text="Save" pEnableSync="true" />
     </bs:Group>
     <bs:Gridview ID="grdArticles" runat="server" pFilterEnabledYN="true" pExportCsvEnabledYN="true" pExportXlsEnabledYN="true" pExportPdfEnabledYN="true" pExportTemp="~/Temp" />
+    <bs:Chartview ID="chtSales" runat="server" Height="300px" />
   </form>
 </body>
 </html>

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The example page: a loader, a menu, a ribbon, a message, a form group with its fields and a save
-''' button, and a grid.
+''' button, a grid, and a chart of two articles' sales.
 ''' </summary>
 Public Class [Default]
     Inherits BRIGHT_Framework.NWeb.NControls.NPage.Page
@@ -14,10 +14,17 @@ Public Class [Default]
     Protected mnuMain As BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.Menu
     Protected WithEvents rbnMain As BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.Ribbon
     Protected grdArticles As BRIGHT_Framework.NWeb.NControls.NGridview.Gridview
+    Protected chtSales As BRIGHT_Framework.NWeb.NControls.NChartview.Chartview
 
     Public Class Article
         Public Property Name As String
         Public Property Price As Decimal
+    End Class
+
+    Public Class Sale
+        Public Property Quarter As String
+        Public Property Article As String
+        Public Property Amount As Decimal
     End Class
 
     Protected Overrides Sub OnInit(e As EventArgs)
@@ -39,6 +46,11 @@ Public Class [Default]
             Next
         End If
         grdArticles.pDataSource = Enumerable.Range(1, 60).Select(Function(i) New Article With {.Name = "Article " & i, .Price = i * 1.5D}).ToList
+        BRIGHT_Framework.Settings.pFolderTemp = "~/Temp"
+        chtSales.pAxisX = New BRIGHT_Framework.NWeb.NControls.NChartview.NModels.Axis With {.pField = "Quarter", .pTitle = "Quarter"}
+        chtSales.pAxisY = New BRIGHT_Framework.NWeb.NControls.NChartview.NModels.Axis With {.pField = "Amount", .pTitle = "Amount"}
+        chtSales.pAxisZ = New BRIGHT_Framework.NWeb.NControls.NChartview.NModels.Axis With {.pField = "Article", .pTitle = "Article", .pColorCustom = Function(iKey) If(CStr(iKey) = "Article 1", Drawing.Color.SteelBlue, Drawing.Color.Orange)}
+        chtSales.pDataSource = (From lQuarter In {1, 2, 3, 4} From lArticle In {1, 2} Select New Sale With {.Quarter = "Q" & lQuarter, .Article = "Article " & lArticle, .Amount = lQuarter * 10 + lArticle * 5}).ToList
         MyBase.OnLoad(e)
     End Sub
 

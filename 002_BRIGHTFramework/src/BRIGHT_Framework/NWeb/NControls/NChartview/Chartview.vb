@@ -60,6 +60,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NChartview
                 Dim aFolderTemp As String = Settings.pFolderTemp.Replace("\", "/")
                 Dim aFileRelativePath As String = aFolderTemp + If(aFolderTemp.EndsWith("/"), "", "/") + aFileName
                 Dim aFileAbsolutePath As String = iContext.Server.MapPath(aFileRelativePath)
+                BS_Tools.BS_System.FileSystem.mCreateDirectoryIfNotExists(iContext.Server.MapPath(aFolderTemp))
                 aRender.SaveImage(aFileAbsolutePath, ChartImageFormat.Png)
                 Dim aHmtl As String = aRender.GetHtmlImageMap(aGuid)
 
