@@ -2,7 +2,8 @@
    first): its title (bs-settings-title) as a label above it; the focus style while one of its
    inputs has the focus; bs-settings-focus puts the focus on its input (bs-focus); with
    bs-settings-autopostback a change runs bs-settings-postback; Enter clicks the control
-   bs-settings-enter-control names. */
+   bs-settings-enter-control names; bs-settings-keyboard-mode opens the on-screen keyboard
+   (BSKeyboard). */
 function BSField(iElement) {
     var title = BSGlobal.mGetSetting(iElement, 'title');
     if (title) {
@@ -30,7 +31,8 @@ function BSField(iElement) {
             control.click();
         });
     }
+    BSKeyboard(iElement);
 }
-['Field', 'FieldTextbox', 'FieldTextboxPassword', 'FieldNumber', 'FieldDateTimeCommon'].forEach(function (iClass) {
+['Field', 'FieldTextbox', 'FieldTextboxPassword', 'FieldDateTimeCommon'].forEach(function (iClass) {
     BSGlobal.mRegister(iClass, BSField);
 });

@@ -5,7 +5,8 @@
    selects it; the filter box narrows the items (by bs-settings-filter, else the title); the
    navigation moves the selected item up or down, deletes it, or ticks all, where its
    bs-settings-enable-navigation-* setting allows (add and edit post back to the server). Items
-   loaded asynchronously (bs-settings-load-async) have no handler to come from and are not shown. */
+   loaded asynchronously (bs-settings-load-async) come from the grid handler by
+   bs-settings-guid-unique (Grid.bs?guid=), which drops them when the page is left. */
 BSGlobal.mRegister('FieldList', function (iElement) {
     BSField.call(this, iElement);
     var id = iElement.id, single = BSGlobal.mGetSetting(iElement, 'mode') === '0';
@@ -29,8 +30,8 @@ BSGlobal.mRegister('FieldList', function (iElement) {
         part('items').classList.toggle('sDefaultHide', !iOpen);
         part('summary-icon').src = BSGlobal.mGetSetting(iElement, iOpen ? 'icon-expanded' : 'icon-collapsed');
     }
-    items.forEach(function (iItem) {
-        BSFieldListItem.mInit(iItem, template, checked.value.indexOf(token(iItem)) >= 0, setting('enable-item-vertical'));
+    function setup(iItem, iChecked) {
+        BSFieldListItem.mInit(iItem, template, iChecked, setting('enable-item-vertical'));
         iItem.addEventListener('click', function () {
             if (!setting('enabled')) return;
             if (single) items.forEach(function (iOther) { iOther.bsChecked = iOther === iItem; });
@@ -39,7 +40,8 @@ BSGlobal.mRegister('FieldList', function (iElement) {
             update();
             if (single) open(false);
         });
-    });
+    }
+    items.forEach(function (iItem) { setup(iItem, checked.value.indexOf(token(iItem)) >= 0); });
     part('summary').addEventListener('click', function () { if (setting('enabled')) open(part('items').classList.contains('sDefaultHide')); });
     part('summary').style.cursor = 'pointer';
     if (!setting('enable-summary')) part('summary').style.display = 'none';
@@ -90,4 +92,27 @@ BSGlobal.mRegister('FieldList', function (iElement) {
     }
     open(!part('items').classList.contains('sDefaultHide'));
     update();
+    if (!setting('load-async')) return;
+    var guid = BSGlobal.mGetSetting(iElement, 'guid-unique'), request = new XMLHttpRequest();
+    part('general-loading').style.display = '';
+    request.open('GET', '/Grid.bs?guid=' + encodeURIComponent(guid));
+    request.onload = function () {
+        part('general-loading').style.display = 'none';
+        (JSON.parse(request.responseText.replace(/^\uFEFF/, '') || '{}').Items || []).forEach(function (iData) {
+            var item = document.createElement('div'), content = document.createElement('div');
+            item.setAttribute('bs-settings-key', iData.Key);
+            item.setAttribute('bs-settings-title', iData.Title);
+            if (iData.Filter !== undefined) item.setAttribute('bs-settings-filter', iData.Filter);
+            if (iData.Record !== undefined) item.setAttribute('bs-settings-record', JSON.stringify(iData.Record));
+            content.innerHTML = iData.HtmlContent || '';
+            item.appendChild(document.createElement('img'));
+            item.appendChild(content);
+            list.appendChild(item);
+            items.push(item);
+            setup(item, iData.Checked);
+        });
+        update();
+    };
+    request.send();
+    window.addEventListener('pagehide', function () { navigator.sendBeacon && navigator.sendBeacon('/Grid.bs?unload=' + encodeURIComponent(guid)); });
 });

@@ -6,7 +6,14 @@
    grid's hidden click field and button; EventRedirect navigates; a group's expand cell opens or
    closes the group, kept as "-key-" in the hidden group-states field. Settings.TableLoadAll shows
    all rows on one page; Settings.TableRowLoad runs for each row drawn (this: the row, iRow: its
-   data). */
+   data). Cells take their look from Layouts and Colors (LayoutDefaultId, else the column's layout
+   for the row's kind, else the row's LayoutId; LayoutBackgroundId; the cell's or row's ColorsId,
+   else Settings.HeaderColor or RecordColor), the column's css classes (Header/Record/SummaryCss, RecordMouseOverCss while
+   the pointer is over a record cell, RecordOutsideTargetCss where the cell has the colours'
+   FontOutsideTarget), Width, RecordWordWrapYN and RecordMaximumLines; a group row its group's
+   OverlapCss (OverlapMouseOverCss under the pointer); the selected record is outlined. Icons: the
+   cell's, a summary's SummaryIconPath and a record's RecordImagePath; a click on an icon runs
+   EventIconCustom or the column's Record/Header/SummaryIconOnClick. */
 BSGlobal.mRegister('Gridview', function (iElement) {
     var self = this, guid = BSGlobal.mGetSetting(iElement, 'guid');
     var json = JSON.parse(BSGlobal.mGetSetting(iElement, 'json') || '{}');
@@ -35,6 +42,33 @@ BSGlobal.mRegister('Gridview', function (iElement) {
         BSGlobal.mGetPart(iElement.id, 'common-postback-field').value = iValue;
         BSGlobal.mGetPart(iElement.id, 'common-postback-button').click();
     }
+    function find(iList, iId) { return (iList || []).filter(function (iItem) { return iItem.GeneralGuid === iId; })[0]; }
+    function rgb(iColor) { var context = document.createElement('canvas').getContext('2d'); context.fillStyle = iColor; return context.fillStyle; }
+    function hover(iNode, iCss) {
+        if (!iCss) return;
+        iNode.addEventListener('mouseenter', function () { iNode.className += ' ' + iCss; });
+        iNode.addEventListener('mouseleave', function () { iNode.className = iNode.className.replace(' ' + iCss, ''); });
+    }
+    /* A layout's alignment, borders and font; the background its BackgroundColor (0 default,
+       1 light, 2 normal, 3 dark) picks from the colours, with their border and font colour. */
+    function look(iNode, iLayout, iColors, iBackground) {
+        var style = iNode.style, layout = iLayout || {}, shade = (iBackground || layout).BackgroundColor || 0;
+        if (iColors) {
+            style.backgroundColor = iColors[['BackgroundNormal', 'BackgroundLight', 'BackgroundNormal', 'BackgroundDark'][shade]] || '';
+            style.borderColor = iColors.BorderColor || '';
+            style.color = iColors.FontDefault || '';
+        }
+        style.textAlign = ['', 'left', 'center', 'right', 'justify'][layout.AlignHorizontal] || '';
+        style.verticalAlign = ['', 'top', 'middle', 'bottom'][layout.AlignVertical] || '';
+        ['Top', 'Right', 'Bottom', 'Left'].forEach(function (iSide) { if (layout['Border' + iSide]) style['border' + iSide] = '1px solid ' + layout.BorderColor; });
+        if (layout.FontSize) style.fontSize = layout.FontSize + 'pt';
+        if (layout.FontFamily) style.fontFamily = layout.FontFamily;
+        if (layout.FontBold) style.fontWeight = 'bold';
+        if (layout.FontItalic) style.fontStyle = 'italic';
+        if (layout.FontUnderline) style.textDecoration = 'underline';
+        if (layout.FontColor) style.color = layout.FontColor;
+        if (layout.StringEllipses) { style.overflow = 'hidden'; style.textOverflow = 'ellipsis'; style.whiteSpace = 'nowrap'; }
+    }
     function column(iId) { return (json.Columns || []).filter(function (iColumn) { return iColumn.GeneralId === iId; })[0] || {}; }
     function toggle(iRow) {
         var index = expanded.indexOf(iRow.RowIndex);
@@ -43,11 +77,20 @@ BSGlobal.mRegister('Gridview', function (iElement) {
         states.value = index >= 0 ? states.value.split(token).join('') : states.value + token;
         self.mLoad(page);
     }
-    function cell(iRow, iCell) {
-        var td = document.createElement(iRow.RowType === 'HEADER' ? 'th' : 'td'), settings = column(iCell.ColumnId);
+    function cell(iRow, iCell, iColors) {
+        var td = document.createElement(iRow.RowType === 'HEADER' ? 'th' : 'td'), settings = column(iCell.ColumnId), colors = find(json.Colors, iCell.ColorsId || iColors);
+        var kind = { HEADER: 'Header', RECORD: 'Record', GROUP: 'Summary', FOOTER: 'Summary' }[iRow.RowType] || '', record = iRow.RowType === 'RECORD';
+        var iconScript = iCell.EventIconCustom || settings[kind + 'IconOnClick'];
+        look(td, find(json.Layouts, iCell.LayoutDefaultId || settings[(iRow.RowType === 'FOOTER' ? 'Footer' : kind) + 'Layout'] || iRow.LayoutId), colors, find(json.Layouts, iCell.LayoutBackgroundId));
         td.innerHTML = iCell.ContentValue === undefined ? '' : iCell.ContentValue;
+        if (record && settings.RecordMaximumLines > 0) td.innerHTML = '<div style="overflow: hidden; line-height: 1.2em; max-height: ' + 1.2 * settings.RecordMaximumLines + 'em">' + td.innerHTML + '</div>';
+        if (record) td.style.whiteSpace = settings.RecordWordWrapYN ? 'normal' : 'nowrap';
+        if (settings.Width) td.style.width = settings.Width;
+        if (iRow.RowType === 'HEADER' && settings.RecordTooltipTitle) td.title = settings.RecordTooltipTitle;
         if (iCell.TableColspan) td.colSpan = iCell.TableColspan;
-        if (iCell.CssClass) td.className = iCell.CssClass;
+        td.className = [settings[kind + 'Css'], iCell.CssClass, record && iCell.FontColor && colors && colors.FontOutsideTarget && rgb(iCell.FontColor) === rgb(colors.FontOutsideTarget) ? settings.RecordOutsideTargetCss : ''].filter(Boolean).join(' ');
+        if (record) hover(td, settings.RecordMouseOverCss);
+        if (record && settings.RecordImagePath) td.insertAdjacentHTML('beforeend', ' <img src="' + settings.RecordImagePath + '" />');
         if (iCell.FontColor) td.style.color = iCell.FontColor;
         if (iCell.FontBold) td.style.fontWeight = 'bold';
         if (iCell.TooltipValue) { var tooltip = document.createElement('div'); tooltip.innerHTML = iCell.TooltipValue; td.title = tooltip.textContent; }
@@ -55,11 +98,12 @@ BSGlobal.mRegister('Gridview', function (iElement) {
             var icon = json.Icons && json.Icons[iCell.HeaderDirection === 'DESCENDING' ? 'HeaderDescending' : 'HeaderAscending'];
             td.insertAdjacentHTML('beforeend', icon ? ' <img src="' + icon + '" />' : iCell.HeaderDirection === 'DESCENDING' ? ' &#9660;' : ' &#9650;');
         }
-        if (iCell.ContentIcon) {
+        if (iCell.ContentIcon || (iRow.RowType === 'FOOTER' && settings.SummaryIconPath)) {
             var image = document.createElement('img');
-            image.src = iCell.ContentIcon;
+            image.src = iCell.ContentIcon || settings.SummaryIconPath;
             image.setAttribute('bs-id', 'cell-icon');
             td.insertBefore(image, td.firstChild);
+            if (iconScript && !iCell.EventPostback && !iCell.EventRedirect) image.addEventListener('click', function (iEvent) { new Function('iEvent', iconScript).call(td, iEvent); });
         }
         if (iCell.GroupColExp) {
             td.innerHTML = expanded.indexOf(iRow.RowIndex) >= 0 ? '&#9660;' : '&#9658;';
@@ -69,7 +113,7 @@ BSGlobal.mRegister('Gridview', function (iElement) {
         if (iCell.EventPostback || iCell.EventRedirect) {
             td.style.cursor = 'pointer';
             td.addEventListener('click', function (iEvent) {
-                var onIcon = iEvent.target.getAttribute('bs-id') === 'cell-icon', script = onIcon ? (iCell.EventIconCustom || settings.RecordIconOnClick) : settings.RecordOnClick;
+                var onIcon = iEvent.target.getAttribute('bs-id') === 'cell-icon', script = onIcon ? iconScript : settings.RecordOnClick;
                 if (script && new Function('iEvent', script).call(td, iEvent) === false) return;
                 if (settings.RecordConfirm && iRow.RowType === 'RECORD' && !window.confirm(settings.RecordConfirm)) return;
                 if (iCell.EventRedirect) { window.location.href = iCell.EventRedirect; return; }
@@ -80,9 +124,14 @@ BSGlobal.mRegister('Gridview', function (iElement) {
         return td;
     }
     function row(iRow) {
-        var tr = document.createElement('tr');
-        tr.className = 'sGridviewRow' + iRow.RowType;
-        (iRow.Cells || []).forEach(function (iCell) { tr.appendChild(cell(iRow, iCell)); });
+        var tr = document.createElement('tr'), colors = iRow.ColorsId || (json.Settings || {})[{ HEADER: 'HeaderColor', RECORD: 'RecordColor' }[iRow.RowType]];
+        var group = iRow.RowType === 'GROUP' && (json.Groups || []).filter(function (iGroup) { return (iRow.Cells || []).some(function (iCell) { return iCell.GroupId === iGroup.GeneralId; }); })[0];
+        tr.className = 'sGridviewRow' + iRow.RowType + (group && group.OverlapCss ? ' ' + group.OverlapCss : '');
+        if (group) hover(tr, group.OverlapMouseOverCss);
+        if (iRow.RecordSelected) tr.setAttribute('bs-selected', 'true');
+        look(tr, null, find(json.Colors, colors));
+        BSGridviewTooltip(json, iRow, tr);
+        (iRow.Cells || []).forEach(function (iCell) { tr.appendChild(cell(iRow, iCell, colors)); });
         if (json.Settings && json.Settings.TableRowLoad) new Function('iRow', json.Settings.TableRowLoad).call(tr, iRow);
         return tr;
     }

@@ -5,7 +5,7 @@ Imports Newtonsoft.Json
 Namespace BRIGHT_Framework.NWeb.NControls.NGridview.NHandler
   ''' <summary>
   ''' Streams cached render table data as JSON. The query keys are unload, guid, from, count, filter
-  ''' and groups.
+  ''' and groups. A List's guid (bs-settings-guid-unique) gets the List's items as it stored them.
   ''' </summary>
   Public Class GridHandler
     Implements System.Web.IHttpHandler
@@ -29,6 +29,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGridview.NHandler
       For Each lcGuid As String In lcGuids
         If Not String.IsNullOrEmpty(lcGuid) Then
           NMemory.Storage.pCache.mListRemove(NRender.Table.pStorageKey(lcGuid), Nothing)
+          NMemory.Storage.pCache.mListRemove(CacheControl.pStorageKey(lcGuid), Nothing)
         End If
       Next
     End Sub
@@ -37,6 +38,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGridview.NHandler
       Dim liRenderTable As NRender.Table = NRender.Table.pStorageTable(iContext.Request.QueryString("guid"))
       ' An unknown or removed guid produces an empty response.
       If liRenderTable Is Nothing Then
+        iContext.Response.Write(CacheControl.pStorage(iContext.Request.QueryString("guid"), "list"))
         Return
       End If
 
