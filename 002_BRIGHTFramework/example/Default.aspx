@@ -17,7 +17,7 @@
     <bs:Group ID="grpForm" runat="server" pMode="FORM" pTitleCustom="Article">
       <bs:Textbox ID="txtName" runat="server" pTitle="Name" pIsRequired="true" />
       <bs:Number ID="numPrice" runat="server" pTitle="Price" pDecimalEnabledYN="true" pMinValue="0" />
-      <bs:List ID="lstColours" runat="server" pTitle="Colours" pMode="MULTIPLE" />
+      <bs:List ID="lstColours" runat="server" pTitle="Colours" pMode="MULTIPLE" pLoadAsyncYN="true" />
       <bs:File ID="filPhoto" runat="server" pTitle="Photo" pTmpFolder="~/Temp" />
       <bs:Button ID="btnSave" runat="server" Text="Save" pEnableSync="true" />
     </bs:Group>

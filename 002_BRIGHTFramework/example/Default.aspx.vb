@@ -32,6 +32,9 @@ Public Class [Default]
         If mnuMain.pItems.Count = 0 Then
             mnuMain.pItems.Add(New BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels.Item With {.pTitleCustom = "Articles", .pUrl = "~/Default.aspx", .pActive = True})
             mnuMain.pItems.Add(New BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels.Item With {.pTitleCustom = "Help", .pUrl = "~/Default.aspx#help"})
+            Dim lCount As New BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels.Item With {.ID = "itmCount", .pTitleCustom = "Count", .pPostback = True}
+            AddHandler lCount.Click, Sub() msgResult.mSet(BRIGHT_Framework.NWeb.NControls.NMessage.NEnums.EMessageType.INFORMATION, grdArticles.pDataSource.Count & " articles")
+            mnuMain.pItems.Add(lCount)
         End If
         If grdArticles.pColumns.Count = 0 Then
             For Each lMember In {"Name", "Price"}

@@ -1,7 +1,8 @@
 Namespace Web
     ''' <summary>
-    ''' The server side of what the controls' scripts send: the grid filter, a ribbon item's postback
-    ''' with the message's confirmation, and the List's hidden fields and the File field's posted file.
+    ''' The server side of what the controls' scripts send: the grid filter, a List's items asked by its
+    ''' guid, a ribbon item's postback with the message's confirmation, a menu item's postback, and the
+    ''' List's hidden fields and the File field's posted file.
     ''' </summary>
     <Collection("Web")>
     Public Class ScriptTests
@@ -13,6 +14,25 @@ Namespace Web
             Dim lRows = Newtonsoft.Json.Linq.JObject.Parse(WebHost.mText(WebHost.mRequest("/Grid.bs?guid=" & lGuid & "&from=1&count=30&filter=ARTICLE%205", "demo:demo")))("Rows")
             Assert.Equal({"Article 5", "Article 50", "Article 51", "Article 52", "Article 53", "Article 54", "Article 55", "Article 56", "Article 57", "Article 58", "Article 59"},
                          lRows.Select(Function(r) CStr(r("Cells")(0)("ContentValue"))).ToArray)
+        End Sub
+
+        <Fact>
+        Public Sub GridHandlerAnswersAListsItemsByItsGuidUntilUnload()
+            Dim lGuid As String = Text.RegularExpressions.Regex.Match(WebHost.mText(WebHost.mRequest("/Default.aspx", "demo:demo")), "bs-settings-guid-unique=""([^""]+)""").Groups(1).Value
+            Dim lItems = Newtonsoft.Json.Linq.JObject.Parse(WebHost.mText(WebHost.mRequest("/Grid.bs?guid=" & lGuid, "demo:demo")))("Items")
+            Assert.Equal({"Blue", "Green", "Red"}, lItems.Select(Function(i) CStr(i("Title"))).ToArray)
+            WebHost.mText(WebHost.mRequest("/Grid.bs?unload=" & lGuid, "demo:demo"))
+            Assert.Equal("", WebHost.mText(WebHost.mRequest("/Grid.bs?guid=" & lGuid, "demo:demo")))
+        End Sub
+
+        <Fact>
+        Public Sub MenuItemPostsBackToTheMenusUniqueId()
+            Dim lCookies As New Net.CookieContainer
+            Dim lPage As String = WebHost.mText(WebHost.mRequest("/Default.aspx", "demo:demo", Nothing, lCookies))
+            Dim lTag As String = Text.RegularExpressions.Regex.Match(lPage, "<div[^>]*bs-class=""NavigationMenu""[^>]*>").Value
+            Dim lMenu = Newtonsoft.Json.Linq.JObject.Parse(Net.WebUtility.HtmlDecode(Text.RegularExpressions.Regex.Match(lTag, "bs-settings-json=""([^""]*)""").Groups(1).Value))
+            Dim lCount = lMenu("Items").Single(Function(i) CStr(i("Title")) = "Count")
+            Assert.Contains("sMessageDescription"">60 articles<", WebHost.mText(WebHost.mPostBackFrom(lPage, lCookies, "__LASTFOCUS", "__EVENTTARGET=" & CStr(lMenu("Settings")("Id")), "__EVENTARGUMENT=" & CStr(lCount("Id")))))
         End Sub
 
         <Fact>
