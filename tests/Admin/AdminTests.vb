@@ -44,20 +44,19 @@ Namespace Admin
                             End Sub)
         End Sub
 
-        ''' <summary>Answers the next message box titled iTitle with its button iButton (Mono's texts), once it shows; iSeen gets its title.</summary>
-        Private Shared Sub mAnswer(iTitle As String, iButton As String, iSeen As List(Of String))
-            WinForms.Ui.Later(100, Sub()
-                                       For lTry = 1 To 100
-                                           Dim lBox = WF.Application.OpenForms.Cast(Of WF.Form).FirstOrDefault(Function(q) q.Visible AndAlso q.Text = iTitle)
-                                           If lBox IsNot Nothing Then
-                                               iSeen.Add(lBox.Text)
-                                               lBox.Controls.OfType(Of WF.Button).First(Function(q) q.Text = iButton).PerformClick()
-                                               Return
-                                           End If
-                                           WinForms.Ui.Pump(100)
-                                       Next
-                                   End Sub)
-        End Sub
+        ''' <summary>While the timer it returns runs, answers each message box titled iTitle with its button iButton (Mono's texts); iSeen gets their titles.</summary>
+        Private Shared Function mAnswer(iTitle As String, iButton As String, iSeen As List(Of String)) As WF.Timer
+            Dim lTimer As New WF.Timer With {.Interval = 200}
+            AddHandler lTimer.Tick, Sub()
+                                        Dim lBox = WF.Application.OpenForms.Cast(Of WF.Form).FirstOrDefault(Function(q) q.Visible AndAlso q.Text = iTitle)
+                                        If lBox IsNot Nothing Then
+                                            iSeen.Add(lBox.Text)
+                                            lBox.Controls.OfType(Of WF.Button).First(Function(q) q.Text = iButton).PerformClick()
+                                        End If
+                                    End Sub
+            lTimer.Start()
+            Return lTimer
+        End Function
 
         ''' <summary>The program's end closes every window and is not run twice; the next test starts the program anew.</summary>
         Private Shared Sub mStartAnew()
@@ -110,13 +109,15 @@ Namespace Admin
                           Assert.Equal("5209", mFind(Of WF.TextBox)(lLogin, "wTxtPortValue").Text)
                           ' No server answers there: a message says so and Login stays.
                           Dim lSeen As New List(Of String)
-                          mAnswer(ValteVio.Language.GENERAL_FAILED, "OK", lSeen)
-                          mFind(Of C.Button)(lLogin, "wBtnLogin").mClick(False)
-                          Assert.Equal({ValteVio.Language.GENERAL_FAILED}, lSeen)
-                          Assert.Same(lLogin, BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent())
+                          Using lAnswer = mAnswer(ValteVio.Language.GENERAL_FAILED, "OK", lSeen)
+                              mFind(Of C.Button)(lLogin, "wBtnLogin").mClick(False)
+                              Assert.Equal({ValteVio.Language.GENERAL_FAILED}, lSeen)
+                              Assert.Same(lLogin, BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent())
 
-                          mFind(Of WF.TextBox)(lLogin, "wTxtPortValue").Text = "5201"
-                          mFind(Of C.Button)(lLogin, "wBtnLogin").mClick(False)
+                              mFind(Of WF.TextBox)(lLogin, "wTxtPortValue").Text = "5201"
+                              mFind(Of C.Button)(lLogin, "wBtnLogin").mClick(False)
+                              Assert.Equal(1, lSeen.Count)
+                          End Using
                           Assert.IsType(Of NWindows.Menu)(BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent())
                           Assert.Equal("5201", NApplication.Settings.pServerPort)
 
@@ -141,12 +142,14 @@ Namespace Admin
                               lMenu = CType(BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent(), BRIGHT_Framework.NWindows.NForms.Form).mGoTo(Of NWindows.Menu)()
                           Next
                           Dim lSeen As New List(Of String)
-                          mAnswer(ValteVio.Language.BRIGHT_GUI_CLOSE, "No", lSeen)
-                          mFind(Of C.Button)(lMenu, "wBtnExit").mClick(False)
+                          Using lAnswer = mAnswer(ValteVio.Language.BRIGHT_GUI_CLOSE, "No", lSeen)
+                              mFind(Of C.Button)(lMenu, "wBtnExit").mClick(False)
+                          End Using
                           Assert.Equal(1, lSeen.Count)
                           Assert.False(lMenu.IsDisposed)
-                          mAnswer(ValteVio.Language.BRIGHT_GUI_CLOSE, "Yes", lSeen)
-                          mFind(Of C.Button)(lMenu, "wBtnExit").mClick(False)
+                          Using lAnswer = mAnswer(ValteVio.Language.BRIGHT_GUI_CLOSE, "Yes", lSeen)
+                              mFind(Of C.Button)(lMenu, "wBtnExit").mClick(False)
+                          End Using
                           Assert.Equal(2, lSeen.Count)
                           Assert.True(lMenu.IsDisposed)
                       End Sub)
