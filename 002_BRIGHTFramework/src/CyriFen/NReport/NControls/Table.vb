@@ -47,12 +47,13 @@ Namespace BRIGHT_Framework.NReport.NControls
             End If
             ' The height is capped at the room the document leaves under the controls above the
             ' table, whether it was set explicitly or taken from the content.
-            Dim lAbove As Decimal = 0
-            If TypeOf pParent Is NInterfaces.ICollection AndAlso CType(pParent, NInterfaces.ICollection).pRepeatDirection = ERepeatDirection.VERTICAL Then
-                lAbove = CType(pParent, NInterfaces.ICollection).pControls.TakeWhile(Function(p) p IsNot Me).Sum(Function(p) p.pSize.pHeight.Value)
+            Dim lRoom As Decimal = pDocument.pHeight.pValue
+            Dim lParent = TryCast(pParent, NInterfaces.ICollection)
+            If lParent IsNot Nothing AndAlso lParent.pRepeatDirection = ERepeatDirection.VERTICAL Then
+                lRoom -= lParent.pControls.TakeWhile(Function(p) p IsNot Me).Sum(Function(p) p.pSize.pHeight.Value)
             End If
-            If (pSize.pHeight > pDocument.pHeight.pValue - lAbove) Then
-                pSize.pHeight = pDocument.pHeight.pValue - lAbove
+            If (pSize.pHeight > lRoom) Then
+                pSize.pHeight = lRoom
             End If
         End Sub
 
