@@ -7,12 +7,12 @@
    closes the group, kept as "-key-" in the hidden group-states field. Settings.TableLoadAll shows
    all rows on one page; Settings.TableRowLoad runs for each row drawn (this: the row, iRow: its
    data). Cells take their look from Layouts and Colors (LayoutDefaultId, else the column's layout
-   for the row's kind, else the row's LayoutId; LayoutBackgroundId; the cell's or row's ColorsId,
+   for the row's kind; LayoutBackgroundId; the cell's or row's ColorsId,
    else Settings.HeaderColor or RecordColor), the column's css classes (Header/Record/SummaryCss, RecordMouseOverCss while
    the pointer is over a record cell, RecordOutsideTargetCss where the cell has the colours'
    FontOutsideTarget), Width, RecordWordWrapYN and RecordMaximumLines; a group row its group's
    OverlapCss (OverlapMouseOverCss under the pointer); the selected record is outlined. Icons: the
-   cell's, a summary's SummaryIconPath and a record's RecordImagePath; a click on an icon runs
+   cell's ContentIcon (a group row's summary icon among them) and a record's RecordImagePath; a click on an icon runs
    EventIconCustom or the column's Record/Header/SummaryIconOnClick. */
 BSGlobal.mRegister('Gridview', function (iElement) {
     var self = this, guid = BSGlobal.mGetSetting(iElement, 'guid');
@@ -81,7 +81,7 @@ BSGlobal.mRegister('Gridview', function (iElement) {
         var td = document.createElement(iRow.RowType === 'HEADER' ? 'th' : 'td'), settings = column(iCell.ColumnId), colors = find(json.Colors, iCell.ColorsId || iColors);
         var kind = { HEADER: 'Header', RECORD: 'Record', GROUP: 'Summary', FOOTER: 'Summary' }[iRow.RowType] || '', record = iRow.RowType === 'RECORD';
         var iconScript = iCell.EventIconCustom || settings[kind + 'IconOnClick'];
-        look(td, find(json.Layouts, iCell.LayoutDefaultId || settings[(iRow.RowType === 'FOOTER' ? 'Footer' : kind) + 'Layout'] || iRow.LayoutId), colors, find(json.Layouts, iCell.LayoutBackgroundId));
+        look(td, find(json.Layouts, iCell.LayoutDefaultId || settings[(iRow.RowType === 'FOOTER' ? 'Footer' : kind) + 'Layout']), colors, find(json.Layouts, iCell.LayoutBackgroundId));
         td.innerHTML = iCell.ContentValue === undefined ? '' : iCell.ContentValue;
         if (record && settings.RecordMaximumLines > 0) td.innerHTML = '<div style="overflow: hidden; line-height: 1.2em; max-height: ' + 1.2 * settings.RecordMaximumLines + 'em">' + td.innerHTML + '</div>';
         if (record) td.style.whiteSpace = settings.RecordWordWrapYN ? 'normal' : 'nowrap';
@@ -98,9 +98,9 @@ BSGlobal.mRegister('Gridview', function (iElement) {
             var icon = json.Icons && json.Icons[iCell.HeaderDirection === 'DESCENDING' ? 'HeaderDescending' : 'HeaderAscending'];
             td.insertAdjacentHTML('beforeend', icon ? ' <img src="' + icon + '" />' : iCell.HeaderDirection === 'DESCENDING' ? ' &#9660;' : ' &#9650;');
         }
-        if (iCell.ContentIcon || (iRow.RowType === 'FOOTER' && settings.SummaryIconPath)) {
+        if (iCell.ContentIcon) {
             var image = document.createElement('img');
-            image.src = iCell.ContentIcon || settings.SummaryIconPath;
+            image.src = iCell.ContentIcon;
             image.setAttribute('bs-id', 'cell-icon');
             td.insertBefore(image, td.firstChild);
             if (iconScript && !iCell.EventPostback && !iCell.EventRedirect) image.addEventListener('click', function (iEvent) { new Function('iEvent', iconScript).call(td, iEvent); });
