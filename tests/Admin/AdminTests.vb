@@ -44,14 +44,18 @@ Namespace Admin
                             End Sub)
         End Sub
 
-        ''' <summary>While the timer it returns runs, answers each message box titled iTitle with its button iButton (Mono's texts); iSeen gets their titles.</summary>
+        ''' <summary>
+        ''' While the timer it returns runs, answers each message box: one titled iTitle with its button
+        ''' iButton (Mono's texts), any other is closed. iSeen gets their titles.
+        ''' </summary>
         Private Shared Function mAnswer(iTitle As String, iButton As String, iSeen As List(Of String)) As WF.Timer
             Dim lTimer As New WF.Timer With {.Interval = 200}
             AddHandler lTimer.Tick, Sub()
-                                        Dim lBox = WF.Application.OpenForms.Cast(Of WF.Form).FirstOrDefault(Function(q) q.Visible AndAlso q.Text = iTitle)
+                                        Dim lBox = WF.Application.OpenForms.Cast(Of WF.Form).FirstOrDefault(Function(q) q.Visible AndAlso q.GetType.DeclaringType Is GetType(WF.MessageBox))
                                         If lBox IsNot Nothing Then
                                             iSeen.Add(lBox.Text)
-                                            lBox.Controls.OfType(Of WF.Button).First(Function(q) q.Text = iButton).PerformClick()
+                                            Dim lButton = lBox.Controls.OfType(Of WF.Button).FirstOrDefault(Function(q) lBox.Text = iTitle AndAlso q.Text = iButton)
+                                            If lButton IsNot Nothing Then lButton.PerformClick() Else lBox.Close()
                                         End If
                                     End Sub
             lTimer.Start()
@@ -102,10 +106,13 @@ Namespace Admin
 
         <Fact>
         Public Sub LoginConnectsToTheAddressAndPortTypedInItAndCancelEndsTheProgram()
+            ' Login is shown before a connection: the client the other tests left is renewed for the stored port.
             NApplication.Settings.pServerPort = "5209"
+            Assert.False(NApplication.Memory.pClient(True).mIsAvailable())
             Try
                 mOnUi(Sub()
                           Dim lLogin = WinForms.Ui.NewHost().mGoTo(Of NWindows.Login)()
+                          Assert.Equal("127.0.0.1", mFind(Of WF.TextBox)(lLogin, "wTxtAddressValue").Text)
                           Assert.Equal("5209", mFind(Of WF.TextBox)(lLogin, "wTxtPortValue").Text)
                           ' No server answers there: a message says so and Login stays.
                           Dim lSeen As New List(Of String)
@@ -114,12 +121,13 @@ Namespace Admin
                               Assert.Equal({ValteVio.Language.GENERAL_FAILED}, lSeen)
                               Assert.Same(lLogin, BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent())
 
+                              mFind(Of WF.TextBox)(lLogin, "wTxtAddressValue").Text = "localhost"
                               mFind(Of WF.TextBox)(lLogin, "wTxtPortValue").Text = "5201"
                               mFind(Of C.Button)(lLogin, "wBtnLogin").mClick(False)
                               Assert.Equal(1, lSeen.Count)
                           End Using
                           Assert.IsType(Of NWindows.Menu)(BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent())
-                          Assert.Equal("5201", NApplication.Settings.pServerPort)
+                          Assert.Equal({"localhost", "5201"}, {NApplication.Settings.pServerAddress, NApplication.Settings.pServerPort})
 
                           lLogin = CType(BRIGHT_Framework.NWindows.NForms.Handler.mGetCurrent(), BRIGHT_Framework.NWindows.NForms.Form).mGoTo(Of NWindows.Login)()
                           mFind(Of C.Button)(lLogin, "wBtnCancel").mClick(False)
@@ -127,6 +135,7 @@ Namespace Admin
                       End Sub)
             Finally
                 mStartAnew()
+                NApplication.Settings.pServerAddress = "127.0.0.1"
                 NApplication.Settings.pServerPort = "5201"
             End Try
         End Sub
@@ -145,12 +154,12 @@ Namespace Admin
                           Using lAnswer = mAnswer(ValteVio.Language.BRIGHT_GUI_CLOSE, "No", lSeen)
                               mFind(Of C.Button)(lMenu, "wBtnExit").mClick(False)
                           End Using
-                          Assert.Equal(1, lSeen.Count)
+                          Assert.Equal({ValteVio.Language.BRIGHT_GUI_CLOSE}, lSeen)
                           Assert.False(lMenu.IsDisposed)
                           Using lAnswer = mAnswer(ValteVio.Language.BRIGHT_GUI_CLOSE, "Yes", lSeen)
                               mFind(Of C.Button)(lMenu, "wBtnExit").mClick(False)
                           End Using
-                          Assert.Equal(2, lSeen.Count)
+                          Assert.Equal({ValteVio.Language.BRIGHT_GUI_CLOSE, ValteVio.Language.BRIGHT_GUI_CLOSE}, lSeen)
                           Assert.True(lMenu.IsDisposed)
                       End Sub)
             Finally

@@ -36,7 +36,10 @@ Namespace Server
                                Return iCall(lSession)
                            Finally
                                lService.StandardInput.WriteLine()
-                               Assert.True(lService.WaitForExit(60000))
+                               ' A service that does not stop is killed, so it is not left on 5207 for the next run.
+                               Dim lStopped As Boolean = lService.WaitForExit(60000)
+                               If Not lStopped Then lService.Kill()
+                               Assert.True(lStopped, "BriroVia.exe did not stop on Enter")
                            End Try
                        End Function
             Dim lRequests = Function(iSession As String) lIndex.mAgentGetRequests(CType(lSign(New NAgentGetRequests.NModels.Request With {.pSessionGUID = iSession, .pFromSerialno = 0}), NAgentGetRequests.NModels.Request)).pRequests

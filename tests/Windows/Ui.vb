@@ -11,6 +11,8 @@ Namespace WinForms
     Friend Module Ui
         Private ReadOnly _work As New BlockingCollection(Of Action)
         Private _thread As Thread
+        ''' <summary>The work of a test that ran out of time, while it still holds the UI thread.</summary>
+        Private _held As ManualResetEventSlim
 
         Sub Run(iAction As Action)
             SyncLock _work
@@ -24,19 +26,29 @@ Namespace WinForms
                     _thread.Start()
                 End If
             End SyncLock
+            If _held IsNot Nothing AndAlso Not _held.IsSet Then Throw New TimeoutException("The UI thread is still held by a test that ran out of time")
             Dim lError As Exception = Nothing
-            Using lDone As New ManualResetEventSlim()
-                _work.Add(Sub()
-                              Try
-                                  iAction()
-                              Catch ex As Exception
-                                  lError = ex
-                              Finally
-                                  lDone.Set()
-                              End Try
-                          End Sub)
-                lDone.Wait()
-            End Using
+            Dim lDone As New ManualResetEventSlim(), lLate As Boolean = False
+            _work.Add(Sub()
+                          ' Once the time is up, the windows still open (a dialog nobody answers among them)
+                          ' are closed from the message loop, so the work ends and the test fails instead of holding the run.
+                          Dim lGuard As New Windows.Forms.Timer With {.Interval = 1000}
+                          AddHandler lGuard.Tick, Sub() If lLate Then Application.OpenForms.Cast(Of Form).ToList.ForEach(Sub(q) q.Close())
+                          lGuard.Start()
+                          Try
+                              iAction()
+                          Catch ex As Exception
+                              lError = ex
+                          Finally
+                              lGuard.Dispose()
+                              lDone.Set()
+                          End Try
+                      End Sub)
+            If Not lDone.Wait(TimeSpan.FromMinutes(3)) Then
+                lLate = True
+                If Not lDone.Wait(TimeSpan.FromMinutes(1)) Then _held = lDone
+                Throw New TimeoutException("The test's window work did not end within 3 minutes")
+            End If
             If lError IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(lError).Throw()
         End Sub
 
