@@ -368,7 +368,7 @@ Public Class Cell
             Next
         End If
         'OFFSET-EXPAND-BUTTON
-        If (Me._row.pCells.IndexOf(Me) = 0) Then
+        If (_cell.pRow.IndexOf(_cell) = 0) Then
             Dim _firstGroup As NModels.Group = _cell.pRow.pTable.pGridview.pGroups.mGetVisible().FirstOrDefault()
             If (_firstGroup IsNot Nothing) Then
                 If (Not _firstGroup.pExpandEnabledYN) Then
