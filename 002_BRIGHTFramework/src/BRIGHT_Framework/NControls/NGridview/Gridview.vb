@@ -63,9 +63,10 @@ Public Class Gridview
 
         If Not String.IsNullOrEmpty(iKey) Then
             For Each vObject As Object In pDataSource
-                ' This is a plain string prefix test, so key "NL_5" also matches records keyed
-                ' "NL_50_x".
-                If mGetGroupKey(vObject).StartsWith(iKey) Then
+                ' The key must match whole group values, so key "NL_5" matches records keyed
+                ' "NL_5" or "NL_5_x", but not "NL_50_x".
+                Dim vKey As String = mGetGroupKey(vObject)
+                If vKey = iKey OrElse vKey.StartsWith(iKey & "_") Then
                     vResult.Add(vObject)
                 End If
             Next
