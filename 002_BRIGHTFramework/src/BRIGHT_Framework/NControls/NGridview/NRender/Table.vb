@@ -54,48 +54,49 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender
 
         Public Sub mSaveCSV(iPath As String)
             Try
-                Dim sw As New StreamWriter(iPath, False)
+                Using sw As New StreamWriter(iPath, False)
 
-                Dim first As Boolean = True
-                For Each row As Row In Me
-                    For Each cell As Cell In row
+                    Dim first As Boolean = True
+                    For Each row As Row In Me
+                        For Each cell As Cell In row
 
-                        ' Cells without a column are written as well; cells with a column only
-                        ' when that column is visible for CSV.
-                        If cell.pColumn Is Nothing OrElse cell.pColumn.pVisibleCsvYN Then
+                            ' Cells without a column are written as well; cells with a column only
+                            ' when that column is visible for CSV.
+                            If cell.pColumn Is Nothing OrElse cell.pColumn.pVisibleCsvYN Then
 
-                            Dim value As Object = cell.pContent
-                            ' A cell bound to a record takes the column's export value if an
-                            ' export member is set, else its displayed value; any other cell
-                            ' writes its content.
-                            If Not cell.pObject Is Nothing Then
-                                If Not String.IsNullOrEmpty(cell.pColumn.pRecordExportMember) Then
-                                    value = cell.pColumn.mGetRecordExportValue(cell.pObject)
-                                Else
-                                    value = cell.pColumn.mGetRecordVisibleValue(cell.pObject)
+                                Dim value As Object = cell.pContent
+                                ' A cell bound to a record takes the column's export value if an
+                                ' export member is set, else its displayed value; any other cell
+                                ' writes its content.
+                                If Not cell.pObject Is Nothing Then
+                                    If Not String.IsNullOrEmpty(cell.pColumn.pRecordExportMember) Then
+                                        value = cell.pColumn.mGetRecordExportValue(cell.pObject)
+                                    Else
+                                        value = cell.pColumn.mGetRecordVisibleValue(cell.pObject)
+                                    End If
                                 End If
+
+                                ' Only the first row, the header, swaps in the export title.
+                                If first Then
+                                    If Not cell.pColumn Is Nothing AndAlso Not cell.pColumn.pHeaderExportTitle Is Nothing Then value = cell.pColumn.pHeaderExportTitle
+                                End If
+
+                                ' Each value is wrapped in double quotes and followed by a semicolon,
+                                ' so every line ends with a trailing separator.
+                                sw.Write(""""c & ("" & value).Replace("""", """""") & """"c & ";")
+
                             End If
 
-                            ' Only the first row, the header, swaps in the export title.
-                            If first Then
-                                If Not cell.pColumn Is Nothing AndAlso Not cell.pColumn.pHeaderExportTitle Is Nothing Then value = cell.pColumn.pHeaderExportTitle
-                            End If
+                        Next
+                        first = False
 
-                            ' Each value is wrapped in double quotes and followed by a semicolon,
-                            ' so every line ends with a trailing separator.
-                            sw.Write(""""c & value & """"c & ";")
+                        sw.Write(vbNewLine)
 
-                        End If
-
+                        sw.Flush()
                     Next
-                    first = False
 
-                    sw.Write(vbNewLine)
-
-                    sw.Flush()
-                Next
-
-                sw.Close()
+                    sw.Close()
+                End Using
             Catch ex As Exception
                 ' Failures are logged and not rethrown, so the caller gets no signal.
                 BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.DANGER, "Failed creating CSV at '" & Web.HttpContext.Current.Request.Url.AbsoluteUri & "'. [" & ex.ToString & "]")
@@ -320,10 +321,9 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender
                         Dim droups As NRows.Group = New NRows.Group(group_, Me, iGroup, records, iParentRow)
                         Add(droups)
 
-                        ' The expanded check uses the first record of the list passed in, not of
-                        ' this group; that list is never empty here, since an empty list yields no
-                        ' keys.
-                        If iGroup.mGetExpandableYN OrElse iGroup.mGetExpandedYN(iDataSource(0)) OrElse _export Then
+                        ' The expanded check uses the first record of this group; that list is
+                        ' never empty here, since its key came from one of its records.
+                        If iGroup.mGetExpandableYN OrElse iGroup.mGetExpandedYN(records(0)) OrElse _export Then
                             'build child nodes of the group
 
                             If Not subgroup Is Nothing Then mInitGroups(subgroup, records, droups)
