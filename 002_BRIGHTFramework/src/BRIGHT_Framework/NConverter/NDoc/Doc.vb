@@ -27,11 +27,12 @@ Namespace BRIGHT_Framework.NConverter.NDoc
             Dim fileInfo As New IO.FileInfo(pFile)
             Select Case fileInfo.Extension.ToLower
                 Case ".docx"
-                    Dim word As DocumentFormat.OpenXml.Packaging.WordprocessingDocument = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(fileInfo.FullName, False)
-                    ' Only the main document part is read, so headers, footers and notes are left
-                    ' out. InnerText joins all text with no separators, so paragraphs run together
-                    ' without line breaks.
-                    content = word.MainDocumentPart.Document.InnerText
+                    Using word As DocumentFormat.OpenXml.Packaging.WordprocessingDocument = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(fileInfo.FullName, False)
+                        ' Only the main document part is read, so headers, footers and notes are left
+                        ' out. InnerText joins all text with no separators, so paragraphs run together
+                        ' without line breaks.
+                        content = word.MainDocumentPart.Document.InnerText
+                    End Using
 
                 Case ".doc"
                     Dim doc As New TextLoader(fileInfo.FullName)
