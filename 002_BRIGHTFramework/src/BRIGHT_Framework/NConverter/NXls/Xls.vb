@@ -31,28 +31,32 @@ Namespace BRIGHT_Framework.NConverter.NXls
 
             Dim vConn As New OleDbConnection(vSb)
             vConn.Open()
+            Try
 
-            Dim vTable As DataTable = vConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
-            For Each vWork As Object In vTable.Rows
-                Dim vCMD As OleDbCommand = vConn.CreateCommand
-                ' Column 2 of the OLE DB tables schema is TABLE_NAME.
-                vCMD.CommandText = "SELECT * FROM [" & vWork(2) & "]"
-                Dim vDR As OleDbDataReader = vCMD.ExecuteReader
-                Do While vDR.Read
-                    Dim vRow As String = ""
-                    For i As Integer = 0 To vDR.VisibleFieldCount - 1
-                        Dim vCol As Object = vDR(i)
-                        ' Empty cells are skipped, not left as empty fields, so columns do not
-                        ' line up across rows. Every value, the last included, is followed by a
-                        ' tab.
-                        If vCol IsNot DBNull.Value Then vRow &= vCol & vbTab
-                    Next
-                    ' Rows with every cell empty produce no line.
-                    If vRow.Length > 0 Then vText += vRow & vbCrLf
-                Loop
-            Next
+                Dim vTable As DataTable = vConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+                For Each vWork As Object In vTable.Rows
+                    Dim vCMD As OleDbCommand = vConn.CreateCommand
+                    ' Column 2 of the OLE DB tables schema is TABLE_NAME.
+                    vCMD.CommandText = "SELECT * FROM [" & vWork(2) & "]"
+                    Using vDR As OleDbDataReader = vCMD.ExecuteReader
+                        Do While vDR.Read
+                            Dim vRow As String = ""
+                            For i As Integer = 0 To vDR.VisibleFieldCount - 1
+                                Dim vCol As Object = vDR(i)
+                                ' Empty cells are skipped, not left as empty fields, so columns do not
+                                ' line up across rows. Every value, the last included, is followed by a
+                                ' tab.
+                                If vCol IsNot DBNull.Value Then vRow &= vCol & vbTab
+                            Next
+                            ' Rows with every cell empty produce no line.
+                            If vRow.Length > 0 Then vText += vRow & vbCrLf
+                        Loop
+                    End Using
+                Next
 
-            vConn.Close()
+            Finally
+                vConn.Close()
+            End Try
 
             Return vText
         End Function
