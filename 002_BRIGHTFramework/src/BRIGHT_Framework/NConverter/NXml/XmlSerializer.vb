@@ -15,7 +15,7 @@ Namespace BRIGHT_Framework.NConverter.NXml
             Dim vResult As GType = Nothing
 
             ' FileMode.Open throws if the file does not exist.
-            Using vFileStream As Stream = New FileStream(iPath, FileMode.Open)
+            Using vFileStream As Stream = New FileStream(iPath, FileMode.Open, FileAccess.Read)
                 vResult = mLoad(Of GType)(vFileStream)
             End Using
 
