@@ -210,6 +210,7 @@ Namespace BRIGHT_Framework.NImages
                     grap.PixelOffsetMode = PixelOffsetMode.HighQuality
                     grap.DrawImage(result, New Rectangle(0, 0, width, height))
                 End Using
+                result.Dispose()
                 result = image
             End If
 
