@@ -12,7 +12,7 @@ Namespace BRIGHT_Framework.NReport.NControls
     ''' </summary>
     Private Shared _renderGraphics As XGraphics
     ''' <summary>
-    ''' Measured sizes are shared by all labels and keyed by the text string alone. Entries are
+    ''' Measured sizes are shared by all labels and keyed by the font and the text string. Entries are
     ''' never removed, so every measured prefix stays for the life of the process.
     ''' </summary>
     Private Shared _renderSizes As IDictionary(Of String, BRIGHT_Framework.NControls.NBase.NModels.Size) = New Dictionary(Of String, BRIGHT_Framework.NControls.NBase.NModels.Size)
@@ -86,19 +86,21 @@ Namespace BRIGHT_Framework.NReport.NControls
 
       ' Null text measures as an empty size and is never cached.
       If iText IsNot Nothing Then
-        If Not _renderSizes.ContainsKey(iText) Then
+        Dim __font As XFont = Me.pLayout.mGetXFont
+        Dim __key As String = __font.FontFamily.Name & "|" & __font.Size.ToString() & "|" & __font.Style.ToString() & "|" & iText
+        If Not _renderSizes.ContainsKey(__key) Then
           If _renderGraphics Is Nothing Then
             Dim __pdfDocument As New PdfDocument
             _renderGraphics = XGraphics.FromPdfPage(New PdfPage(__pdfDocument))
           End If
 
-          _renderSizes.Add(iText,
+          _renderSizes.Add(__key,
                            _renderGraphics.MeasureString(iText,
-                                                         Me.pLayout.mGetXFont,
+                                                         __font,
                                                          XStringFormats.TopLeft))
         End If
 
-        __size = _renderSizes.Item(iText)
+        __size = _renderSizes.Item(__key)
       End If
 
       Return __size
@@ -161,7 +163,7 @@ Namespace BRIGHT_Framework.NReport.NControls
     ''' <summary>
     ''' Grows the prefix one character at a time until it is wider than the parent. If the text had
     ''' to be cut and a break character was seen, the row ends at the last one. Otherwise the row
-    ''' ends mid-word at the longest prefix that fits.
+    ''' ends mid-word at the longest prefix that fits, but never shorter than one character.
     ''' </summary>
     Private Function mGetRow(ByVal iText As String) As KeyValuePair(Of XSize, String)
       Dim __sizeOkay As New XSize
@@ -176,7 +178,8 @@ Namespace BRIGHT_Framework.NReport.NControls
 
         ' A zero or unset parent width turns wrapping off, and the whole line becomes one row.
         If (pParent.pSize.pWidth > 0) AndAlso
-           (__searchSize.Width > pParent.pSize.pWidth) Then
+           (__searchSize.Width > pParent.pSize.pWidth) AndAlso
+           (__value.Length > 0) Then
           Exit Do
         Else
           If _newLineChars.Contains(CStr(__search.Last)) Then
