@@ -79,5 +79,27 @@ Namespace Reports
             Assert.Equal(Enumerable.Range(1, 120), lRows)
         End Sub
 
+        <Fact>
+        Public Sub TableInTwoColumnsThatFitsOnOnePageShowsEveryRow()
+            Dim lPath As String = Pdf.mTempPath(".pdf")
+            Dim lDocument As New Document()
+            Dim lTable As New Table() With {.pWidth = BRIGHT_Framework.NControls.NBase.NModels.Unit.mPercentage(50), .pRepeatColumns = 2}
+            Dim lHeader As TableRow = lTable.mAddTableRow()
+            lHeader.pRepeatMode = ERepeatMode.ALL
+            lHeader.mAddTableCell().mAddLabel().pText = "Animal"
+            For i As Integer = 1 To 70
+                lTable.mAddTableRow().mAddTableCell().mAddLabel().pText = "Row" & i
+            Next
+            lDocument.mAdd(lTable)
+
+            lDocument.mSave(lPath)
+
+            Assert.Equal(1, lDocument.pPageCount)
+            Dim lText As String = Pdf.mText(lPath)
+            For i As Integer = 1 To 70
+                Assert.Matches("\bRow" & i & "\b", lText)
+            Next
+        End Sub
+
     End Class
 End Namespace

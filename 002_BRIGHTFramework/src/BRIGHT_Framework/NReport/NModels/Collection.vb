@@ -111,7 +111,7 @@ Public MustInherit Class Collection(Of GControl As Control)
                 Dim _pages As Integer = Decimal.Ceiling(_totalColumns / Me._repeatColumns) - 1
                 For i As Integer = 0 To _pages
                     Dim _totalColumnsOnThisRow As Integer = Me._repeatColumns
-                    If i = _pages Then
+                    If i = _pages AndAlso _totalColumns Mod Me._repeatColumns <> 0 Then
                         _totalColumnsOnThisRow = _totalColumns Mod Me._repeatColumns
                     End If
 
@@ -159,18 +159,22 @@ Public MustInherit Class Collection(Of GControl As Control)
             Me._repeatAbove.Add(ERepeatMode.FIRST, _controlsAbove.Where(Function(q) q.mGetRepeatMode = ERepeatMode.FIRST Or q.mGetRepeatMode = ERepeatMode.ALL).Select(Function(q) q.pSize.pHeight).Sum)
             Me._repeatAbove.Add(ERepeatMode.ALL, _controlsAbove.Where(Function(q) q.mGetRepeatMode = ERepeatMode.ALL).Select(Function(q) q.pSize.pHeight).Sum)
             Me._repeatAbove.Add(ERepeatMode.LAST, _controlsAbove.Where(Function(q) q.mGetRepeatMode = ERepeatMode.LAST Or q.mGetRepeatMode = ERepeatMode.ALL).Select(Function(q) q.pSize.pHeight).Sum)
+            Me._repeatAbove.Add(ERepeatMode.NOTSET, _controlsAbove.Where(Function(q) q.mGetRepeatMode <> ERepeatMode.NOTSET).Select(Function(q) q.pSize.pHeight).Sum)
 
             Me._repeatBelow = New Dictionary(Of ERepeatMode, Nullable(Of Decimal))
             Me._repeatBelow.Add(ERepeatMode.FIRST, _controlsBelow.Where(Function(q) q.mGetRepeatMode = ERepeatMode.FIRST Or q.mGetRepeatMode = ERepeatMode.ALL).Select(Function(q) q.pSize.pHeight).Sum)
             Me._repeatBelow.Add(ERepeatMode.ALL, _controlsBelow.Where(Function(q) q.mGetRepeatMode = ERepeatMode.ALL).Select(Function(q) q.pSize.pHeight).Sum)
             Me._repeatBelow.Add(ERepeatMode.LAST, _controlsBelow.Where(Function(q) q.mGetRepeatMode = ERepeatMode.LAST Or q.mGetRepeatMode = ERepeatMode.ALL).Select(Function(q) q.pSize.pHeight).Sum)
+            Me._repeatBelow.Add(ERepeatMode.NOTSET, _controlsBelow.Where(Function(q) q.mGetRepeatMode <> ERepeatMode.NOTSET).Select(Function(q) q.pSize.pHeight).Sum)
 
-            ' Only FIRST, ALL and LAST get entries. For example, a height of 1000 with 80 above
-            ' and 40 below leaves 880.
+            ' FIRST, ALL and LAST get entries, and NOTSET, a single page that is both first and
+            ' last, reserves space for every repeated control. For example, a height of 1000 with
+            ' 80 above and 40 below leaves 880.
             Me._repeatHeight = New Dictionary(Of ERepeatMode, Nullable(Of Decimal))
             Me._repeatHeight.Add(ERepeatMode.FIRST, (Me.pSize.pHeight - Me._repeatAbove(ERepeatMode.FIRST)) - Me._repeatBelow(ERepeatMode.FIRST))
             Me._repeatHeight.Add(ERepeatMode.ALL, (Me.pSize.pHeight - Me._repeatAbove(ERepeatMode.ALL)) - Me._repeatBelow(ERepeatMode.ALL))
             Me._repeatHeight.Add(ERepeatMode.LAST, (Me.pSize.pHeight - Me._repeatAbove(ERepeatMode.LAST)) - Me._repeatBelow(ERepeatMode.LAST))
+            Me._repeatHeight.Add(ERepeatMode.NOTSET, (Me.pSize.pHeight - Me._repeatAbove(ERepeatMode.NOTSET)) - Me._repeatBelow(ERepeatMode.NOTSET))
         End If
     End Sub
 
