@@ -13,39 +13,40 @@ Public Class Webpage
     ''' </summary>
     Public Shared Function mCapture(ByVal iUrl As String) As Image
 
-        Dim lWebbrowser As WebBrowser = New WebBrowser
+        Using lWebbrowser As WebBrowser = New WebBrowser
 
-        lWebbrowser.ScriptErrorsSuppressed = True
-        lWebbrowser.ScrollBarsEnabled = False
-        lWebbrowser.Navigate(iUrl)
-        ' Navigation is asynchronous. DoEvents pumps messages until the document reports Complete.
-        While lWebbrowser.ReadyState <> WebBrowserReadyState.Complete
-            Application.DoEvents()
-        End While
+            lWebbrowser.ScriptErrorsSuppressed = True
+            lWebbrowser.ScrollBarsEnabled = False
+            lWebbrowser.Navigate(iUrl)
+            ' Navigation is asynchronous. DoEvents pumps messages until the document reports Complete.
+            While lWebbrowser.ReadyState <> WebBrowserReadyState.Complete
+                Application.DoEvents()
+            End While
 
-        ' Get browser document scroll rectangle (document size in pixels for zoom level of 100%)
-        Dim lRectangle As Rectangle = lWebbrowser.Document.Body.ScrollRectangle
-        ' Resize the WebBrowser control to fit whole doc (I refer to the rectangle's width and height fields)
-        lWebbrowser.Width = lRectangle.Width
-        ' Sizing the control to the full scroll size lays out the whole page instead of one
-        ' screen.
-        lWebbrowser.Height = lRectangle.Height
-        ' Create an image object to draw on 
-        Dim lBitmap As New Bitmap(lRectangle.Width, lRectangle.Height)
-        ' Get the document viewer object from the document DOM
-        Dim viewObject As IViewObject = TryCast(lWebbrowser.Document.DomDocument, IViewObject)
+            ' Get browser document scroll rectangle (document size in pixels for zoom level of 100%)
+            Dim lRectangle As Rectangle = lWebbrowser.Document.Body.ScrollRectangle
+            ' Resize the WebBrowser control to fit whole doc (I refer to the rectangle's width and height fields)
+            lWebbrowser.Width = lRectangle.Width
+            ' Sizing the control to the full scroll size lays out the whole page instead of one
+            ' screen.
+            lWebbrowser.Height = lRectangle.Height
+            ' Create an image object to draw on 
+            Dim lBitmap As New Bitmap(lRectangle.Width, lRectangle.Height)
+            ' Get the document viewer object from the document DOM
+            Dim viewObject As IViewObject = TryCast(lWebbrowser.Document.DomDocument, IViewObject)
 
-        ' Draw to a Graphics control that wraps the image object
-        Using lGraphic As Graphics = Graphics.FromImage(lBitmap)
-            ' Draw paints the content aspect (1) for all parts (-1) into this handle. The Graphics
-            ' cannot be used until ReleaseHdc.
-            Dim hdc As IntPtr = lGraphic.GetHdc()
-            ' Pass the Graphics object's device context handle to the Draw method 
-            viewObject.Draw(1, -1, IntPtr.Zero, IntPtr.Zero, IntPtr.Zero, hdc, lRectangle, lRectangle, IntPtr.Zero, 0)
-            lGraphic.ReleaseHdc(hdc)
+            ' Draw to a Graphics control that wraps the image object
+            Using lGraphic As Graphics = Graphics.FromImage(lBitmap)
+                ' Draw paints the content aspect (1) for all parts (-1) into this handle. The Graphics
+                ' cannot be used until ReleaseHdc.
+                Dim hdc As IntPtr = lGraphic.GetHdc()
+                ' Pass the Graphics object's device context handle to the Draw method 
+                viewObject.Draw(1, -1, IntPtr.Zero, IntPtr.Zero, IntPtr.Zero, hdc, lRectangle, lRectangle, IntPtr.Zero, 0)
+                lGraphic.ReleaseHdc(hdc)
         End Using
 
         Return lBitmap
+        End Using
     End Function
 
 
