@@ -118,8 +118,9 @@ Public Class Collection
             End If
 
             iReader.ReadStartElement()
+            Dim lPropertiesEmpty As Boolean = iReader.MoveToContent() = XmlNodeType.Element AndAlso iReader.IsEmptyElement
             iReader.ReadStartElement()
-            While iReader.IsStartElement()
+            While Not lPropertiesEmpty AndAlso iReader.IsStartElement()
                 ' Element names must match public property names of lType.
                 Dim lPropertyInfo As PropertyInfo = lType.GetProperty(iReader.Name)
                 Dim lSerializationType As ESerializationType = mGetSerializationType(lPropertyInfo)
@@ -135,15 +136,16 @@ Public Class Collection
                         ' each one.
                         iReader.ReadStartElement()
                     Case ESerializationType.ARRAY
+                        Dim lListEmpty As Boolean = iReader.IsEmptyElement
                         iReader.ReadStartElement()
-                        While iReader.IsStartElement()
+                        While Not lListEmpty AndAlso iReader.IsStartElement()
                             lBindings.Add(New Binding(lObject, lPropertyInfo, iReader.GetAttribute("Id")))
                             iReader.ReadStartElement()
                         End While
-                        iReader.ReadEndElement()
+                        If Not lListEmpty Then iReader.ReadEndElement()
                 End Select
             End While
-            iReader.ReadEndElement()
+            If Not lPropertiesEmpty Then iReader.ReadEndElement()
             iReader.ReadEndElement()
         End While
         ' An Id not among the objects read makes the lookup throw KeyNotFoundException.
@@ -188,19 +190,23 @@ Public Class Collection
                         iWriter.WriteElementString(lPropertyInfo.Name, CType(lPropertyInfo.GetValue(lObject, Nothing), String))
                     Case ESerializationType.OBJECT
                         Dim lLink As Serializable = CType(lPropertyInfo.GetValue(lObject, Nothing), Serializable)
-                        iWriter.WriteStartElement(lPropertyInfo.Name)
-                        ' The Id is the target's hash code, the same key mAddObjects stored it
-                        ' under.
-                        iWriter.WriteAttributeString("Id", CType(lLink.GetHashCode(), String))
-                        iWriter.WriteEndElement()
+                        If lLink IsNot Nothing Then
+                            iWriter.WriteStartElement(lPropertyInfo.Name)
+                            ' The Id is the target's hash code, the same key mAddObjects stored it
+                            ' under.
+                            iWriter.WriteAttributeString("Id", CType(lLink.GetHashCode(), String))
+                            iWriter.WriteEndElement()
+                        End If
                     Case ESerializationType.ARRAY
                         iWriter.WriteStartElement(lPropertyInfo.Name)
 
-                        For Each lObjectItem In CType(lPropertyValue, IEnumerable)
-                            iWriter.WriteStartElement(lPropertyInfo.Name)
-                            iWriter.WriteAttributeString("Id", CType(CType(lObjectItem, Serializable).GetHashCode(), String))
-                            iWriter.WriteEndElement()
-                        Next
+                        If lPropertyValue IsNot Nothing Then
+                            For Each lObjectItem In CType(lPropertyValue, IEnumerable)
+                                iWriter.WriteStartElement(lPropertyInfo.Name)
+                                iWriter.WriteAttributeString("Id", CType(CType(lObjectItem, Serializable).GetHashCode(), String))
+                                iWriter.WriteEndElement()
+                            Next
+                        End If
                         iWriter.WriteEndElement()
                 End Select
             Next
@@ -256,17 +262,20 @@ Public Class Serializer(Of GObject As Serializable)
     ''' </summary>
     Sub mSave(iPath As String, iObject As GObject)
         Dim lCollect As Collection = New Collection(CType(iObject, Serializable))
-        Dim lStreamWriter As StreamWriter = New StreamWriter(iPath)
-        Dim lXmlSerializer As XmlSerializer = New XmlSerializer(GetType(Collection))
-        lXmlSerializer.Serialize(lStreamWriter, lCollect)
-        lStreamWriter.Close()
+        Using lStreamWriter As StreamWriter = New StreamWriter(iPath)
+            Dim lXmlSerializer As XmlSerializer = New XmlSerializer(GetType(Collection))
+            lXmlSerializer.Serialize(lStreamWriter, lCollect)
+            lStreamWriter.Close()
+        End Using
     End Sub
 
     Function mLoad(iPath As String) As GObject
-        Dim lStreamReader As StreamReader = New StreamReader(iPath)
-        Dim lXmlSerializer As XmlSerializer = New XmlSerializer(GetType(Collection))
-        Dim lCollect As Collection = CType(lXmlSerializer.Deserialize(lStreamReader), Collection)
-        lStreamReader.Close()
+        Dim lCollect As Collection
+        Using lStreamReader As StreamReader = New StreamReader(iPath)
+            Dim lXmlSerializer As XmlSerializer = New XmlSerializer(GetType(Collection))
+            lCollect = CType(lXmlSerializer.Deserialize(lStreamReader), Collection)
+            lStreamReader.Close()
+        End Using
         ' Returns the first root, or Nothing when the file has none.
         Return CType(lCollect.pItems.FirstOrDefault(), GObject)
     End Function
