@@ -16,7 +16,7 @@ Public Class MimeMapping
     ' It is virtually impossible to find any of this documented, and there being no
     ' checked in source for this, its very unlikely that this will ever get fixed,
     ' so we're stuck with this DLL based solution! :(
-    Private Declare Ansi Function FindMimeFromData Lib "urlmon.dll" (pBC As IntPtr, pwzUrl As String, pBuffer As Byte(), _
+    Private Declare Unicode Function FindMimeFromData Lib "urlmon.dll" (pBC As IntPtr, pwzUrl As String, pBuffer As Byte(), _
                                                                      cbSize As Integer, pwzMimeProposed As String, _
                                                                      dwMimeFlags As Integer, ByRef ppwzMimeOut As IntPtr, dwReserverd As Integer) As Integer
 
@@ -86,7 +86,7 @@ Public Class MimeMapping
 
                     ' The file can be removed between the Exists check and this open. The
                     ' resulting exception ends up in the catch below.
-                    Dim vStream As New FileStream(vFileInfo.FullName, FileMode.Open)
+                    Dim vStream As New FileStream(vFileInfo.FullName, FileMode.Open, FileAccess.Read)
 
                     'but we read in 4096...
                     vStream.Read(vFileHeader, 0, vBufferSize)
