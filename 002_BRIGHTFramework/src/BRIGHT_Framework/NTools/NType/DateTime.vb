@@ -98,8 +98,8 @@ Namespace BRIGHT_Framework.NTools.NType
         Public Shared Function mGetNumberOfWeeks(iDateFrom As Date, iDateUntil As Date) As Decimal
             Dim toDays = mGetNumberOfDays(iDateFrom, iDateUntil)
             ' Encodes weeks plus leftover days as a decimal: 17 days gives 2 + 3/10 = 2.3. For
-            ' negative counts Floor and Mod round differently: -17 gives -3 + -0.3 = -3.3.
-            Return Math.Floor(toDays / 7) + (toDays Mod 7) / 10
+            ' negative counts both parts carry the sign: -17 gives -2 + -0.3 = -2.3.
+            Return Math.Truncate(toDays / 7) + (toDays Mod 7) / 10
         End Function
 
         Public Shared Function mGetNumberOfMonths(iDateFrom As Date, iDateUntil As Date) As Decimal
