@@ -22,6 +22,7 @@ Namespace BRIGHT_Framework
             If iArray Is Nothing Then
 
                 iArray = New T() {item}
+                lArray = iArray
 
             End If
 
