@@ -20,7 +20,7 @@ Public Module NToolsNExtensionsString
    Public Function mTrimBegin(ByVal iSource As String, ByVal iTrimValue As String) As String
 
       mTrimBegin = iSource
-      If mTrimBegin IsNot Nothing AndAlso iTrimValue IsNot Nothing Then
+      If mTrimBegin IsNot Nothing AndAlso iTrimValue IsNot Nothing AndAlso iTrimValue.Length > 0 Then
          ' This removes every leading repeat, not just one, so "ababc" with "ab" gives "c".
          Do While mTrimBegin.StartsWith(iTrimValue)
             mTrimBegin = mTrimBegin.Substring(iTrimValue.Length)
@@ -32,7 +32,7 @@ Public Module NToolsNExtensionsString
    Public Function mTrimEnd(ByVal iSource As String, ByVal iTrimValue As String) As String
 
       mTrimEnd = iSource
-      If mTrimEnd IsNot Nothing AndAlso iTrimValue IsNot Nothing Then
+      If mTrimEnd IsNot Nothing AndAlso iTrimValue IsNot Nothing AndAlso iTrimValue.Length > 0 Then
          Do While mTrimEnd.EndsWith(iTrimValue)
             mTrimEnd = mTrimEnd.Substring(0, mTrimEnd.Length - iTrimValue.Length)
          Loop
