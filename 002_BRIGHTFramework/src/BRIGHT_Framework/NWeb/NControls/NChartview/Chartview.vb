@@ -23,7 +23,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NChartview
         End Sub
 
         Protected Overrides Sub OnPreRender(ByVal e As EventArgs)
-            pStorageSettings(_settings.pGuid) = _settings
+            If _settings.pDataSource IsNot Nothing AndAlso _settings.pDataSource.Count > 0 Then
+                pStorageSettings(_settings.pGuid) = _settings
+            End If
 
             mUpdateAttributes()
             mUpdateSettings()
