@@ -523,12 +523,12 @@ Public MustInherit Class Field
     End Sub
 
     ''' <summary>
-    ''' The key follows the UniqueID form, so ClientID "ctl00_Main_txtName" gives
+    ''' The key follows the UniqueID form, so UniqueID "ctl00$Main$txtName" gives
     ''' "ctl00$Main$txtName-post". Returns an empty string on first load or when the key was not
     ''' posted.
     ''' </summary>
     Private Function mGetPostback() As String
-        Dim lPostbackKey As String = Me.ClientID.Replace("_", "$") & "-post"
+        Dim lPostbackKey As String = Me.UniqueID & "-post"
         Dim lReturn As String = ""
         If Me.Page.IsPostBack AndAlso Me.Page.Request.Form.AllKeys.Contains(lPostbackKey) Then
             lReturn = Me.Page.Request.Form(lPostbackKey)
