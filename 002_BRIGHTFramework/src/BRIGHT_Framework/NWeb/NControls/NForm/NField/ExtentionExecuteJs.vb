@@ -77,7 +77,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 
         Private Sub mUpdateContent()
             Dim aScript As String = "function " + _javascriptMethodName + "() { " + _javascript + " };"
-            ScriptManager.RegisterStartupScript(Me, Me.GetType, Me.ID, aScript, True)
+            ScriptManager.RegisterStartupScript(Me, Me.GetType, _javascriptMethodName, aScript, True)
         End Sub
 #End Region
 
