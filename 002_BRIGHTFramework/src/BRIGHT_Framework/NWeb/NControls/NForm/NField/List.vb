@@ -929,9 +929,10 @@ Public Class List
                     ' In SINGLE mode each pass clears the list, so the last checked item in client
                     ' order is the one kept.
                     If (_mode = EMode.SINGLE) Then pValue.Clear()
-                    ' Requires pValue to be a generic list. A list copied in the pValue setter or
-                    ' made in mAdd is a List(Of Object), so its element type is Object here.
-                    Dim tObjectType = pValue.GetType.GetGenericArguments()(0)
+                    ' A non-generic value list is treated as holding Object. A list copied in the
+                    ' pValue setter or made in mAdd is a List(Of Object), so its element type is Object here.
+                    Dim tGenericArguments = pValue.GetType.GetGenericArguments()
+                    Dim tObjectType = If(tGenericArguments.Length > 0, tGenericArguments(0), GetType(Object))
                     ' A null object for a Nullable(Of T) list goes through the typed Add method
                     ' found by reflection instead of IList.Add.
                     If (tItem.pObject Is Nothing AndAlso tObjectType.IsValueType AndAlso tObjectType.GetGenericTypeDefinition Is GetType(Nullable(Of ))) Then
