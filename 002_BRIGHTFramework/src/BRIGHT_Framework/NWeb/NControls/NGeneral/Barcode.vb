@@ -39,7 +39,7 @@ Public Class Barcode
         lStyle &= vbCrLf & "font-style: normal;"
         pPage.pClientScript.mAddStyle(Me, "@font-face", lStyle)
 
-        Dim lUserAgent As String = Me.Page.Request.UserAgent.ToLower
+        Dim lUserAgent As String = If(Me.Page.Request.UserAgent, "").ToLower
         ' On iPhone and iPad user agents, barcodes are hidden when the page is printed.
         If lUserAgent.Contains("iphone;") OrElse lUserAgent.Contains("ipad;") Then
             DirectCast(Me.Page, NControls.NPage.Page).pClientScript.mAddStyle(Me, Nothing, "@media print { .barcode { display: none !important; }  }")
