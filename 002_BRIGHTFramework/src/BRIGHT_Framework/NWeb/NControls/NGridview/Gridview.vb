@@ -189,7 +189,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGridview
                         If Not Me._groupStates.ContainsKey(lGroupKey) Then
                             ' True means the browser reported this group open. Duplicate full keys
                             ' are counted once.
-                            Me._groupStates.Add(lGroupKey, Me._hdfGroupStates.Value.Contains(lGroupKey))
+                            Me._groupStates.Add(lGroupKey, Me._hdfGroupStates.Value.Contains("-" & lGroupKey & "-"))
                         End If
                     End If
 
