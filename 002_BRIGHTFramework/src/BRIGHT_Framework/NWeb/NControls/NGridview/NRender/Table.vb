@@ -208,7 +208,7 @@ Public Class Table
     ' Init
     Dim oRows As New List(Of NWeb.NControls.NGridview.NRender.NTable.Row)
     Dim iFrom As Long = If(iIndexFrom <> -1, iIndexFrom, 0)
-    Dim iCount As Long = iIndexCount
+    Dim iCount As Long = If(iIndexCount <> -1, iIndexCount, Long.MaxValue)
     Dim oLoadedList As New List(Of Integer)
 
     ' Loop
