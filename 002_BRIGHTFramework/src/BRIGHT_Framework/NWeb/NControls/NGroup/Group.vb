@@ -33,6 +33,10 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup
         Private _marginTop As Integer
         Private _marginBottom As Integer
         Private _printHide As Boolean
+        Private _cssClassDeclared As String
+        Private _widthDeclared As System.Web.UI.WebControls.Unit
+        Private _cssClassRendered As String
+        Private _widthRendered As System.Web.UI.WebControls.Unit
 
         Private WithEvents _hdfExpandedYN As New System.Web.UI.HtmlControls.HtmlInputHidden
 
@@ -60,6 +64,8 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup
         ''' must do so before calling this method.
         ''' </summary>
         Protected Overrides Sub OnPreRender(e As EventArgs)
+            _cssClassDeclared = CssClass
+            _widthDeclared = Me.Width
             mUpdateAttributes()
             mUpdatePopup()
             mUpdateMain()
@@ -86,6 +92,11 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup
 
                 pContentAfter = lContentAfter
             End If
+
+            ' The css class and width worked out above are for this render only: view state keeps
+            ' the values they had before, and Render puts the worked-out ones back.
+            _cssClassRendered = CssClass : _widthRendered = Me.Width
+            CssClass = _cssClassDeclared : Me.Width = _widthDeclared
         End Sub
 
         ''' <summary>
@@ -99,6 +110,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup
                 End If
             End If
 
+            If _cssClassRendered IsNot Nothing Then CssClass = _cssClassRendered : Me.Width = _widthRendered
             MyBase.Render(writer)
         End Sub
 
@@ -178,10 +190,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup
 #Region "Load"
 
         Private Sub mLoadValue()
-            ' The posted form key is the field's UniqueID, rebuilt from ClientID by turning "_"
-            ' back into "$". The state is read only when that key was posted; otherwise the
-            ' current value, default True, is kept.
-            Dim lPostDataFieldExpandedYN = _hdfExpandedYN.ClientID.Replace("_", "$")
+            ' The posted form key is the field's UniqueID. The state is read only when that key
+            ' was posted; otherwise the current value, default True, is kept.
+            Dim lPostDataFieldExpandedYN = _hdfExpandedYN.UniqueID
             If Me.Page.Request.Form.AllKeys.Contains(lPostDataFieldExpandedYN) = True Then
                 ' "1" means expanded; any other posted value collapses the panel.
                 _isExpandedYN = If(_hdfExpandedYN.Value = "1", 1, 0)
