@@ -14,9 +14,11 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup.NModels
 
         Public Sub New(ByVal iStyle As Style)
             _backgroundColor = iStyle.pBackgroundColor
+            _borderEnabled = iStyle.pBorderEnabled
             _borderColor = iStyle.pBorderColor
             _borderRadius = iStyle.pBorderRadius
             _borderCorners = iStyle.pBorderCorners
+            _borderShadow = iStyle.pBorderShadow
             _fontColorTitle = iStyle.pFontColorTitle
             _fontColorContent = iStyle.pFontColorContent
         End Sub
