@@ -137,7 +137,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NLoader
             ' The bar's gradient, its colours first passed through ColorConverter.mGetColor with 10.
             _pnlSliderState.Style.Add("background", "linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ")")
             _pnlSliderState.Style.Add("-pie-background", "linear-gradient(" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & ", " & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & ")") 'IE<9 with PIE
-            _pnlSliderState.Style.Add("filter", "progid:DXImageTransform.Microsoft.gradient( startColorstr='" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & "', endColorstr='" & _style.pSliderBackgroundColorUntil & "',GradientType=0)") 'IE<9 without PIE (filter not support remove color transparency)
+            _pnlSliderState.Style.Add("filter", "progid:DXImageTransform.Microsoft.gradient( startColorstr='" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorFrom, 10) & "', endColorstr='" & BRIGHT_Framework.NWeb.NBasic.ColorConverter.mGetColor(_style.pSliderBackgroundColorUntil, 10) & "',GradientType=0)") 'IE<9 without PIE (filter not support remove color transparency)
             _pnlSliderState.Style.Add("border-color", _style.pSliderBorderColor)
 
             _lblSliderTitle.Text = _text
