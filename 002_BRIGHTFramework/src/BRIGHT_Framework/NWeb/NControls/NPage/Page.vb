@@ -381,11 +381,11 @@ Namespace BRIGHT_Framework.NWeb.NControls.NPage
 
         Public Function mGetControls(ByVal iControl As Control, Optional ByVal iType As Type = Nothing) As IList(Of Control)
             Dim oCollection As New List(Of Control)
-            If iType Is Nothing OrElse iControl.GetType.IsAssignableFrom(iType) Then
+            If iType Is Nothing OrElse iType.IsAssignableFrom(iControl.GetType) Then
                 oCollection.Add(iControl)
             End If
             For Each oChild In iControl.Controls
-                oCollection.AddRange(mGetControls(oChild))
+                oCollection.AddRange(mGetControls(oChild, iType))
             Next
             Return oCollection
         End Function
@@ -790,7 +790,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NPage
                 ' values. A browser re-send carries the token already stored: the post sends T1,
                 ' PreRender stores T1 and issues T2, and a re-send of that post compares T1 with
                 ' T1 and gives True. A normal next post carries T2 against T1 and gives False.
-                Return If(Session IsNot Nothing AndAlso Session("Refresh") = _hdfRefresh.Value, True, False)
+                Return If(Session IsNot Nothing AndAlso Not String.IsNullOrEmpty(_hdfRefresh.Value) AndAlso Session("Refresh") = _hdfRefresh.Value, True, False)
             End Get
         End Property
 
