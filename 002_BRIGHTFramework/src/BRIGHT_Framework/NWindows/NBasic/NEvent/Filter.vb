@@ -45,7 +45,7 @@ Namespace BRIGHT_Framework.NWindows.NBasic.NEvent
 						Dim _MouseEventArgs As New MouseEventArgs(MouseButtons.Left, _mouseDownPosition, Windows.Forms.Control.MousePosition)
 						' The wheel delta is the high word of WParam, e.g. 0x00780000 gives 120,
 						' one notch.
-						_MouseEventArgs.pDelta = CInt(m.WParam.ToInt64 >> 16)
+						_MouseEventArgs.pDelta = CInt(((m.WParam.ToInt64 >> 16) And &HFFFFL) Xor &H8000L) - &H8000
 						RaiseEvent MouseWheel(_Control, _MouseEventArgs)
 						PreFilterMessage = _MouseEventArgs.pHandled
 				End Select
