@@ -181,8 +181,10 @@ Namespace BRIGHT_Framework.NWindows.NControls
 				' drawn.
 				Dim _BackgroundUntil As Color = mGetBackgroundUntil()
 				'-------------------------------------------------------------------
-				iGraphics.FillRectangle(New SolidBrush(Parent.BackColor), 0, 0, Width, Height)
-				iGraphics.FillRectangle(New SolidBrush(_BackgroundUntil), _padding, _padding, Width - _AditionalWidth, Height - _AditionalWidth)
+				Using _ParentBrush As New SolidBrush(Parent.BackColor), _UntilBrush As New SolidBrush(_BackgroundUntil)
+					iGraphics.FillRectangle(_ParentBrush, 0, 0, Width, Height)
+					iGraphics.FillRectangle(_UntilBrush, _padding, _padding, Width - _AditionalWidth, Height - _AditionalWidth)
+				End Using
 				'-------------------------------------------------------------------
 				NTools.Gradient.mFill(iGraphics, New Rectangle(_padding, _padding, Width - _AditionalWidth, Height - _AditionalWidth), _BackgroundFrom, _BackgroundUntil)
 			Catch ex As System.Exception
@@ -220,9 +222,11 @@ Namespace BRIGHT_Framework.NWindows.NControls
 				If _MaxW > _Position.Width Then _Position.X = _padding + ((_MaxW - _Position.Width) / 2)
 				If _MaxH > _Position.Height Then _Position.Y = _padding + ((_MaxH - _Position.Height) / 2)
 				'-------------------------------------------------------------------
-				Dim _ImageAttributes As New ImageAttributes()
-				_ImageAttributes.SetColorKey(Color.Transparent, Color.Transparent)
-				iGraphics.DrawImage(_Image, _Position, 0, 0, _Image.Width, _Image.Height, GraphicsUnit.Pixel, _ImageAttributes)
+				Using _ImageAttributes As New ImageAttributes()
+					_ImageAttributes.SetColorKey(Color.Transparent, Color.Transparent)
+					iGraphics.DrawImage(_Image, _Position, 0, 0, _Image.Width, _Image.Height, GraphicsUnit.Pixel, _ImageAttributes)
+				End Using
+				_Image.Dispose()
 			End If
 		End Sub
 
@@ -233,7 +237,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
 				'-------------------------------------------------------------------
 				_brush = New SolidBrush(ForeColor)
 				'-------------------------------------------------------------------
-				If Enabled = False Then _brush = New SolidBrush(Color.Gray)
+				If Enabled = False Then _brush.Dispose() : _brush = New SolidBrush(Color.Gray)
 				'-------------------------------------------------------------------
 				Dim _TextSize As Size = iGraphics.MeasureString(_text, Font).ToSize()
 				' The caption is centred horizontally and sits on the bottom padding, e.g. Width
@@ -249,6 +253,8 @@ Namespace BRIGHT_Framework.NWindows.NControls
 					iGraphics.DrawLine(_pen, 4 + _padding, _TextBox.Y, Width - 4 - _padding, _TextBox.Y)
 				End If
 				iGraphics.DrawString(_text, Font, _brush, _TextBox)
+				_brush.Dispose()
+				_brush = Nothing
 			End If
 		End Sub
 
@@ -257,14 +263,15 @@ Namespace BRIGHT_Framework.NWindows.NControls
 			If _borderEnabled Then
 				'---------------------------------------------------------------
 				Dim _Color As Color = mGetBackgroundUntil()
-				Dim _Pen As New Pen(_Color)
-				' DrawRectangle covers width+1 pixels, so subtract 1, or 2 with a shadow, e.g.
-				' Width 80: edge at x=78, shadow at x=79.
-				Dim _Aditional As Integer = If(_shadowEnabled = True, 2, 1)
-				'---------------------------------------------------------------
-				_Aditional += _padding * 2
-				'---------------------------------------------------------------
-				iGraphics.DrawRectangle(_Pen, _padding, _padding, Width - _Aditional, Height - _Aditional)
+				Using _Pen As New Pen(_Color)
+					' DrawRectangle covers width+1 pixels, so subtract 1, or 2 with a shadow, e.g.
+					' Width 80: edge at x=78, shadow at x=79.
+					Dim _Aditional As Integer = If(_shadowEnabled = True, 2, 1)
+					'---------------------------------------------------------------
+					_Aditional += _padding * 2
+					'---------------------------------------------------------------
+					iGraphics.DrawRectangle(_Pen, _padding, _padding, Width - _Aditional, Height - _Aditional)
+				End Using
 			End If
 		End Sub
 
@@ -274,10 +281,11 @@ Namespace BRIGHT_Framework.NWindows.NControls
 				'---------------------------------------------------------------
 				Dim _Color As Color = mGetBackgroundUntil()
 				' The shadow is the end colour darkened to 90%.
-				Dim _Pen As New Pen(mGetColor(_Color, 0.9D))
-				'---------------------------------------------------------------
-				iGraphics.DrawLine(_Pen, Width - _padding - 1, _padding + 1, Width - _padding - 1, Height - _padding - 1)
-				iGraphics.DrawLine(_Pen, _padding + 1, Height - _padding - 1, Width - _padding - 1, Height - _padding - 1)
+				Using _Pen As New Pen(mGetColor(_Color, 0.9D))
+					'---------------------------------------------------------------
+					iGraphics.DrawLine(_Pen, Width - _padding - 1, _padding + 1, Width - _padding - 1, Height - _padding - 1)
+					iGraphics.DrawLine(_Pen, _padding + 1, Height - _padding - 1, Width - _padding - 1, Height - _padding - 1)
+				End Using
 			End If
 		End Sub
 
