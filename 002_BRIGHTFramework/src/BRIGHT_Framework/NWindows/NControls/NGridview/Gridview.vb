@@ -60,6 +60,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview
                     Next
                     ' Dropping the table makes the next paint rebuild it, and a rebuild is the
                     ' only point where the sort is applied to the data source.
+                    Call _table.Dispose()
                     _table = Nothing
                     Call Me.Invalidate()
                   End If
@@ -83,8 +84,8 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview
       Try
         If Not _table Is Nothing Then
           Call Me.mInitTable()
-          MyBase.OnResize(eventargs)
         End If
+        MyBase.OnResize(eventargs)
       Catch ex As System.Exception
         Call BRIGHT_Framework_Lib_Log.Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.Exeption, ex)
       End Try
@@ -224,7 +225,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview
         ' The selection survives only if the new list holds an equal item.
         If Not _selected Is Nothing Then
           If Not _dataSource Is Nothing Then
-            _selected = (From lTemp As Object In _dataSource Where lTemp.Equals(_selected) Select lTemp).FirstOrDefault()
+            _selected = (From lTemp As Object In _dataSource Where Not lTemp Is Nothing AndAlso lTemp.Equals(_selected) Select lTemp).FirstOrDefault()
           Else
             _selected = Nothing
           End If
@@ -356,6 +357,9 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview
         ' Changing this value forces the table to be rebuilt.
         If _showNone <> iValue Then
           _showNone = iValue
+          If Not _table Is Nothing Then
+            Call _table.Dispose()
+          End If
           _table = Nothing
           Me.mInitTable()
         End If
