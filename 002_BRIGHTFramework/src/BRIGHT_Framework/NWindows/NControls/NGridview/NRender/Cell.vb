@@ -55,8 +55,9 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 
 				' The first cell gets no left divider. IndexOf is a linear search of the row.
 				If (Me._row.IndexOf(Me) <> 0) Then
-					Dim m_Pen As New Pen(Color.Black)
-					iGrahpics.DrawLine(m_Pen, Me._rectangle.X, Me._rectangle.Y, Me._rectangle.X, Me._rectangle.Y + Me._rectangle.Height)
+					Using m_Pen As New Pen(Color.Black)
+						iGrahpics.DrawLine(m_Pen, Me._rectangle.X, Me._rectangle.Y, Me._rectangle.X, Me._rectangle.Y + Me._rectangle.Height)
+					End Using
 				End If
 
 				If Not (String.IsNullOrEmpty(Me._paintTextValue)) Then
@@ -82,8 +83,10 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 					Me._column = Nothing
 					Me._text = Nothing
 
+					If (Me._paintBorderPen IsNot Nothing) Then Me._paintBorderPen.Dispose()
 					Me._paintBorderPen = Nothing
 					Me._paintTextFont = Nothing
+					If (Me._paintTextBrush IsNot Nothing) Then Me._paintTextBrush.Dispose()
 					Me._paintTextBrush = Nothing
 					Me._paintTextPosition = Nothing
 					Me._paintTextValue = Nothing
@@ -126,6 +129,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 					Me._paintInitialized = True
 				End If
 
+				If (Me._paintBorderPen IsNot Nothing) Then Me._paintBorderPen.Dispose()
 				Me._paintBorderPen = New Pen(Color.Black)
 
 				If (Me._text IsNot Nothing) Then
@@ -138,8 +142,8 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 							Dim m_IsRemoveFromLeft As Boolean
 							Dim m_Position As Point
 
-							Me._paintTextFont = New Font("Tahoma", 12, FontStyle.Regular)
 							Me._paintTextFont = Me.pRow.pTable.pGridview.Font
+							If (Me._paintTextBrush IsNot Nothing) Then Me._paintTextBrush.Dispose()
 							Me._paintTextBrush = New SolidBrush(Me.pRow.pFontColor)
 							m_Text = Me._text
 							m_IsRemoveFromLeft = False
