@@ -133,6 +133,8 @@ Namespace BRIGHT_Framework.NWindows.NControls.NHerarchie
 
                 lCount += 1
             Next
+
+            lMeasureFont.Dispose()
         End Sub
 
         Public Function mAddParent(iKey As Object, iText As String) As HerarchieItem
@@ -204,8 +206,8 @@ Namespace BRIGHT_Framework.NWindows.NControls.NHerarchie
         End Function
 
         ''' <summary>
-        ''' Top is the longest chain of _parents links times pItemHeight. Nodes without parents sit
-        ''' at 0.
+        ''' Top of the root is the longest chain of _parents links times pItemHeight. A PARENT sits
+        ''' one row above its child and a CHILD one row below its parent.
         ''' </summary>
         Protected Friend Function mGetTop() As Integer
             Dim lTop As Integer
@@ -213,7 +215,11 @@ Namespace BRIGHT_Framework.NWindows.NControls.NHerarchie
 
             lTop = 0
 
-            If _parents.Count > 0 Then
+            If _type.HasValue AndAlso _type.Value = EHerarchieType.PARENT Then
+                lTop = _childs.FirstOrDefault.mGetTop() - _herarchie.pItemHeight
+            ElseIf Not _type.HasValue Then
+                lTop = mGetParentsDepth()
+            ElseIf _parents.Count > 0 Then
                 For Each lHerarchieItem As HerarchieItem In _parents
                     lTopTemp = lHerarchieItem.mGetTop() + _herarchie.pItemHeight
 
@@ -222,6 +228,16 @@ Namespace BRIGHT_Framework.NWindows.NControls.NHerarchie
             End If
 
             Return lTop
+        End Function
+
+        Private Function mGetParentsDepth() As Integer
+            Dim lDepth As Integer = 0
+
+            For Each lParent As HerarchieItem In _parents
+                lDepth = Math.Max(lDepth, lParent.mGetParentsDepth() + _herarchie.pItemHeight)
+            Next
+
+            Return lDepth
         End Function
 
         ''' <summary>
