@@ -77,7 +77,9 @@ Namespace BRIGHT_Framework.NWindows.NControls
       Me._ibnClear.Visible = Me.pEnableClear : Me._ibnKeyboard.Visible = Me.pEnableKeyboard
 
       'Draw border
-      iEventArgs.Graphics.DrawRectangle(New Pen(Color.DarkGray), 0, 0, Me.Width - 1, Me.Height - 1)
+      Using lPen As New Pen(Color.DarkGray)
+        iEventArgs.Graphics.DrawRectangle(lPen, 0, 0, Me.Width - 1, Me.Height - 1)
+      End Using
 
       'Draw background
       Me.BackColor = Color.White
@@ -191,7 +193,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
       Dim lNextField As Control = Nothing
       lNextField = Me._txtFields.Where(Function(f) If(iNextValue, f.TabIndex = (iField.TabIndex + 1), f.TabIndex = (iField.TabIndex - 1))).FirstOrDefault()
       If lNextField IsNot Nothing Then : lNextField.Focus() : End If
-      If lNextField Is Nothing Then : Me.mGetForm().SelectNextControl(iField, iNextValue, True, True, False) : End If
+      If lNextField Is Nothing AndAlso Me.mGetForm() IsNot Nothing Then : Me.mGetForm().SelectNextControl(iField, iNextValue, True, True, False) : End If
     End Sub
 
     ''' <summary>
@@ -316,6 +318,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
       End Get
       Set(ByVal iValue As Boolean)
         Me.mSetReadOnly(iValue)
+        Me.Invalidate()
       End Set
     End Property
 
@@ -345,6 +348,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
       End Get
       Set(ByVal iValue As Boolean)
         Me._showKeyboardOnFocus = iValue
+        Me._showKeyboard = Me.pShowKeyboardOnFocus
       End Set
     End Property
 
