@@ -143,7 +143,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
             _lblField.Text = If(_mode = EMode.PASSWORD, "*****", _txtField.Text)
 
             _ibnClear.Top = 1
-            _ibnClear.Left = Width - 1 - (Height - 2) * 2
+            _ibnClear.Left = Width - 1 - (Height - 2) * (1 + If(pEnableKeyboard, 1, 0))
             _ibnClear.Width = Height - 2
             _ibnClear.Height = Height - 2
             _ibnClear.Visible = pEnableClear
@@ -156,7 +156,9 @@ Namespace BRIGHT_Framework.NWindows.NControls
             _ibnKeyboard.Visible = pEnableKeyboard
             _ibnKeyboard.pEnableWait = False
 
-            iEventArgs.Graphics.DrawRectangle(New Pen(Color.DarkGray), 0, 0, Width - 1, Height - 1)
+            Using lPen As New Pen(Color.DarkGray)
+                iEventArgs.Graphics.DrawRectangle(lPen, 0, 0, Width - 1, Height - 1)
+            End Using
             BackColor = Color.White
 
             MyBase.OnPaint(iEventArgs)
