@@ -58,10 +58,12 @@ Public Class Base
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
 
-        Dim vBorder As New Pen(Color.DarkGray)
+        Using vBorder As New Pen(Color.DarkGray)
 
-        ' Minus one keeps the right and bottom edges inside the window.
-        e.Graphics.DrawRectangle(vBorder, 0, 0, Me.Width - 1, Me.Height - 1)
+            ' Minus one keeps the right and bottom edges inside the window.
+            e.Graphics.DrawRectangle(vBorder, 0, 0, Me.Width - 1, Me.Height - 1)
+
+        End Using
 
         MyBase.OnPaint(e)
 
