@@ -145,10 +145,14 @@ Public Class Wait
 
    Private Sub mUpdateBounds()
 
-      Me.Left = _previous.Left
-      Me.Top = _previous.Top
-      Me.Width = _previous.Width
-      Me.Height = _previous.Height
+      If _previous IsNot Nothing Then
+
+         Me.Left = _previous.Left
+         Me.Top = _previous.Top
+         Me.Width = _previous.Width
+         Me.Height = _previous.Height
+
+      End If
 
       ' Centres the panel, e.g. (320 - 64) / 2 = 128.
       Me.wPnlState.Top = (Me.Height - Me.wPnlState.Height) / 2
