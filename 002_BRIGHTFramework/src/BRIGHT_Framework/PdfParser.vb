@@ -79,6 +79,10 @@ Namespace BRIGHT_Framework
             (recent(_numberOfCharsToKeep - 1) = " "c OrElse recent(_numberOfCharsToKeep - 1) = ChrW(13) OrElse recent(_numberOfCharsToKeep - 1) = ChrW(10)) AndAlso
             (recent(_numberOfCharsToKeep - 4) = " "c OrElse recent(_numberOfCharsToKeep - 4) = ChrW(13) OrElse recent(_numberOfCharsToKeep - 4) = ChrW(10))) Then
           Return True
+        ElseIf token.Length = 1 AndAlso recent(_numberOfCharsToKeep - 2) = token(0) AndAlso
+            (recent(_numberOfCharsToKeep - 1) = " "c OrElse recent(_numberOfCharsToKeep - 1) = ChrW(13) OrElse recent(_numberOfCharsToKeep - 1) = ChrW(10)) AndAlso
+            (recent(_numberOfCharsToKeep - 3) = " "c OrElse recent(_numberOfCharsToKeep - 3) = ")"c OrElse recent(_numberOfCharsToKeep - 3) = ChrW(13) OrElse recent(_numberOfCharsToKeep - 3) = ChrW(10)) Then
+          Return True
         End If
       Next
       Return False
