@@ -138,7 +138,7 @@ Namespace Framework
             Dim lStates = Application.pApplicationStates
             Assert.True(IO.Directory.Exists(lStates))
             Application.pApplicationShutdown = Application.EShutdownAction.SILENT
-            Assert.Equal(Application.EShutdownAction.NORMAL, Application.pApplicationShutdown)
+            Assert.Equal(Application.EShutdownAction.SILENT, Application.pApplicationShutdown)
             Application.pApplicationShutdown = Application.EShutdownAction.NONE
             Assert.Equal(Application.EShutdownAction.NONE, Application.pApplicationShutdown)
             Assert.Equal(3, Application.mRunExecutable("sh", {"-c", "exit 3"}))

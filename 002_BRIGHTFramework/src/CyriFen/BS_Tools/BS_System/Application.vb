@@ -56,12 +56,13 @@ Namespace BRIGHT_Framework.BS_Tools.BS_System
         Public Shared Function mRunExecutable(iExecutable As String, iArguments As String()) As Integer
             Dim arguments = " "
             For Each argument In iArguments
-                arguments += """" & Replace(argument, """", "\""") & """ "
+                arguments += """" & Text.RegularExpressions.Regex.Replace(Text.RegularExpressions.Regex.Replace(argument, "(\\*)""", "$1$1\"""), "(\\+)$", "$1$1") & """ "
             Next
 
-            Dim proc = Process.Start(iExecutable, arguments)
-            proc.WaitForExit()
-            Return proc.ExitCode
+            Using proc = Process.Start(iExecutable, arguments)
+                proc.WaitForExit()
+                Return proc.ExitCode
+            End Using
         End Function
 
         Private Shared Function mGetCurrectExecutable() As String
@@ -152,8 +153,8 @@ Namespace BRIGHT_Framework.BS_Tools.BS_System
 
         ''' <summary>
         ''' A missing file means NONE. An existing file means NORMAL, unless its first line is
-        ''' exactly "1", which means SILENT. The file written by mSetApplicationShutdown starts with
-        ''' a banner line, so it reads back as NORMAL.
+        ''' exactly "1", which means SILENT. mSetApplicationShutdown writes that line first only for
+        ''' SILENT, so NORMAL reads back as NORMAL.
         ''' </summary>
         Private Shared Function mGetApplicationShutdown() As EShutdownAction
             Dim state = EShutdownAction.NONE
@@ -179,6 +180,9 @@ Namespace BRIGHT_Framework.BS_Tools.BS_System
             ' NONE skips it.
             If iState Then
                 Dim file As New IO.StreamWriter(fileName)
+                If iState = EShutdownAction.SILENT Then
+                    file.WriteLine("1")
+                End If
                 file.WriteLine("////////////////////\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\\")
                 file.WriteLine("//////////      SHUTDOWN      \\\\\\\\\\\\\\\\\\\\")
                 file.WriteLine("////////// CHECK FOR EXISTING \\\\\\\\\\\\\\\\\\\\")
@@ -216,7 +220,7 @@ Namespace BRIGHT_Framework.BS_Tools.BS_System
                     End If
 
                     ' Find the name of the file that contains the current assembly
-                    Dim iAssembly = System.Reflection.Assembly.LoadFrom(assembly_name)
+                    Dim iAssembly = System.Reflection.Assembly.LoadFrom(IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, assembly_name))
 
                     ' ...and take InformationalVersion of AssemblyInformationalVersionAttribute
                     Dim attName As String = "System.Reflection.AssemblyInformationalVersionAttribute"
