@@ -15,7 +15,7 @@ Namespace BRIGHT_Framework.BS_Web.BS_Basic
         Dim _keyPercision As Integer
 
         'Used incase the key is a range, this is the staring point of the possible range values
-        Dim _keyInterval As Int32
+        Dim _keyInterval As Decimal
         Dim _keyTargetFrom As Decimal
         Dim _keyTargetUntil As Decimal
 
@@ -38,10 +38,10 @@ Namespace BRIGHT_Framework.BS_Web.BS_Basic
             _keyTargetFrom = iMinimumTarget
             _keyTargetUntil = iMaximumTarget
             'Step 0 : Calculate the decimal place that should be used for rounding the given values
-            If iInterval.ToString.Contains(".") Then
+            If iInterval.ToString(Globalization.CultureInfo.InvariantCulture).Contains(".") Then
                 ' The count includes the dot itself. For example, an interval of 0.5 gives 3 - 1 =
                 ' 2 decimal places.
-                _iDP = iInterval.ToString.Length - iInterval.ToString.IndexOf(".")
+                _iDP = iInterval.ToString(Globalization.CultureInfo.InvariantCulture).Length - iInterval.ToString(Globalization.CultureInfo.InvariantCulture).IndexOf(".")
             End If
             'Step 1 : Add the lower Interval
             If iShowLeftOvers Then
@@ -241,7 +241,7 @@ Namespace BRIGHT_Framework.BS_Web.BS_Basic
                         End If
                     Case ICDataRecord.EType.OTHER
                         ' Others takes only values equal to no bucket key at all.
-                        If (From qData In _data Where qData.pKey = iValue Select qData).ToArray.Length = 0 Then
+                        If (From qData In _data Where qData.pType <> ICDataRecord.EType.OTHER AndAlso qData.pKey = iValue Select qData).ToArray.Length = 0 Then
                             mGetLabel = tRecord.pText
                         End If
                 End Select
@@ -251,8 +251,8 @@ Namespace BRIGHT_Framework.BS_Web.BS_Basic
         Private Function mGetRounded(ByVal iValue As Decimal) As Decimal
             mGetRounded = iValue
             Dim _iDP As Int32 = 0
-            If _keyInterval.ToString.Contains(".") Then
-                _iDP = _keyInterval.ToString.Length - _keyInterval.ToString.IndexOf(".")
+            If _keyInterval.ToString(Globalization.CultureInfo.InvariantCulture).Contains(".") Then
+                _iDP = _keyInterval.ToString(Globalization.CultureInfo.InvariantCulture).Length - _keyInterval.ToString(Globalization.CultureInfo.InvariantCulture).IndexOf(".")
             End If
 
             ' A value just below the target that rounds up onto _keyTargetFrom is moved one
