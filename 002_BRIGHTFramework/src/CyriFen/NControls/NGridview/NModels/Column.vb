@@ -94,7 +94,7 @@ Public Class Column
         iJson.WriteValue(Me.ID)
 
         iJson.WritePropertyName("VisibleYN")
-        iJson.WriteValue(_visibleYN & _visibleWebYN)
+        iJson.WriteValue(_visibleYN AndAlso _visibleWebYN)
 
         If _width IsNot Nothing Then
             iJson.WritePropertyName("Width")
@@ -284,11 +284,11 @@ Public Class Column
             End If
 
             '* Format
-            If (_summaryLayout.pStringFormat IsNot Nothing) Then
+            If (_summaryLayout IsNot Nothing) AndAlso (_summaryLayout.pStringFormat IsNot Nothing) Then
                 ' A summary layout format takes precedence. The record layout format is used only
                 ' when the summary layout has none.
                 rValue = mFormat(rValue, _summaryLayout) ' set format of summary layout
-            ElseIf (_recordLayout.pStringFormat IsNot Nothing) Then
+            ElseIf (_recordLayout IsNot Nothing) AndAlso (_recordLayout.pStringFormat IsNot Nothing) Then
                 rValue = mFormat(rValue, _recordLayout) ' set format of record layout
             End If
         Catch ex As Exception
@@ -420,9 +420,9 @@ Public Class Column
             If _summaryCustomFunction IsNot Nothing Then rValue = True
 
             '* Format
-            If (_summaryLayout.pStringFormat IsNot Nothing) Then
+            If (_summaryLayout IsNot Nothing) AndAlso (_summaryLayout.pStringFormat IsNot Nothing) Then
                 rValue = CBool(mFormat(rValue, _summaryLayout)) ' set format of summary layout
-            ElseIf (_recordLayout.pStringFormat IsNot Nothing) Then
+            ElseIf (_recordLayout IsNot Nothing) AndAlso (_recordLayout.pStringFormat IsNot Nothing) Then
                 rValue = CBool(mFormat(rValue, _recordLayout)) ' set format of record layout
             End If
 
