@@ -88,7 +88,7 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
                     Dim vSummaryColumnsIndex As Integer = -1
                     If _showSummaryYN Then
                         'get first summary column index
-                        Dim vFirstSummaryColumn = pTable.pGridview.pColumns.mGetSummaryMembers().FirstOrDefault
+                        Dim vFirstSummaryColumn = vColumns.FirstOrDefault(Function(vColumn) vColumn.pSummaryEnabledYN)
                         If vFirstSummaryColumn IsNot Nothing Then vSummaryColumnsIndex = vColumns.IndexOf(vFirstSummaryColumn)
                     End If
                     '
@@ -105,8 +105,8 @@ Namespace BRIGHT_Framework.NControls.NGridview.NRender.NRows
                     vEmptyCell.pContent = mGetVisibleValue()
                     ' Covers the remaining group slots plus the columns before the first summary
                     ' column, so the row is as wide as a record row. For example, with 3 groups,
-                    ' this group at index 1 and the summary at column 2, the span is 3-1+2 = 4. A
-                    ' hidden summary column gives IndexOf -1, so the span falls back to all
+                    ' this group at index 1 and the summary at column 2, the span is 3-1+2 = 4. With
+                    ' no visible summary column the index stays -1, so the span falls back to all
                     ' visible columns.
                     vEmptyCell.pColumnSpan = vGroups.Count - vGroups.IndexOf(_group) + If(vSummaryColumnsIndex >= 0, vSummaryColumnsIndex, vColumns.Count)
                     vEmptyCell.pObject = mGetObject()
