@@ -108,7 +108,7 @@ Namespace BRIGHT_Framework.NReport.NControls
                     If (lTableCells.Select(Function(p As TableCell) p.pColumnSpan).Sum() _
                         = iColumnSpan) Then
                         lWidth = lTableCells.Select(Function(p As TableCell) p.pSize.pWidth).Sum()
-                        _columns.Add(lStartEndIndex, lWidth)
+                        _columns(lStartEndIndex) = lWidth
                         Exit For
                     End If
                 Next
@@ -167,6 +167,9 @@ Namespace BRIGHT_Framework.NReport.NControls
                     Dim lColumnSpan As Integer = lTableCellKeyValuePair.Key _
                         + lTableCellKeyValuePair.Value.pColumnSpan
                     Dim lStartEndIndex As String = CStr(lIndex) & "-" & CStr(lColumnSpan)
+                    If (lTableRowKeyValuePair.Value.Any(Function(p) p.Key < lIndex AndAlso p.Value Is lTableCellKeyValuePair.Value)) Then
+                        Continue For
+                    End If
                     ' Only cells whose width type is not NONE seed the cache, and the first cell
                     ' found for a range keeps it.
                     If (Not _columns.ContainsKey(lStartEndIndex)) Then
