@@ -50,7 +50,7 @@ Namespace BRIGHT_Framework.NReport.NControls
                     Dim lNumberOfColumnsWidth As Decimal = 0
                     Dim lNumberOfColumns As Integer = 0
                     Dim lNumberOfColumnsNoWidth As New List(Of Integer)
-                    For i = 0 To pParent.pParent.pNumberOfColumns
+                    For i = 0 To pParent.pParent.pNumberOfColumns - 1
                         Dim lColumnWidth As Decimal?
                         lColumnWidth = pParent.pParent.mGetColumnWidth(i, 1)
                         If Not lColumnWidth Is Nothing Then
