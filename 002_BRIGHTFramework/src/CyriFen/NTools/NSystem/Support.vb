@@ -14,7 +14,7 @@ Namespace BRIGHT_Framework.NTools.NSystem
         Private Const WN_TEAMVIEWER As String = "TeamViewer"
         Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
         Private Declare Function BringWindowToTop Lib "user32" Alias "BringWindowToTop" (ByVal lngHWnd As IntPtr) As Long
-        Private Declare Function ShowWindow Lib "user32" Alias "ShowWindow" (ByVal hwnd As IntPtr, ByVal nCmdShow As Long) As Long
+        Private Declare Function ShowWindow Lib "user32" Alias "ShowWindow" (ByVal hwnd As IntPtr, ByVal nCmdShow As Integer) As Long
 
 #Region " Cryptography "
 
@@ -68,7 +68,7 @@ Namespace BRIGHT_Framework.NTools.NSystem
                 Next
 
                 'Als eerste kijken of ProcessName vergelijkbaar is met WN_BRIGHTSUPPORT
-                Dim vProcess_BrightSupport As Process = (From q In vProcesses Where q.ProcessName.ToLower() = WN_BRIGHTSUPPORT.ToLower() Select q).FirstOrDefault()
+                Dim vProcess_BrightSupport As Process = (From q In vProcesses Where q.ProcessName.ToLower() = System.IO.Path.GetFileNameWithoutExtension(FN_BRIGHTSUPPORT).ToLower() Select q).FirstOrDefault()
                 If vProcess_BrightSupport IsNot Nothing Then
                     Support.BringWindowToTop(vProcess_BrightSupport.MainWindowHandle)
                     Support.ShowWindow(vProcess_BrightSupport.MainWindowHandle, 9)
@@ -159,19 +159,23 @@ Namespace BRIGHT_Framework.NTools.NSystem
             Try
                 'Opvragen ProcessUsername met 3 andere object
                 Dim vObjectQuery As ObjectQuery = New ObjectQuery("SELECT * FROM Win32_Process WHERE ProcessID = '" & Process.Id & "'")
-                Dim vObjectSearcher As ManagementObjectSearcher = New ManagementObjectSearcher(vObjectQuery)
-                Dim vObjectCollection As ManagementObjectCollection = vObjectSearcher.Get()
+                Using vObjectSearcher As ManagementObjectSearcher = New ManagementObjectSearcher(vObjectQuery)
+                    Using vObjectCollection As ManagementObjectCollection = vObjectSearcher.Get()
 
-                If vObjectCollection.Count <> 0 Then
-                    For Each item As ManagementObject In vObjectSearcher.Get()
-                        Dim vArgList(1) As String
-                        ' GetOwner fills the two-element array with user name and domain. Only the
-                        ' user name is kept, so the comparison ignores the domain.
-                        item.InvokeMethod("GetOwner", vArgList)
-                        vResult = vArgList(0)
-                        Exit For
-                    Next
-                End If
+                        If vObjectCollection.Count <> 0 Then
+                            For Each item As ManagementObject In vObjectCollection
+                                Using item
+                                    Dim vArgList(1) As String
+                                    ' GetOwner fills the two-element array with user name and domain. Only the
+                                    ' user name is kept, so the comparison ignores the domain.
+                                    item.InvokeMethod("GetOwner", vArgList)
+                                    vResult = vArgList(0)
+                                End Using
+                                Exit For
+                            Next
+                        End If
+                    End Using
+                End Using
             Catch vException As Exception
                 Log.mWrite(NEnums.EState.Critical, vException)
             End Try
