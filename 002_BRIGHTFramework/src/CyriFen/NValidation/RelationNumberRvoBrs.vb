@@ -40,9 +40,9 @@ Namespace BRIGHT_Framework.NValidation
       ' would fail.
       If Not Bs_IsNothing(In_BrsNr) AndAlso (In_BrsNr >= 10 And In_BrsNr <= 999999999) Then
 
-        ' Str puts a leading space before a positive number; for an eight-digit number that space
-        ' becomes position 1, and Val reads it as 0.
-        BrsNr = Right$(Str(In_BrsNr), 9)
+        ' Str puts a leading space before a positive number; it is trimmed off and the digits are
+        ' padded with leading zeros to nine positions.
+        BrsNr = Right$("000000000" & Trim$(Str(In_BrsNr)), 9)
 
         ControleGetal = 0
         ControleGetal = ControleGetal + (1 * Val(Mid$(BrsNr, 1, 1)))
