@@ -292,13 +292,13 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
         End Property
 
         ''' <summary>
-        ''' Only Nothing counts as empty. An enabled field posted back with a blank box stores "",
-        ''' so it is not empty here, although mGetExceptions raises no error for it.
+        ''' Nothing and "" count as empty. An enabled field posted back with a blank box stores "",
+        ''' so it is empty here; mGetExceptions raises no error for it.
         ''' </summary>
         Public Overrides ReadOnly Property pIsEmpty As Boolean
             Get
                 ' Return
-                Return _value Is Nothing
+                Return String.IsNullOrEmpty(_value)
             End Get
         End Property
 
