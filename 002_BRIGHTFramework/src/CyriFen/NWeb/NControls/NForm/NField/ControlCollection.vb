@@ -38,6 +38,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 
     Public Function Add(ByVal iValue As Object) As Integer Implements IList.Add
       mGetCollection.Add(iValue)
+      Return mGetCollection.Count - 1
     End Function
 
     Public Sub Clear() Implements System.Collections.Generic.ICollection(Of GType).Clear, IList.Clear
