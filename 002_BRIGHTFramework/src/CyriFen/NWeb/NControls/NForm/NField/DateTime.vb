@@ -404,12 +404,14 @@ Public Class DateTime
                 Case EMode.TIME
                     lDateFormat = "{0:HH:mm:ss}"
             End Select
-            ' Picker values are at midnight, so a value on the From day itself passes this check.
-            If lValue.Value < _validationMinimum OrElse (_mode = EMode.DATEPICKER AndAlso lValue.Value < _datePickerFrom.Date) Then
-                lExceptions.Add(New Exception(ValteVio.Language.FORM_INVALID_DATE_BEFOREMINIMUM.Replace("[x]", String.Format(CultureInfo.CurrentCulture, lDateFormat, _validationMinimum))))
+            ' Picker values are at midnight, so a value on the earlier picker bound itself passes this check.
+            Dim lPickerMin As Date = ({_datePickerFrom.Date, _datePickerUntil.Date}).Min
+            Dim lPickerMax As Date = ({_datePickerFrom.Date, _datePickerUntil.Date}).Max
+            If lValue.Value < _validationMinimum OrElse (_mode = EMode.DATEPICKER AndAlso lValue.Value < lPickerMin) Then
+                lExceptions.Add(New Exception(ValteVio.Language.FORM_INVALID_DATE_BEFOREMINIMUM.Replace("[x]", String.Format(CultureInfo.CurrentCulture, lDateFormat, If(_mode = EMode.DATEPICKER AndAlso lPickerMin > _validationMinimum, lPickerMin, _validationMinimum)))))
             End If
-            If lValue.Value > _validationMaximum OrElse (_mode = EMode.DATEPICKER AndAlso lValue.Value > _datePickerUntil.Date) Then
-                lExceptions.Add(New Exception(ValteVio.Language.FORM_INVALID_DATE_AFTERMAXIMUM.Replace("[x]", String.Format(CultureInfo.CurrentCulture, lDateFormat, _validationMaximum))))
+            If lValue.Value > _validationMaximum OrElse (_mode = EMode.DATEPICKER AndAlso lValue.Value > lPickerMax) Then
+                lExceptions.Add(New Exception(ValteVio.Language.FORM_INVALID_DATE_AFTERMAXIMUM.Replace("[x]", String.Format(CultureInfo.CurrentCulture, lDateFormat, If(_mode = EMode.DATEPICKER AndAlso lPickerMax < _validationMaximum, lPickerMax, _validationMaximum)))))
             End If
         End If
         Return lExceptions
@@ -483,7 +485,7 @@ Public Class DateTime
         pPage.pClientScript.mAddResource(Me, "BRIGHT_Framework.FieldDateTimeDatePickerItem.js", False)
     End Sub
     Private Sub mInitDateTime()
-        With String.Format(CultureInfo.CurrentCulture, "{0:dd-mm-yyyy}", New Date(9999, 11, 22))
+        With String.Format(CultureInfo.CurrentCulture, "{0:d}", New Date(9999, 11, 22))
             Dim RowComponentIndex As Integer = .IndexOf("9999")
             Dim MonthComponentIndex As Integer = .IndexOf("11")
             Dim DayComponentIndex As Integer = .IndexOf("22")
@@ -506,7 +508,7 @@ Public Class DateTime
                 End If
             End If
 
-            Call String.Format(CultureInfo.CurrentCulture, "{0:HH-MM-ss}", New Date(9999, 11, 22, 10, 33, 44))
+            With String.Format(CultureInfo.CurrentCulture, "{0:T}", New Date(9999, 11, 22, 10, 33, 44))
             Dim HourComponentIndex As Integer = .IndexOf("10")
             Dim MinuteComponentIndex As Integer = .IndexOf("33")
             Dim SecondComponentIndex As Integer = .IndexOf("44")
@@ -535,6 +537,7 @@ Public Class DateTime
                     _formatTime = EFormatTime.MH
                 End If
             End If
+            End With
         End With
 
         'controls
