@@ -237,7 +237,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
                   End If
                   Dim zName = zPostedFile.FileName.Substring(zPostedFile.FileName.LastIndexOfAny(New Char() {"\"c, "/"c}) + 1)
                   Dim zSave = zDirectoryInfo.FullName & Guid.NewGuid.ToString("N") & "-" & zName
-                  zPostedFile.SaveAs(zSave)
+                  If mIsFileAccepted(zName, zPostedFile.ContentLength) = True Then
+                    zPostedFile.SaveAs(zSave)
+                  End If
                 End If
               End If
             Next
@@ -245,11 +247,13 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 
           If zDirectoryInfo.Exists = True Then
             For Each zEntry In zDirectoryInfo.GetFiles
-              Dim zKey = (_tmpFolder & "/" & _hdfFolder.Value & "/" & zEntry.Name).Replace("//", "/")
-              If _value.ContainsKey(zKey) = False Then
-                _value.Add(zKey, zEntry.Name.Substring(zEntry.Name.IndexOf("-") + 1))
+              If mIsFileAccepted(zEntry.Name, zEntry.Length) = True Then
+                Dim zKey = (_tmpFolder & "/" & _hdfFolder.Value & "/" & zEntry.Name).Replace("//", "/")
+                If _value.ContainsKey(zKey) = False Then
+                  _value.Add(zKey, zEntry.Name.Substring(zEntry.Name.IndexOf("-") + 1))
+                End If
+                _value(zKey) = zEntry.Name.Substring(zEntry.Name.IndexOf("-") + 1)
               End If
-              _value(zKey) = zEntry.Name.Substring(zEntry.Name.IndexOf("-") + 1)
             Next
           End If
 
@@ -343,6 +347,17 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 #End Region
 
 #Region "Private Helpers"
+
+    Private Function mIsFileAccepted(iName As String, iLength As Long) As Boolean
+      If iLength < _validationSizeMinimum OrElse iLength > _validationSizeMaximum Then
+        Return False
+      End If
+      If iName.Contains(".") = False Then
+        Return False
+      End If
+      Dim zExtension = iName.Substring(iName.LastIndexOf(".") + 1).ToLower
+      Return pAccept.Count = 0 OrElse pAccept.Where(Function(q) q IsNot Nothing).Any(Function(q) q.ToLower = zExtension)
+    End Function
 
     Private Function mIsFolderValid() As Boolean
       Dim zGuid As Guid
@@ -439,7 +454,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 
     Public Overrides ReadOnly Property pIsEmpty As Boolean
       Get
-        If _value.Count <> 0 Then
+        If _value IsNot Nothing AndAlso _value.Count <> 0 Then
           Return False
         End If
         Return True
