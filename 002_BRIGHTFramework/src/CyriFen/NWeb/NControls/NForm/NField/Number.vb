@@ -258,6 +258,7 @@ Public Class Number
         End Try
         If Not decimalValue.HasValue Then Return exceptions
         If Not _negativeEnabledYN AndAlso decimalValue.Value < 0 Then exceptions.Add(New Exception(ValteVio.Language.FORM_INVALID_NUMBER_NEGATIVEVALUEPERMITTED))
+        If _value.HasValue Then decimalValue = _value
         ' Formats the limit shown in the messages. For example, a minimum of 10 appears as "10.00"
         ' with decimals on and "10" with them off.
         Dim format = "{0:0.00}"
