@@ -34,6 +34,9 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
 
     Public ReadOnly Property pTargetControl As Control
       Get
+        If _targetControlID Is Nothing Then
+          Return Nothing
+        End If
         Return FindControl(_targetControlID)
       End Get
     End Property
