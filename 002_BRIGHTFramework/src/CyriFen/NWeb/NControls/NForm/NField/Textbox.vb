@@ -299,7 +299,7 @@ Public Class Textbox
 
         'Set current value
         _txtContent.Text = value 'Textbox (visible)
-        _lblContent.Text = If(_mode = EMode.EDITOR, value, System.Web.HttpUtility.HtmlEncode(value)) 'Label (show if enabled = false)
+        _lblContent.Text = If(_mode = EMode.EDITOR, value, System.Web.HttpUtility.HtmlEncode(If(_mode = EMode.PASSWORD AndAlso value IsNot Nothing, New String("*"c, value.Length()), value))) 'Label (show if enabled = false)
         _pnlContentHolder.Controls.Add(New Literal() With {.Text = value}) 'Editor
 
         'Apply character max
