@@ -442,6 +442,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NForm.NField
                 ' Box text is rewritten from _translations on every render. A language with no
                 ' entry is shown empty.
                 If _translations.ContainsKey(lItem.Key) Then lItem.Value.TxtText.Text = _translations.Item(lItem.Key) Else lItem.Value.TxtText.Text = ""
+                lItem.Value.LblText.Text = System.Web.HttpUtility.HtmlEncode(lItem.Value.TxtText.Text)
                 lItem.Value.TxtText.Style.Add("overflow-x", "hidden")
                 Select Case _mode
                     Case EMode.MULTILINE
