@@ -38,6 +38,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGeneral
 
 #Region " Root methods "
     Protected Overrides Sub OnInit(ByVal e As EventArgs)
+      MyBase.OnInit(e)
       mInitRoot()
     End Sub
 
@@ -87,7 +88,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGeneral
         'Niet dus word latlng bepaalt!
         If _address.StreetName Is Nothing AndAlso _address.ZipCode Is Nothing Then Return
 
-        Dim lcUrl As String = String.Format("https://maps.google.com/maps/api/geocode/json?address={0}&key={1}", Uri.EscapeUriString(mGetAddress()), Map.GOOGLE_GEOCODE_API_KEY)
+        Dim lcUrl As String = String.Format("https://maps.google.com/maps/api/geocode/json?address={0}&key={1}", Uri.EscapeDataString(mGetAddress()), Map.GOOGLE_GEOCODE_API_KEY)
         Dim lcResponse As GoogleGeoCodeResponse = JsonConvert.DeserializeObject(Of GoogleGeoCodeResponse)(New WebClient().DownloadString(lcUrl))
         If lcResponse IsNot Nothing AndAlso lcResponse.status = "OK" AndAlso lcResponse.results.FirstOrDefault IsNot Nothing Then
           Dim lcResult As results = lcResponse.results.FirstOrDefault
