@@ -185,6 +185,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGeneral
         'BUGFIX: Forceer dat in ieder geval lokaal SSL gebruikt wordt zodat redir niet de boel stuk maakt
         Dim lcUrl As String = "https://" & iDbName & ".portal.vendor.example/?start=1"
         Dim lResponse As WebResponse = WebRequest.Create(lcUrl).GetResponse
+        lResponse.Close()
       Catch ex As Exception
         'Bewust leegLaten
       End Try
