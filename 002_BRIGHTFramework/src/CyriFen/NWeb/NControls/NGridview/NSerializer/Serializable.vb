@@ -163,6 +163,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGridview.NSerializer
           Next
 
           m = (From d In m Order By d.Name Select d).ToList()
+          Serializable._type(t) = m
         End If
 
         m = Serializable._type(t)
