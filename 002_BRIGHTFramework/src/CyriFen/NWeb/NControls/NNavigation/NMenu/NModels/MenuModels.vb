@@ -1,6 +1,7 @@
 Imports System.ComponentModel
 Imports BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu
 Imports System.Web.UI
+Imports System.Web
 
 Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels
   ''' <summary>
@@ -130,12 +131,12 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels
           iJson.WritePropertyName("Title") : iJson.WriteValue(pTitleCustom)
         End If
         If Not String.IsNullOrEmpty(pIcon) Then
-          ' Only a leading "~" is removed, so "~/img/a.png" becomes "/img/a.png"; the path is not
-          ' resolved against the application root.
-          iJson.WritePropertyName("Icon") : iJson.WriteValue(If(pIcon.StartsWith("~"), pIcon.Substring(1), pIcon))
+          ' A leading "~/" is resolved against the application root, so "~/img/a.png" becomes
+          ' "/app/img/a.png" when the application runs under "/app".
+          iJson.WritePropertyName("Icon") : iJson.WriteValue(mResolvePath(pIcon))
         End If
         If Not String.IsNullOrEmpty(pUrl) Then
-          iJson.WritePropertyName("Url") : iJson.WriteValue(If(pUrl.StartsWith("~"), pUrl.Substring(1), pUrl))
+          iJson.WritePropertyName("Url") : iJson.WriteValue(mResolvePath(pUrl))
         End If
         ' False flags are left out; only True is ever written for Postback and Active.
         If pPostback Then
@@ -183,9 +184,16 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels
       Return vIsVisible
     End Function
 
+    Private Shared Function mResolvePath(iPath As String) As String
+      If Not iPath.StartsWith("~") Then Return iPath
+      If iPath.StartsWith("~/") Then Return VirtualPathUtility.AppendTrailingSlash(If(HttpRuntime.AppDomainAppVirtualPath, "/")) & iPath.Substring(2)
+      Return iPath.Substring(1)
+    End Function
+
     Protected Friend Sub mClick(iEventArgument As String)
-      ' A match raises Click and stops the search below this item; enabled and visible are not
-      ' checked.
+      ' A match raises Click and stops the search below this item; a disabled item and its
+      ' children raise nothing.
+      If Not pEnabled Then Return
       If iEventArgument = Me.UniqueID Then RaiseEvent Click(Me, New EventArgs)
       If iEventArgument <> Me.UniqueID AndAlso _items IsNot Nothing Then
         For Each vItem In _items
