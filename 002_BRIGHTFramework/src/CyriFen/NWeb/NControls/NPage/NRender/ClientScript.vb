@@ -108,9 +108,14 @@ Namespace BRIGHT_Framework.NWeb.NControls.NPage.NRender
 
                             Using tStream = GetType(ClientScript).Assembly.GetManifestResourceStream(tResource.File),
                                 tStreamReader = New StreamReader(tStream)
-                                Text += vbNewLine + "<script type=""text/javascript"" />"
-                                Text += vbNewLine + tStreamReader.ReadToEnd
-                                Text += vbNewLine + "</script>"
+                                Dim tJs As String = tStreamReader.ReadToEnd
+                                If pPage.pScriptManager IsNot Nothing AndAlso pPage.pScriptManager.IsInAsyncPostBack Then
+                                    ScriptManager.RegisterClientScriptBlock(_page, Me.GetType(), tResource.File, tJs, True)
+                                Else
+                                    Text += vbNewLine + "<script type=""text/javascript"" />"
+                                    Text += vbNewLine + tJs
+                                    Text += vbNewLine + "</script>"
+                                End If
                             End Using
 
                         End If
@@ -118,9 +123,14 @@ Namespace BRIGHT_Framework.NWeb.NControls.NPage.NRender
 
                             Using tStream = File.OpenRead(HttpContext.Current.Server.MapPath(tResource.File)),
                                 tStreamReader = New StreamReader(tStream)
-                                Text += vbNewLine + "<script type=""text/javascript"" />"
-                                Text += vbNewLine + tStreamReader.ReadToEnd
-                                Text += vbNewLine + "</script>"
+                                Dim tJs As String = tStreamReader.ReadToEnd
+                                If pPage.pScriptManager IsNot Nothing AndAlso pPage.pScriptManager.IsInAsyncPostBack Then
+                                    ScriptManager.RegisterClientScriptBlock(_page, Me.GetType(), tResource.File, tJs, True)
+                                Else
+                                    Text += vbNewLine + "<script type=""text/javascript"" />"
+                                    Text += vbNewLine + tJs
+                                    Text += vbNewLine + "</script>"
+                                End If
                             End Using
 
                         End If
@@ -220,6 +230,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NPage.NRender
                     If Not String.IsNullOrEmpty(tInlineTemp) Then
                         ' Makes the CSS a valid single-quoted JS literal: a'b becomes a\'b, and
                         ' each line break gets a trailing backslash as a line continuation.
+                        tInlineTemp = tInlineTemp.Replace("\", "\\")
                         tInlineTemp = tInlineTemp.Replace("'", "\'")
                         tInlineTemp = tInlineTemp.Replace(vbNewLine, "\" + vbNewLine)
                         Dim tItem As String = "ClientScript('style', '" & tInlineTemp & " ');"
@@ -320,10 +331,8 @@ Namespace BRIGHT_Framework.NWeb.NControls.NPage.NRender
                         _cache = New HashSet(Of String)
                     End If
 
-                    If pPage.pScriptManager IsNot Nothing Then
-                        If Not pPage.pScriptManager.IsInAsyncPostBack Then
-                            _cache.Clear()
-                        End If
+                    If pPage.pScriptManager Is Nothing OrElse Not pPage.pScriptManager.IsInAsyncPostBack Then
+                        _cache.Clear()
                     End If
 
                 End If
