@@ -25,13 +25,18 @@ Namespace BRIGHT_Framework.NWeb.NCredentials
     Private Sub hOnAuthenticationRequest(iSender As Object, iEventArgs As EventArgs) Handles _application.AuthenticateRequest
       If (Not _application.Request.IsAuthenticated) Then
         Dim authHeader As String = _application.Request.ServerVariables("HTTP_AUTHORIZATION")
-        If (authHeader IsNot Nothing) Then
+        If (authHeader IsNot Nothing) AndAlso authHeader.StartsWith("Basic ", StringComparison.OrdinalIgnoreCase) Then
 
-          ' Substring(6) skips the six-character "Basic " scheme prefix, so a shorter header
-          ' throws. Invalid base64 throws the wrapped exception from Base64Decode.
-          Dim userpass As String = Base64Decode(authHeader.Substring(6))
-          ' The split breaks at every colon, and only the first two parts are checked.
-          Dim usernameAndPassword() As String = userpass.Split(":")
+          ' Substring(6) skips the six-character "Basic " scheme prefix. Invalid base64 leaves
+          ' the request unauthenticated.
+          Dim userpass As String
+          Try
+            userpass = Base64Decode(authHeader.Substring(6))
+          Catch ex As Exception
+            Return
+          End Try
+          ' The split breaks at the first colon only, so the password may contain colons.
+          Dim usernameAndPassword() As String = userpass.Split(New Char() {":"c}, 2)
 
           If (usernameAndPassword.Length >= 2) AndAlso mIsValid(usernameAndPassword(0), usernameAndPassword(1)) Then
             ' The identity gets no roles. On failure no 401 is set here, and the request simply
