@@ -22,6 +22,8 @@ Namespace BRIGHT_Framework.NWindows.NControls
             ' controls.
             If _itemInitialized = False Then
                 _itemInitialized = True
+                Dim oldControls(Controls.Count - 1) As Control
+                Controls.CopyTo(oldControls, 0)
                 Controls.Clear()
                 If _item IsNot Nothing Then
                     For Each item As HerarchieItem In _item.mGetItems
@@ -33,6 +35,12 @@ Namespace BRIGHT_Framework.NWindows.NControls
                     ' panel asks for scroll position (300, 250).
                     AutoScrollPosition = New Point(_item.Left - Width / 2, _item.Top - Height / 2)
                 End If
+                For Each old As Control In oldControls
+                    If Not Controls.Contains(old) Then
+                        If TypeOf old Is HerarchieItem Then RemoveHandler DirectCast(old, HerarchieItem).Click, AddressOf hOnClick
+                        old.Dispose()
+                    End If
+                Next
             End If
             MyBase.OnPaint(e)
         End Sub
