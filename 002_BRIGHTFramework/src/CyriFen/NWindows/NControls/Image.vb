@@ -45,6 +45,7 @@ Public Class Image
             oIA = New Imaging.ImageAttributes()
             If _transparent Then oIA.SetColorKey(Color.Transparent, Color.Transparent)
             iGraphics.DrawImage(oImage, oRect, 0, 0, oImage.Width, oImage.Height, GraphicsUnit.Pixel, oIA)
+            oIA.Dispose()
         End If
     End Sub
 
