@@ -116,9 +116,9 @@ Public Class Keyboard
 
         Try
 
-            ' The single instance is created and laid out on first use. If this throws, the error
-            ' is logged and this call returns Nothing.
-            If INSTANCE Is Nothing Then
+            ' The single instance is created and laid out on first use, and again after a closed
+            ' form disposed it. If this throws, the error is logged and this call returns Nothing.
+            If INSTANCE Is Nothing OrElse INSTANCE.IsDisposed Then
 
                 INSTANCE = New Keyboard
 
