@@ -70,9 +70,11 @@ Partial Public Class Label
 #Region " - Paint - "
 
     Private Sub mPaintText(ByVal iEventArgs As System.Windows.Forms.PaintEventArgs)
-        For Each nRectangle In mGetRectangles(iEventArgs.Graphics)
-            iEventArgs.Graphics.DrawString(nRectangle.Text, Font, New SolidBrush(ForeColor), nRectangle.X, nRectangle.Y)
-        Next
+        Using nBrush As New SolidBrush(ForeColor)
+            For Each nRectangle In mGetRectangles(iEventArgs.Graphics)
+                iEventArgs.Graphics.DrawString(nRectangle.Text, Font, nBrush, nRectangle.X, nRectangle.Y)
+            Next
+        End Using
     End Sub
 
     Private Sub mPaintBorder(ByVal iEventArgs As System.Windows.Forms.PaintEventArgs)
@@ -90,13 +92,19 @@ Partial Public Class Label
         End If
 
         ' Width - 1 and Height - 1 keep the right and bottom edges of the pen inside the control.
-        iEventArgs.Graphics.DrawRectangle(New Pen(_borderColorRegular), 0, 0, Width - 1, Height - 1)
+        Using nPen As New Pen(_borderColorRegular)
+            iEventArgs.Graphics.DrawRectangle(nPen, 0, 0, Width - 1, Height - 1)
+        End Using
 
         ' Focus ring: the focus colour on the outer edge, and the lighter shade one pixel further
         ' in.
         If Enabled AndAlso Focused AndAlso _borderColorFocus <> Color.Empty Then
-            iEventArgs.Graphics.DrawRectangle(New Pen(_borderColorFocus), 0, 0, Width - 1, Height - 1)
-            iEventArgs.Graphics.DrawRectangle(New Pen(nLighterFocusBorderColor), 1, 1, Width - 3, Height - 3)
+            Using nPen As New Pen(_borderColorFocus)
+                iEventArgs.Graphics.DrawRectangle(nPen, 0, 0, Width - 1, Height - 1)
+            End Using
+            Using nPen As New Pen(nLighterFocusBorderColor)
+                iEventArgs.Graphics.DrawRectangle(nPen, 1, 1, Width - 3, Height - 3)
+            End Using
         End If
     End Sub
 
