@@ -243,13 +243,15 @@ Public Class Table
                     locationY = Math.Abs(location.Y) - Me._content.Parent.Height
 
                     ' Scrolling up past the top of the page. The Y then becomes the total height
-                    ' of the rows on _lastPage, each row counted with its 1 px gap.
+                    ' of the rows on the previous page, each row counted with its 1 px gap.
                     If 0 > locationY Then
+
+                        locationY = 0
 
                         Me._pageCurrent -= 1
 
                         Dim lastRows As IList(Of Row)
-                        lastRows = (From _rowItem In Me._contentRows Where _rowItem.pVisible AndAlso _rowItem.pPage = Me._lastPage Select _rowItem).ToList()
+                        lastRows = (From _rowItem In Me._contentRows Where _rowItem.pVisible AndAlso _rowItem.pPage = Me._pageCurrent Select _rowItem).ToList()
 
                         If lastRows.Count > 0 Then
 
@@ -264,7 +266,7 @@ Public Class Table
                     locationY = Math.Abs(location.Y) + Me._content.Parent.Height
 
                     ' An empty page leaves the page number unchanged.
-                    If Not rows.LastOrDefault() Is Nothing AndAlso rows.LastOrDefault().pRectangle.Bottom < locationY Then
+                    If Me._pageCurrent < Me._pageMaximum AndAlso Not rows.LastOrDefault() Is Nothing AndAlso rows.LastOrDefault().pRectangle.Bottom < locationY Then
 
                         Me._pageCurrent += 1
 
@@ -343,7 +345,7 @@ Public Class Table
 
         For Each _rowIterator As Row In _rows
 
-            If Not _rowIterator.pVisible Then Continue For
+            If Not _rowIterator.pVisible OrElse (Not iSender Is Me._header AndAlso Not _rowIterator.pPage = Me._pageCurrent) Then Continue For
 
             Dim _rectangle As Rectangle = _rowIterator.pRectangle
             _rectangle.X += _point.X
