@@ -62,6 +62,8 @@ Public Class Button
         ' Centres the caption, e.g. a 40 px wide key with a 20 px wide caption draws it at x = 10.
         Dim nTextPoint As Point = New Point(CInt((Width - nTextSize.Width) / 2), CInt((Height - nTextSize.Height) / 2))
         iEventArgs.Graphics.DrawString(Text, nFont, nBrush, nTextPoint.X, nTextPoint.Y)
+        nBrush.Dispose()
+        nFont.Dispose()
     End Sub
 
     Public Property pColor() As Color
