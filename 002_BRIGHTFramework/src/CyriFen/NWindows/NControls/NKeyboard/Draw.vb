@@ -20,7 +20,7 @@ Public Class Draw
         Try
             Dim nSolidBrush As IntPtr = NativeMethods.CreateSolidBrush(CInt(nBackgroundRef))
             Dim nOldObject As IntPtr = NativeMethods.SelectObject(nDC, nSolidBrush)
-            NativeMethods.RoundRect(nDC, rectangle.Left, rectangle.Top, rectangle.Width, rectangle.Height, iDiameter, iDiameter)
+            NativeMethods.RoundRect(nDC, rectangle.Left, rectangle.Top, rectangle.Right, rectangle.Bottom, iDiameter, iDiameter)
             Dim nBorderObject As IntPtr = NativeMethods.CreateSolidBrush(CInt(nBorderRef))
             NativeMethods.SelectObject(nDC, nBorderObject)
             ' The original object is selected back before the brushes are deleted, so no deleted
