@@ -84,14 +84,14 @@ Namespace BRIGHT_Framework.NWindows.NControls
                     Dim tY As Integer = AutoScrollPosition.Y + iEventArgs.pDelta
                     If tY > 0 Then tY = 0
                     tY = Math.Abs(tY)
-                    AutoScrollPosition = New Point(AutoScrollPosition.X, tY)
+                    AutoScrollPosition = New Point(-AutoScrollPosition.X, tY)
                 End If
 
-                If HorizontalScroll.Visible AndAlso Not VerticalScroll.Value = True Then
+                If HorizontalScroll.Visible AndAlso Not VerticalScroll.Visible Then
                     Dim tX As Integer = AutoScrollPosition.X + iEventArgs.pDelta
                     If tX > 0 Then tX = 0
                     tX = Math.Abs(tX)
-                    AutoScrollPosition = New Point(tX, AutoScrollPosition.Y)
+                    AutoScrollPosition = New Point(tX, -AutoScrollPosition.Y)
                 End If
 
             End If
