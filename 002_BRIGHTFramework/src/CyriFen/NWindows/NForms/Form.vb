@@ -342,7 +342,7 @@ Public Class Form
                 'Show beetwen form
                 iForm.Show()
                 'Unload previous
-                mOnUnload(Me)
+                mOnUnload(iForm)
                 'Bring this form to the front
                 iForm.BringToFront()
                 'Set focus to this form
@@ -426,7 +426,7 @@ Public Class Form
         Dim lPanelSize As Size = wPnlHeader.Size
         Dim lMeasures As SizeF = SizeF.Empty
         'Measure the string.. So we can calculate the correct width
-        Using g = Graphics.FromImage(New Bitmap(100, 100))
+        Using b As New Bitmap(100, 100), g = Graphics.FromImage(b)
             ' The measure uses the raw title, while the label shows the escaped text.
             lMeasures = g.MeasureString(_headerTitle, wLblHeaderTitle.Font)
         End Using
