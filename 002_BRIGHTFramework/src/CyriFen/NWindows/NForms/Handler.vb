@@ -58,10 +58,12 @@ Namespace BRIGHT_Framework.NWindows.NForms
             If Not _forms.ContainsKey(iType) Then
                 Try
                     ' The new instance is not kept here; the lookup below finds it only if its
-                    ' construction called mRegister. A creation failure is logged, not rethrown.
+                    ' construction called mRegister. A creation failure is logged, and rethrown when
+                    ' the form was not registered.
                     Activator.CreateInstance(iType)
                 Catch ex As Exception
                     Log.mWrite(NEnums.EState.ERR, "Failed loading form '" & iType.FullName & "'. " & vbNewLine & ex.ToString())
+                    If Not _forms.ContainsKey(iType) Then Throw
                 End Try
             End If
             'get form from list
@@ -85,10 +87,10 @@ Namespace BRIGHT_Framework.NWindows.NForms
             Try
                 Dim IAssemblyList As IList(Of Assembly)
                 IAssemblyList = New List(Of Assembly)
-                ' When called from this assembly both entries are the same assembly, so its form
-                ' types are listed twice.
+                ' When called from this assembly both entries are the same assembly, so it is
+                ' added only once.
                 IAssemblyList.Add(Assembly.GetCallingAssembly())
-                IAssemblyList.Add(Assembly.GetExecutingAssembly())
+                If Not IAssemblyList.Contains(Assembly.GetExecutingAssembly()) Then IAssemblyList.Add(Assembly.GetExecutingAssembly())
                 For Each LAssembly In IAssemblyList
                     Dim ILocTypeset = LAssembly.GetTypes
                     For Each IType As Type In ILocTypeset
@@ -128,7 +130,7 @@ Namespace BRIGHT_Framework.NWindows.NForms
                 IForm.Dispose()
             Next
             'close the main form in last place
-            If IMainForm.IsDisposed Then Exit Sub
+            If IMainForm Is Nothing OrElse IMainForm.IsDisposed Then Exit Sub
             IMainForm.Close()
             IMainForm.Dispose()
 
@@ -141,6 +143,9 @@ Namespace BRIGHT_Framework.NWindows.NForms
             Dim IForm As Form = mGetCurrent()
             If IForm IsNot Nothing Then
                 Dim x = IForm.InvokeRequired
+                If x Then IForm.Invoke(New MethodInvoker(AddressOf Application.DoEvents)) Else Application.DoEvents()
+            Else
+                Application.DoEvents()
             End If
             'code to do the work in another thread
             Dim doEventsThread = New Thread(New ThreadStart(AddressOf Application.DoEvents)) 'invoke the procedure wich will act as a windows message pump
