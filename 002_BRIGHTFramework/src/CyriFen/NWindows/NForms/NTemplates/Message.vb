@@ -126,6 +126,7 @@ Public Class Message
             Case EMode.CONFIRMATION_DOUBLE
                 If _result = EResult.YES Then
                     If _double = False Then
+                        _result = EResult.NOTSET
                         _mode = Message.EMode.CONFIRMATION_SINGLE
 
                         wLblMessage.Text = ValteVio.Language.CONFIRM_ARE_YOU_SURE + "?"
@@ -158,12 +159,25 @@ Public Class Message
     ''' </summary>
     Private Sub hTimeoutClose()
         If Me.InvokeRequired = True Then
-            Me.Invoke(New Action(AddressOf hTimeoutClose))
+            Try
+                Me.Invoke(New Action(AddressOf hTimeoutClose))
+            Catch ex As ObjectDisposedException
+            Catch ex As InvalidOperationException
+            End Try
 
             Exit Sub
         End If
 
-        Me.Close()
+        If Me.IsDisposed = False Then
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub hOnClosedTimeout(ByVal iSender As Object, ByVal iEventArgs As FormClosedEventArgs) Handles Me.FormClosed
+        If _timeoutcloseTimer IsNot Nothing Then
+            _timeoutcloseTimer.Dispose()
+            _timeoutcloseTimer = Nothing
+        End If
     End Sub
 
     ''' <summary>
