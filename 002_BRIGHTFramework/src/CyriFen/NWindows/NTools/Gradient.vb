@@ -9,6 +9,7 @@ Public Class Gradient
         ' The gradient is vertical: iColorFrom at the top, iColorUntil at the bottom.
         Dim brush As New LinearGradientBrush(pointFrom, pointUntil, iColorUntil, iColorFrom)
         iGraphics.FillRectangle(brush, iRectangle)
+        brush.Dispose()
     End Function
 End Class
 End Namespace
