@@ -30,13 +30,14 @@ Namespace NActions.NAgentGetDatabases
 
             ' Each value name under this key is one system data source name. Only the names are
             ' collected, not the driver data. The registry view read follows the process bitness.
-            Dim lRegistryKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources")
-            ' A missing key yields an empty list rather than an error.
-            If (lRegistryKey IsNot Nothing) Then
-                For Each lItem As String In lRegistryKey.GetValueNames
-                    lList.Add(lItem)
-                Next
-            End If
+            Using lRegistryKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources")
+                ' A missing key yields an empty list rather than an error.
+                If (lRegistryKey IsNot Nothing) Then
+                    For Each lItem As String In lRegistryKey.GetValueNames
+                        lList.Add(lItem)
+                    Next
+                End If
+            End Using
 
             Return lList
         End Function
