@@ -67,10 +67,12 @@ Public Class Handler
 	Private Sub mConnectToOdbc(iRequest As NModels.Request)
 		_connection = New OdbcConnection()
 
-		_connection.ConnectionString =
-			"Dsn=" & iRequest.pOdbcName &
-			";Uid=" & iRequest.pUserName &
-			";Pwd=" & iRequest.pUserPassword & ";"
+		Dim vConnectionStringBuilder = New OdbcConnectionStringBuilder()
+		vConnectionStringBuilder.Dsn = iRequest.pOdbcName
+		vConnectionStringBuilder("Uid") = iRequest.pUserName
+		vConnectionStringBuilder("Pwd") = iRequest.pUserPassword
+
+		_connection.ConnectionString = vConnectionStringBuilder.ConnectionString
 
 		_connection.Open()
 
@@ -153,74 +155,75 @@ Public Class Handler
 
 			vQueryStoredProcedure = vQueryText
 
-			Dim vOdbcCommand = New OdbcCommand(vQueryText, _connection, iOdbcTransaction)
-			Dim vResultName As String = "RETURN_VALUE"
-			Dim vResultType As OdbcType = OdbcType.Int
-			' Only the first RESULT argument is bound.
-			If (iActionStoredProcedure.pArguments.Any(Function(q) q.pDirection = NEnums.EStoredProcedureArgumentDirection.RESULT)) Then
-				Dim vResult = (From q In iActionStoredProcedure.pArguments
-											 Where q.pDirection = NEnums.EStoredProcedureArgumentDirection.RESULT
-											 Select q).FirstOrDefault
+			Using vOdbcCommand = New OdbcCommand(vQueryText, _connection, iOdbcTransaction)
+				Dim vResultName As String = "RETURN_VALUE"
+				Dim vResultType As OdbcType = OdbcType.Int
+				' Only the first RESULT argument is bound.
+				If (iActionStoredProcedure.pArguments.Any(Function(q) q.pDirection = NEnums.EStoredProcedureArgumentDirection.RESULT)) Then
+					Dim vResult = (From q In iActionStoredProcedure.pArguments
+												 Where q.pDirection = NEnums.EStoredProcedureArgumentDirection.RESULT
+												 Select q).FirstOrDefault
 
-				vResultName = vResult.pName
-				vResultType = vResult.pType
+					vResultName = vResult.pName
+					vResultType = vResult.pType
 
-			End If
-			' The return value has to be the first parameter, because it binds to the leading ? of
-			' the call escape. Without a RESULT argument it falls back to an Int named
-			' RETURN_VALUE.
-			vOdbcCommand.Parameters.Add("@" & vResultName, vResultType).Direction = ParameterDirection.ReturnValue
-
-			For Each vItem In (From q In iActionStoredProcedure.pArguments
-												 Where q.pDirection <> NEnums.EStoredProcedureArgumentDirection.RESULT)
-
-				Dim vP = vOdbcCommand.Parameters.Add("@" & vItem.pName, vItem.pType, vItem.pSize)
-
-				If (vItem.pValue Is Nothing) Then
-					vP.Value = DBNull.Value
-
-				Else
-					vP.Value = vItem.pValue
 				End If
+				' The return value has to be the first parameter, because it binds to the leading ? of
+				' the call escape. Without a RESULT argument it falls back to an Int named
+				' RETURN_VALUE.
+				vOdbcCommand.Parameters.Add("@" & vResultName, vResultType).Direction = ParameterDirection.ReturnValue
 
-				Select Case vItem.pDirection
-					Case NEnums.EStoredProcedureArgumentDirection.IN
-						vP.Direction = ParameterDirection.Input
-					Case NEnums.EStoredProcedureArgumentDirection.OUT
-						vP.Direction = ParameterDirection.Output
-					Case NEnums.EStoredProcedureArgumentDirection.IN_OUT
-						vP.Direction = ParameterDirection.InputOutput
+				For Each vItem In (From q In iActionStoredProcedure.pArguments
+													 Where q.pDirection <> NEnums.EStoredProcedureArgumentDirection.RESULT)
 
-				End Select
-			Next
+					Dim vP = vOdbcCommand.Parameters.Add("@" & vItem.pName, vItem.pType, vItem.pSize)
 
-			vQueryStoredProcedure = vOdbcCommand.GetPreparedSql
+					If (vItem.pValue Is Nothing) Then
+						vP.Value = DBNull.Value
 
-			' Output and return values are filled in only once the reader is closed, so it is
-			' closed before they are read below.
-			vOdbcCommand.ExecuteReader().Close()
+					Else
+						vP.Value = vItem.pValue
+					End If
 
-			Dim vStoredProcedureArguments As List(Of NModels.NResponse.ActionStoredProcedureArgument) = New List(Of NModels.NResponse.ActionStoredProcedureArgument)
-			' Every argument other than IN is read back, RESULT included. Its parameter was also
-			' named "@" plus its name, so the lookup finds it.
-			For Each vArgument In (From q In iActionStoredProcedure.pArguments
-														 Where q.pDirection <> NEnums.EStoredProcedureArgumentDirection.IN)
+					Select Case vItem.pDirection
+						Case NEnums.EStoredProcedureArgumentDirection.IN
+							vP.Direction = ParameterDirection.Input
+						Case NEnums.EStoredProcedureArgumentDirection.OUT
+							vP.Direction = ParameterDirection.Output
+						Case NEnums.EStoredProcedureArgumentDirection.IN_OUT
+							vP.Direction = ParameterDirection.InputOutput
 
-				Dim vNewArg = New NModels.NResponse.ActionStoredProcedureArgument
-				vNewArg.pName = vArgument.pName
+					End Select
+				Next
 
-				Dim vValue = vOdbcCommand.Parameters("@" & vArgument.pName).Value
+				vQueryStoredProcedure = vOdbcCommand.GetPreparedSql
 
-				If (vValue Is DBNull.Value) Then
-					vValue = Nothing
-				End If
+				' Output and return values are filled in only once the reader is closed, so it is
+				' closed before they are read below.
+				vOdbcCommand.ExecuteReader().Close()
 
-				vNewArg.pValue = vValue
+				Dim vStoredProcedureArguments As List(Of NModels.NResponse.ActionStoredProcedureArgument) = New List(Of NModels.NResponse.ActionStoredProcedureArgument)
+				' Every argument other than IN is read back, RESULT included. Its parameter was also
+				' named "@" plus its name, so the lookup finds it.
+				For Each vArgument In (From q In iActionStoredProcedure.pArguments
+															 Where q.pDirection <> NEnums.EStoredProcedureArgumentDirection.IN)
 
-				vStoredProcedureArguments.Add(vNewArg)
-			Next
+					Dim vNewArg = New NModels.NResponse.ActionStoredProcedureArgument
+					vNewArg.pName = vArgument.pName
 
-			vAction.pArguments = vStoredProcedureArguments.ToArray()
+					Dim vValue = vOdbcCommand.Parameters("@" & vArgument.pName).Value
+
+					If (vValue Is DBNull.Value) Then
+						vValue = Nothing
+					End If
+
+					vNewArg.pValue = vValue
+
+					vStoredProcedureArguments.Add(vNewArg)
+				Next
+
+				vAction.pArguments = vStoredProcedureArguments.ToArray()
+			End Using
 
 		Catch ex As Exception
 			' vQueryStoredProcedure holds the latest SQL built, so the log shows how far the call
