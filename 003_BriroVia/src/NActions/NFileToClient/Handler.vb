@@ -40,7 +40,7 @@ Namespace NActions.NFileToClient
                 Throw New FileNotFound(iRequest.pFileName)
             End If
 
-            Dim stream As New FileStream(filePath, FileMode.Open)
+            Dim stream As New FileStream(filePath, FileMode.Open, FileAccess.Read)
             ' Bounds 0 to Length-1 give exactly Length bytes, and a zero-byte file yields an empty
             ' array. CInt overflows for files over about 2 GB.
             ReDim fileContent(0 To CInt(stream.Length - 1))
