@@ -32,9 +32,9 @@ Namespace NActions.NFileToServer
             ' The path check runs before the stream opens, so a refused name creates no file.
             Dim path As String = mGetFilePath(EFileDirection.TOSERVER, iRequest.pFileName)
             ' FileMode.Create replaces an existing file of the same name, and nothing is appended.
-            Dim stream As New IO.FileStream(path, IO.FileMode.Create)
-            stream.Write(iRequest.pFileContent, 0, iRequest.pFileContent.Length)
-            stream.Close()
+            Using stream As New IO.FileStream(path, IO.FileMode.Create)
+                stream.Write(iRequest.pFileContent, 0, iRequest.pFileContent.Length)
+            End Using
         End Sub
 
         ''' <summary>
