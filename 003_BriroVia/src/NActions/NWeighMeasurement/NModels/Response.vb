@@ -14,7 +14,7 @@ Public Class Response
     Public Sub New(iWeighMeasure As NData.NModels.WeighMeasurement)
         MyBase.New(If(iWeighMeasure Is Nothing, NGeneral.NEnums.EResponseState.FAILED, NGeneral.NEnums.EResponseState.OK))
         If (iWeighMeasure IsNot Nothing) Then
-            Dim lAge As Integer = CInt(Math.Abs((iWeighMeasure.pDateTime - Date.Now).TotalMilliseconds))
+            Dim lAge As Long = CLng(Math.Abs((iWeighMeasure.pDateTime - Date.Now).TotalMilliseconds))
             ' Readings 30 s old or older are FAILED but still carry their time and stable flag.
             If (lAge >= 30000) Then MyBase.pState = NGeneral.NEnums.EResponseState.FAILED
             _dateTime = iWeighMeasure.pDateTime
