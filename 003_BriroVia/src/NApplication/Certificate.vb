@@ -205,7 +205,10 @@ Public Class Certificate
                     lResult = HttpSetServiceConfiguration(IntPtr.Zero, SHttpServiceConfigId.HttpServiceConfigSSLCertInfo, lSetSslKeyPointer, Marshal.SizeOf(lSslSetKeyDesc), IntPtr.Zero)
                 End If
             End If
+            Marshal.DestroyStructure(lSetSslKeyPointer, GetType(SHttpServiceConfigSslSet))
             Marshal.FreeCoTaskMem(lSetSslKeyPointer)
+            lHashPointer.Free()
+            lSocketAddressPointer.Free()
             HttpTerminate(HTTP_INITIALIZE_CONFIG, IntPtr.Zero)
         End If
         ' Any non-zero code, whether from HttpInitialize or from the configuration calls, ends in
