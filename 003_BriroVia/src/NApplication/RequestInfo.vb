@@ -49,7 +49,7 @@ Public Class RequestInfo
                 'Create directory if not exists
                 BS_System.FileSystem.mCreateDirectoryIfNotExists(lPath)
                 'Build filename
-                Dim lFileName As String = _dateTimeBegin.ToString("hhmmss-fffffff")
+                Dim lFileName As String = _dateTimeBegin.ToString("HHmmss-fffffff")
                 If _handler IsNot Nothing Then
                     lFileName &= "-" & mGetHandlerName()
                 End If
