@@ -52,11 +52,7 @@ Public Class WeighDevice
 
         If (Me._tcpClient IsNot Nothing) Then
 
-            If (Me._tcpClient.Connected) Then
-
-                Me._tcpClient.Close()
-
-            End If
+            Me._tcpClient.Close()
 
             Me._tcpClient = Nothing
 
