@@ -48,6 +48,12 @@ Public MustInherit Class Process
 
         Me._stopping = True
 
+        'wait for the worker thread to leave its current execution
+        If (Me._thread IsNot Nothing AndAlso Me._thread IsNot Thread.CurrentThread) Then
+            ' A worker still blocked on its device is released by the cleanup below, which closes the connection.
+            Me._thread.Join(TimeSpan.FromSeconds(1))
+        End If
+
         Try
 
             'cleanup the logic done by this driver
