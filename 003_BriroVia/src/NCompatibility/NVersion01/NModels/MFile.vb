@@ -40,12 +40,13 @@ Public Class MFile
 
         Try
 
-            Dim __fileStream As New FileStream(iPath, FileMode.Open)
+            Using __fileStream As New FileStream(iPath, FileMode.Open)
 
             ReDim Me._fileContent(CInt(__fileStream.Length - 1))
 
             __fileStream.Read(Me._fileContent, 0, CInt(__fileStream.Length))
             __fileStream.Close()
+            End Using
 
             __return = True
 
