@@ -63,10 +63,11 @@ Implements NInterfaces.IService
 
             Dim __filePath As String = Me.mGetFilePath(__directoryInfo, iFile.pFileName)
 
-            Dim __fileStream As New FileStream(__filePath, FileMode.Create)
+            Using __fileStream As New FileStream(__filePath, FileMode.Create)
 
-            __fileStream.Write(iFile.pFileContent, 0, iFile.pFileContent.Length)
-            __fileStream.Close()
+                __fileStream.Write(iFile.pFileContent, 0, iFile.pFileContent.Length)
+
+            End Using
 
             __return = True
 
