@@ -39,12 +39,16 @@ Namespace NCompatibility.NVersion02.NBasic.NMonitor
 
         Public Function mNotifyAll(iLogItem As BriroVia.NCompatibility.NVersion02.LogItem) As Int32
             Dim vResult As Int32 = 0
-            For Each vClient As IClient In Me._clients
+            For Each vClient As IClient In New List(Of IClient)(Me._clients)
                 Try
                     vClient.mNotify(iLogItem)
                     vResult += 1
                 Catch ex As Exception
                     Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAILURE_SYSTEM, ex)
+                    Dim vChannel As ICommunicationObject = TryCast(vClient, ICommunicationObject)
+                    If vChannel Is Nothing OrElse vChannel.State <> CommunicationState.Opened Then
+                        Me._clients.Remove(vClient)
+                    End If
                 End Try
             Next
             Return vResult
