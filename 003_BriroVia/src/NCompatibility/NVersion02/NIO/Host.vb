@@ -32,7 +32,7 @@ Namespace NCompatibility.NVersion02.NIO
                 Me._serviceHost = New System.ServiceModel.ServiceHost(_service, New System.Uri() {VAddress})
                 If Memory.pSettings.pHostingSsl Then
                     'Add certificate.
-                    Me._serviceHost.Credentials.ClientCertificate.Certificate() = Certificate.mGet()
+                    Me._serviceHost.Credentials.ServiceCertificate.Certificate = Certificate.mGet()
                 End If
 
                 'Create aufzurufenden method.
@@ -82,6 +82,9 @@ Namespace NCompatibility.NVersion02.NIO
         Public Function mStop() As Boolean Implements IHost.mStop
             Dim vCheck As Boolean = False
             Try
+                If Me._serviceHost IsNot Nothing AndAlso CommunicationState.Faulted = Me._serviceHost.State Then
+                    Me._serviceHost.Abort()
+                End If
                 If Me._serviceHost Is Nothing OrElse Not CommunicationState.Opened = Me._serviceHost.State Then
                     Return True
                 End If
