@@ -68,9 +68,10 @@ Namespace NCompatibility.NVersion02.NIO
 
                 'Datei schreiben.
                 Dim vFileName As String = mResolvePath(vDirectoryInfo, iFile.pName)
-                Dim vFileStream As System.IO.FileStream = New System.IO.FileStream(vFileName, IO.FileMode.Create)
-                vFileStream.Write(iFile.pContent, 0, iFile.pContent.Length)
-                vFileStream.Close()
+                Using vFileStream As System.IO.FileStream = New System.IO.FileStream(vFileName, IO.FileMode.Create)
+                    vFileStream.Write(iFile.pContent, 0, iFile.pContent.Length)
+                    vFileStream.Close()
+                End Using
                 vCheck = True
             Catch ex As Exception
                 Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAILURE_SYSTEM, ex)
@@ -92,10 +93,12 @@ Namespace NCompatibility.NVersion02.NIO
 
                 'Datei lesen.
                 Dim vFileName As String = mResolvePath(vDirectoryInfo, iFileName)
-                Dim vFileStream As System.IO.FileStream = New System.IO.FileStream(vFileName, IO.FileMode.Open)
-                Dim vContent As Byte() = New Byte(CInt(vFileStream.Length - 1)) {}
-                vFileStream.Read(vContent, 0, CInt(vFileStream.Length))
-                vFileStream.Close()
+                Dim vContent As Byte()
+                Using vFileStream As System.IO.FileStream = New System.IO.FileStream(vFileName, IO.FileMode.Open)
+                    vContent = New Byte(CInt(vFileStream.Length - 1)) {}
+                    vFileStream.Read(vContent, 0, CInt(vFileStream.Length))
+                    vFileStream.Close()
+                End Using
                 vFile = New BriroVia.NCompatibility.NVersion02.NIO.NModels.MFile(iFileName, vContent)
 
             Catch ex As Exception
