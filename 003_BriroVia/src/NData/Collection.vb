@@ -92,7 +92,7 @@ Namespace NData
 
                     Dim In_Sync As IList(Of GModel) = _items.ToList
                     Dim In_XmlSerializer As New Xml.Serialization.XmlSerializer(GetType(List(Of GModel)))
-                    Dim In_TmpPath As String = mGetPath(True)
+                    Dim In_TmpPath As String = mGetPath(True) & ".tmp"
 
                     ' The data goes to a timestamped temporary file first. The target is replaced
                     ' only if reading it back gives the same item count.
