@@ -23,14 +23,15 @@ Public Module OdbcExtensions
                 If iCommand.Parameters.Count > iIndex Then
                     lBuilder.Append(" ")
                     Dim lParameter As OdbcParameter = iCommand.Parameters(iIndex)
-                    ' DBNull becomes NULL. Only AnsiString values get quotes and Boolean becomes 1
+                    ' DBNull becomes NULL. String and date values get quotes and Boolean becomes 1
                     ' or 0; any other value is appended as its text.
                     If lParameter.Value Is DBNull.Value Then
                         lBuilder.Append("NULL")
                     End If
                     If lParameter.Value IsNot DBNull.Value Then
                         Select Case lParameter.DbType
-                            Case DbType.AnsiString
+                            Case DbType.AnsiString, DbType.AnsiStringFixedLength, DbType.String, DbType.StringFixedLength,
+                                 DbType.Date, DbType.DateTime, DbType.DateTime2, DbType.DateTimeOffset, DbType.Time
                                 lBuilder.AppendFormat("'{0}'", lParameter.Value)
                             Case DbType.Boolean
                                 lBuilder.Append(If(Convert.ToBoolean(lParameter.Value), "1", "0"))
