@@ -32,6 +32,10 @@ Public Class Monitor
     ''' Stays Nothing until the first non-empty batch, so the first fetch passes no bound.
     ''' </summary>
     Private _fromSerialno As Integer?
+    ''' <summary>
+    ''' Created once on the first comment and shared by every comment row.
+    ''' </summary>
+    Private _commentFont As Font
 #End Region
 
 #Region "Form"
@@ -255,7 +259,8 @@ Public Class Monitor
 
                 If (_request.pComment IsNot Nothing AndAlso _request.pComment.Length > 0) Then
                     Dim _subItem As New ListViewItem
-                    _subItem.Font = New Font(_subItem.Font.FontFamily, 8, FontStyle.Italic)
+                    If (_commentFont Is Nothing) Then _commentFont = New Font(_subItem.Font.FontFamily, 8, FontStyle.Italic)
+                    _subItem.Font = _commentFont
                     _subItem.Text = _request.pComment
                     ' Index 1 puts the comment directly under the entry just inserted at index 0,
                     ' so each comment stays below its own request.
