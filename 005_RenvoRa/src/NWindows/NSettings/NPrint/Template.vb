@@ -74,8 +74,8 @@ Public Class Template
         If MsgBox(CONFIRM_ARE_YOU_SURE & "?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then
             Return
         End If
-        _current = wDgrOverview.pSelected
-        If Not Memory.pClient(False).mDeletePrintTemplate(_current.pGuid) Then
+        Dim vSelected As AgentGetPrintTemplates_Response_PrintTemplate = wDgrOverview.pSelected
+        If Not Memory.pClient(False).mDeletePrintTemplate(vSelected.pGuid) Then
             MsgBox(GENERAL_DELETING_FAILED, MsgBoxStyle.Critical)
             Return
         End If
