@@ -133,7 +133,7 @@ Namespace NWindows.NSettings.NWeigh
 			If wTxtDescriptionValue.Text.Length = 0 Or wTxtAddressValue.Text.Length = 0 Or wTxtPortValue.Text.Length = 0 Or wCbbBrightCodeValue.SelectedItem Is Nothing Then
 				MsgBox(PAGE_FAILED_EMPTY_FIELDS, MsgBoxStyle.Critical)
 				Exit Sub
-			ElseIf IsNumeric(wTxtPortValue.Text) = False Then
+			ElseIf Integer.TryParse(wTxtPortValue.Text, Nothing) = False Then
 				MsgBox(GENERAL_INVALID_VALUE, MsgBoxStyle.Critical)
 				Exit Sub
 			End If
@@ -142,7 +142,7 @@ Namespace NWindows.NSettings.NWeigh
 			Dim id As String = If(_current Is Nothing, Nothing, _current.pGuid)
 			Dim description As String = wTxtDescriptionValue.Text
 			Dim address As String = wTxtAddressValue.Text
-			' Relies on the IsNumeric check above for the conversion from text.
+			' Relies on the Integer.TryParse check above for the conversion from text.
 			Dim port As Integer = wTxtPortValue.Text
 			Dim weighDevice As EWeighDevice = DirectCast(wCbbBrightCodeValue.SelectedItem, ComboboxItem).pValue
 
@@ -164,9 +164,9 @@ Namespace NWindows.NSettings.NWeigh
 			Dim rAnswer As MsgBoxResult = MsgBox(String.Format("{0}?", CONFIRM_ARE_YOU_SURE), MsgBoxStyle.YesNo)
 			If rAnswer = MsgBoxResult.Yes Then
 				'Delete record 
-				_current = DirectCast(wDgrOverview.pSelected, SDevice).pOriginal
+				Dim selected As AgentGetWeighDevices_Response_WeighDevice = DirectCast(wDgrOverview.pSelected, SDevice).pOriginal
 
-				Dim result As Boolean = Memory.pClient.mDeleteWeighDevice(_current.pGuid)
+				Dim result As Boolean = Memory.pClient.mDeleteWeighDevice(selected.pGuid)
 				If result = False Then
 					MsgBox(GENERAL_DELETING_FAILED, MsgBoxStyle.Critical)
 					Exit Sub
@@ -221,10 +221,12 @@ Namespace NWindows.NSettings.NWeigh
 		End Sub
 
 		Private Sub mLoadDevices()
-			_devices.Clear()
-			For Each weighDevice In Memory.pClient.mGetWeighDevices
-				_devices.Add(New SDevice(weighDevice))
-			Next
+			SyncLock _devices
+				_devices.Clear()
+				For Each weighDevice In Memory.pClient.mGetWeighDevices
+					_devices.Add(New SDevice(weighDevice))
+				Next
+			End SyncLock
 
 			'Create table style 
 			Dim tablestyle As New DataGridTableStyle
@@ -287,7 +289,11 @@ Namespace NWindows.NSettings.NWeigh
 			Try
 				' Iterates a copy so that mLoadDevices clearing and refilling the list does not
 				' break this loop.
-				For Each weighDevice In _devices.ToArray
+				Dim devices As SDevice()
+				SyncLock _devices
+					devices = _devices.ToArray
+				End SyncLock
+				For Each weighDevice In devices
 					Dim client As WeighMeasurement_Response = Memory.pClient.mGetWeighMeasure(weighDevice.pOriginal.pGuid)
 					If client Is Nothing = False AndAlso client.pWeightGross Is Nothing = False Then
 						weighDevice.pWeight = client.pWeightGross
