@@ -97,13 +97,13 @@ Namespace BRIGHT_Framework.NWindows.NControls
             lReference = mGetForm()
 
             If _txtField.Focused Then
-                Keyboard.mFlip(Me, CType(If(_mode = EMode.NUMERIC, 1, 0), NKeyboard.EMode), False)
+                Keyboard.mFlip(Me, If(_mode = EMode.NUMERIC, NKeyboard.EMode.NUMERIC, NKeyboard.EMode.ALPHA), False)
             End If
 
             If Not _txtField.Focused Then
                 _txtField.Focus()
                 _txtField.Select(_txtField.Text.Length, 0)
-                Keyboard.mShow(Me, CType(If(_mode = EMode.NUMERIC, 1, 0), NKeyboard.EMode), False)
+                Keyboard.mShow(Me, If(_mode = EMode.NUMERIC, NKeyboard.EMode.NUMERIC, NKeyboard.EMode.ALPHA), False)
             End If
         End Sub
 
@@ -249,7 +249,7 @@ Namespace BRIGHT_Framework.NWindows.NControls
                 End If
 
                 If _mode = EMode.SINGLE AndAlso pShowKeyboardOnFocus Then
-                    Keyboard.mShow(Me, CType(If(_mode = EMode.NUMERIC, 1, 0), NKeyboard.EMode), False)
+                    Keyboard.mShow(Me, If(_mode = EMode.NUMERIC, NKeyboard.EMode.NUMERIC, NKeyboard.EMode.ALPHA), False)
                 End If
             End If
         End Sub
