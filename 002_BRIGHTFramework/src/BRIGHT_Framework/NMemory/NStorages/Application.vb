@@ -50,9 +50,7 @@ Namespace BRIGHT_Framework.NMemory.NStorages
     End Function
 
     Public Function mIsAvailableYN() As Boolean Implements BRIGHT_Framework.NMemory.NInterfaces.IStorage.mIsAvailableYN
-      Dim yn As Boolean = True
-
-      Return yn
+      Return True
     End Function
   End Class
 End Namespace
