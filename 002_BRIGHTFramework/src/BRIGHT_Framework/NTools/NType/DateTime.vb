@@ -16,7 +16,7 @@ Namespace BRIGHT_Framework.NTools.NType
             Dim result = New Date(iYear, 1, 1)
             ' Sunday counts as day 7, so Jan 1 always moves back to the Monday on or before it.
             ' For 2021, Jan 1 is a Friday: 1 - 5 = -4 gives Dec 28, 2020.
-            result = result.AddDays(1 - (If(result.DayOfWeek = DayOfWeek.Sunday, CInt(7), CInt(result.DayOfWeek))))
+            result = result.AddDays(1 - (If(result.DayOfWeek = DayOfWeek.Sunday, 7, CInt(result.DayOfWeek))))
             While NToolsNExtensionsDateTime.mGetWeeknumberYear_Iso8601(result, NToolsNExtensionsDateTime.EFirstDayOfWeek.Monday) < iYear OrElse NToolsNExtensionsDateTime.mGetWeeknumberWeek_Iso8601(result, NToolsNExtensionsDateTime.EFirstDayOfWeek.Monday) < 1
                 result = result.AddDays(7)
             End While
