@@ -13,9 +13,9 @@ Namespace Admin
     <Collection("Server")>
     Public Class AdminTests
 
-        Private ReadOnly _server As Server4.ServerFixture
+        Private ReadOnly _server As Server.ServerFixture
 
-        Public Sub New(iServer As Server4.ServerFixture)
+        Public Sub New(iServer As Server.ServerFixture)
             _server = iServer
             ' As Login stores them, beside the program; the server runs without SSL. Here the server
             ' shares that Settings.ini, and applies [Hosting] when it first loads its settings.
@@ -233,7 +233,7 @@ Namespace Admin
             Dim lFile = IO.Path.GetTempFileName()
             Dim lTemplateFile = IO.Path.GetTempFileName()
             IO.File.WriteAllText(lTemplateFile, "^XA^FD" & lKey & "^FS^XZ")
-            Dim lPrinter = Server4.ServerFixture.mStartStandIn("ZebraPrinter.exe", "5213 """ & lFile & """", 5213)
+            Dim lPrinter = Server.ServerFixture.mStartStandIn("ZebraPrinter.exe", "5213 """ & lFile & """", 5213)
             Try
                 mOnUi(Sub()
                           Dim lDevice = WinForms.Ui.NewHost().mGoTo(Of NWindows.NSettings.NPrint.Device)()
@@ -274,7 +274,7 @@ Namespace Admin
         <Fact>
         Public Sub WeighDevicesShowTheLiveWeightOfTheScale()
             Dim lKey = Guid.NewGuid.ToString("N")
-            Dim lScale = Server4.ServerFixture.mStartStandIn("Scale.exe", "5212 12.5 0.5 12.0", 5212)
+            Dim lScale = Server.ServerFixture.mStartStandIn("Scale.exe", "5212 12.5 0.5 12.0", 5212)
             Try
                 mOnUi(Sub()
                           Dim lWeigh = WinForms.Ui.NewHost().mGoTo(Of NWindows.NSettings.NWeigh.Device)()

@@ -30,7 +30,7 @@ Namespace Server
                             Return iRequest
                         End Function
             Dim lRun = Function(iCall As Func(Of String, List(Of NAgentGetRequests.NModels.NResponse.Request))) As List(Of NAgentGetRequests.NModels.NResponse.Request)
-                           Dim lService = Server4.ServerFixture.mStartStandIn(IO.Path.Combine(lFolder, "BriroVia.exe"), "/console", 5207)
+                           Dim lService = ServerFixture.mStartStandIn(IO.Path.Combine(lFolder, "BriroVia.exe"), "/console", 5207)
                            Try
                                Dim lSession = lIndex.mSessionOpen(lSign(New NSessionOpen.NModels.Request With {.pClientProduct = "Service", .pClientVersion = "1.0", .pClientDealer = "Dealer", .pClientLicense = "Licence"})).pSessionGUID
                                Return iCall(lSession)

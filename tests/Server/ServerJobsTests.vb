@@ -6,7 +6,7 @@ Imports BriroVia.NActions
 Imports BriroVia.NGeneral.NEnums
 Imports DB = BriroVia.NActions.NDatabaseExecute.NModels
 
-Namespace Server4
+Namespace Server
     ''' <summary>
     ''' Starts the server once, as its service start does, on 127.0.0.1:5201 with its file folders in
     ''' a temporary folder, and opens a session over HTTP.
