@@ -40,12 +40,12 @@ Public Class MFile
 
         Try
 
-            Using __fileStream As New FileStream(iPath, FileMode.Open)
+            Using __fileStream As New FileStream(iPath, FileMode.Open, FileAccess.Read)
 
-            ReDim Me._fileContent(CInt(__fileStream.Length - 1))
+                ReDim Me._fileContent(CInt(__fileStream.Length - 1))
 
-            __fileStream.Read(Me._fileContent, 0, CInt(__fileStream.Length))
-            __fileStream.Close()
+                __fileStream.Read(Me._fileContent, 0, CInt(__fileStream.Length))
+                __fileStream.Close()
             End Using
 
             __return = True

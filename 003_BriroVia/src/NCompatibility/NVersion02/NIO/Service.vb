@@ -94,7 +94,7 @@ Namespace NCompatibility.NVersion02.NIO
                 'Datei lesen.
                 Dim vFileName As String = mResolvePath(vDirectoryInfo, iFileName)
                 Dim vContent As Byte()
-                Using vFileStream As System.IO.FileStream = New System.IO.FileStream(vFileName, IO.FileMode.Open)
+                Using vFileStream As System.IO.FileStream = New System.IO.FileStream(vFileName, IO.FileMode.Open, IO.FileAccess.Read)
                     vContent = New Byte(CInt(vFileStream.Length - 1)) {}
                     vFileStream.Read(vContent, 0, CInt(vFileStream.Length))
                     vFileStream.Close()
