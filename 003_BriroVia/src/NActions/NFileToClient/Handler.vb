@@ -40,12 +40,12 @@ Namespace NActions.NFileToClient
                 Throw New FileNotFound(iRequest.pFileName)
             End If
 
-            Dim stream As New FileStream(filePath, FileMode.Open, FileAccess.Read)
-            ' Bounds 0 to Length-1 give exactly Length bytes, and a zero-byte file yields an empty
-            ' array. CInt overflows for files over about 2 GB.
-            ReDim fileContent(0 To CInt(stream.Length - 1))
-            stream.Read(fileContent, 0, CInt(stream.Length))
-            stream.Close()
+            Using stream As New FileStream(filePath, FileMode.Open, FileAccess.Read)
+                ' Bounds 0 to Length-1 give exactly Length bytes, and a zero-byte file yields an empty
+                ' array. CInt overflows for files over about 2 GB.
+                ReDim fileContent(0 To CInt(stream.Length - 1))
+                stream.Read(fileContent, 0, CInt(stream.Length))
+            End Using
 
             Return fileContent
         End Function
