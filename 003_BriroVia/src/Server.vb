@@ -73,6 +73,7 @@ Public Class Server
             rValue = True
         Catch ex As Exception
             Log.mWrite(NEnums.EState.Crashed, ex)
+            If _serviceHost IsNot Nothing AndAlso _serviceHost.State = CommunicationState.Faulted Then _serviceHost.Abort()
         End Try
         Return rValue
     End Function

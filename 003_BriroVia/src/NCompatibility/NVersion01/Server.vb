@@ -100,6 +100,7 @@ Public Class Server
         Catch e As Exception
 
             NFramework.Log.mWrite(NFramework.NEnums.EState.Crashed, e)
+            If (Me._serviceHost IsNot Nothing) Then Me._serviceHost.Abort()
 
         End Try
 

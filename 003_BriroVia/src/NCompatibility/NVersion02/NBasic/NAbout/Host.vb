@@ -94,6 +94,7 @@ Public Class Host
         Catch e As Exception
 
             NFramework.Log.mWrite(NFramework.NEnums.EState.Crashed, e)
+            If (Me._serviceHost IsNot Nothing) Then Me._serviceHost.Abort()
 
         End Try
 

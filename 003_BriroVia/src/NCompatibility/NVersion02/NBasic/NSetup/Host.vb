@@ -74,6 +74,9 @@ Namespace NCompatibility.NVersion02.NBasic.NSetup
                 Return True
             Catch ex As Exception
                 Log.mWrite(BRIGHT_Framework_Lib_Log.NEnums.EState.FAILURE_SYSTEM, ex)
+                If Me._serviceHost IsNot Nothing Then
+                    Me._serviceHost.Abort()
+                End If
             End Try
             Return vCheck
         End Function
