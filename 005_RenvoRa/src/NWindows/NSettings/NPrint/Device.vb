@@ -94,9 +94,7 @@ Public Class Device
             MsgBox(PAGE_FAILED_EMPTY_FIELDS, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly)
             Exit Sub
         End If
-        ' IsNumeric also passes decimals, and CInt rounds ties to even, so "9100.5" is saved as
-        ' port 9100.
-        If Not IsNumeric(wTxtPortValue.Text) Then
+        If Not Integer.TryParse(wTxtPortValue.Text, Nothing) Then
             MsgBox(GENERAL_INVALID_VALUE, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly)
             Exit Sub
         End If
@@ -128,11 +126,9 @@ Public Class Device
         End If
         If MsgBox(CONFIRM_ARE_YOU_SURE + "?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Exit Sub
 
-        ' A failed delete leaves _current on the selected device, so a later Save updates that
-        ' device rather than adding one.
-        _current = CType(wDgrOverview.pSelected, AgentGetPrintDevices_Response_PrintDevice)
+        Dim lSelected = CType(wDgrOverview.pSelected, AgentGetPrintDevices_Response_PrintDevice)
 
-        If Not NApplication.Memory.pClient.mDeletePrintDevice(_current.pGuid) Then
+        If Not NApplication.Memory.pClient.mDeletePrintDevice(lSelected.pGuid) Then
             MsgBox(GENERAL_DELETING_FAILED, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly)
             Exit Sub
         End If
