@@ -87,6 +87,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 				End If
 				m_Pen = New Pen(Color.Black)
 				iGrahpics.DrawLine(m_Pen, Me._rectangle.X, Me._rectangle.Y + Me._rectangle.Height, Me._rectangle.X + Me._rectangle.Width, Me._rectangle.Y + Me._rectangle.Height)
+				m_Pen.Dispose()
 
 				If (Me._type = NEnums.ERowType.RECORD) Then
 					' At paint time the selection is compared by reference, and this replaces the
@@ -97,7 +98,9 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 						Me._backgroundColor = Color.FromArgb(93, 176, 249)
 					End If
 				End If
-				iGrahpics.FillRectangle(New SolidBrush(Me._backgroundColor), Me._rectangle)
+				Using m_Brush As New SolidBrush(Me._backgroundColor)
+					iGrahpics.FillRectangle(m_Brush, Me._rectangle)
+				End Using
 
 				If (Me._type = NEnums.ERowType.RECORD) AndAlso (Me._object Is Nothing) Then
 					Dim m_Text As String
@@ -110,7 +113,7 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 					' With no record selected, the placeholder row counts as selected and uses
 					' black text.
 					If (Me._table.pGridview.pSelected(True) Is Me._object) Then
-						m_BrushNothing = New SolidBrush(Color.Black)
+						m_BrushNothing.Dispose() : m_BrushNothing = New SolidBrush(Color.Black)
 					End If
 
 					m_Text = " " & ValteVio.Language.GENERAL_NONE
@@ -125,6 +128,8 @@ Namespace BRIGHT_Framework.NWindows.NControls.NGridview.NRender
 							Exit For
 						End If
 					Next
+					m_FontNothing.Dispose()
+					m_BrushNothing.Dispose()
 				End If
 
 				For Each m_Cell As Cell In Me
