@@ -34,7 +34,11 @@ Public Class Draw
         Finally
             graphics.ReleaseHdc(nDC)
         End Try
-        If nNoGdi Then graphics.FillRectangle(New SolidBrush(background), rectangle)
+        If nNoGdi Then
+            Using nBrush As New SolidBrush(background)
+                graphics.FillRectangle(nBrush, rectangle)
+            End Using
+        End If
     End Sub
 
 End Class
