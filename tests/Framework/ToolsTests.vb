@@ -36,6 +36,9 @@ Namespace Framework
             Dim lSerializer As New Serializer(Of Node)
             lSerializer.mSave(lPath, lRoot)
             Dim lLoaded = lSerializer.mLoad(lPath)
+            ' A node without a link and with an empty list saves and loads back.
+            lSerializer.mSave(lPath, New Node With {.Name = "leaf", .Children = New List(Of Node)})
+            Assert.Equal("leaf", lSerializer.mLoad(lPath).Name)
             IO.File.Delete(lPath)
             Assert.Equal("root", lLoaded.Name)
             Assert.Equal("child", lLoaded.Link.Name)
@@ -69,6 +72,7 @@ Namespace Framework
             Assert.Equal(6, lFriday.mGetDaynumber(EFirstDayOfWeek.Sunday))
             Assert.Equal("20210101", lFriday.mGetKeyDate())
             Assert.Equal(3D, NType.DateTime.mGetNumberOfDays(lFriday.AddDays(3), lFriday))
+            Assert.Equal(-2.3D, NType.DateTime.mGetNumberOfWeeks(New Date(2024, 1, 1), New Date(2024, 1, 18)))
         End Sub
 
         <Fact>
@@ -131,6 +135,20 @@ Namespace Framework
             Assert.Equal(New Decimal?() {5, 5, 10}, lRange.pData.Select(Function(d) d.pValue))
             Assert.Equal({2L, 1L, 1L}, lRange.pData.Select(Function(d) d.pCount))
             Assert.Equal({True, False, False}, lRange.pData.Select(Function(d) d.pInsideTarget.Value))
+        End Sub
+
+        <Fact>
+        Public Sub RangeKeepsFractionalStepsAndNumericOthers()
+            Dim lSteps As New BS_Web.BS_Basic.Range(0.5D, 0D, 0D, 2D, 2D, False)
+            lSteps.mSetKey(Function(s As Sale) s.Amount, 1)
+            lSteps.mSetValue(Function(s As Sale) s.Amount, BS_Web.BS_Basic.Range.EValueType.SUM, 1)
+            lSteps.mDataBind(New List(Of Sale) From {New Sale With {.Amount = 0.5D}, New Sale With {.Amount = 1.5D}})
+            Assert.Equal(New Decimal?() {Nothing, 0.5D, Nothing, 1.5D, Nothing}, lSteps.pData.Select(Function(d) d.pValue))
+            Dim lOthers As New BS_Web.BS_Basic.Range(New List(Of Object) From {1D, 2D}, New List(Of Object) From {1D}, True)
+            lOthers.mSetKey(Function(s As Sale) s.Amount)
+            lOthers.mSetValue(Function(s As Sale) s.Amount, BS_Web.BS_Basic.Range.EValueType.SUM)
+            lOthers.mDataBind(New List(Of Sale) From {New Sale With {.Amount = 1D}, New Sale With {.Amount = 3D}})
+            Assert.Equal(New Decimal?() {1D, Nothing, 3D}, lOthers.pData.Select(Function(d) d.pValue))
         End Sub
 
         <Fact>
