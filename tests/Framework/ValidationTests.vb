@@ -19,6 +19,7 @@ Namespace Framework
             Assert.False(RelationNumberHit.mIsValid("abc"))
             Assert.True(RelationNumberRvoBrs.mIsValid("123456783"))
             Assert.False(RelationNumberRvoBrs.mIsValid("123456784"))
+            Assert.True(RelationNumberRvoBrs.mIsValid("1000006"))
             Assert.True(RelationNumberRvoUbn.mIsValid("1234569"))
             Assert.False(RelationNumberRvoUbn.mIsValid("1234568"))
             Assert.False(RelationNumberRvoUbn.mIsValid(" "))
