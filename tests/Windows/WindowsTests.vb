@@ -323,6 +323,9 @@ Namespace WinForms
             Dim lMessage = WF.Message.Create(IntPtr.Zero, &H20A, New IntPtr(&H780000), IntPtr.Zero)
             Assert.True(lFilter.PreFilterMessage(lMessage))
             Assert.Equal(120, lDelta)
+            ' Turned towards the user: the high word is negative also in a 64-bit process.
+            Assert.True(lFilter.PreFilterMessage(WF.Message.Create(IntPtr.Zero, &H20A, New IntPtr(&HFF880000L), IntPtr.Zero)))
+            Assert.Equal(-120, lDelta)
         End Sub
 
         <Fact>
