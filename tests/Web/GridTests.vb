@@ -21,6 +21,8 @@ Namespace Web
             Assert.Equal(20, lSecond("Rows").Count)
             Assert.Equal("Article 21", CStr(lSecond("Rows")(0)("Cells")(0)("ContentValue")))
             Assert.Equal("Article 40", CStr(lSecond("Rows")(19)("Cells")(0)("ContentValue")))
+            ' Without a count every row of a new grid comes.
+            Assert.Equal(61, JObject.Parse(WebHost.mText(WebHost.mRequest("/Grid.bs?guid=" & mGuid() & "&from=0", "demo:demo")))("Rows").Count)
         End Sub
 
         <Fact>

@@ -41,6 +41,19 @@ Namespace Web
             Using lResponse = WebHost.mRequest("/Default.aspx", "demo:demo")
                 Assert.Equal(HttpStatusCode.OK, lResponse.StatusCode)
             End Using
+            ' Another scheme is challenged too.
+            Dim lBearer As HttpWebRequest = WebRequest.Create(WebHost.ADDRESS & "/Default.aspx")
+            lBearer.KeepAlive = False
+            lBearer.Headers("Authorization") = "Bearer abc"
+            Dim lBearerResponse As HttpWebResponse
+            Try
+                lBearerResponse = lBearer.GetResponse()
+            Catch ex As WebException When ex.Response IsNot Nothing
+                lBearerResponse = ex.Response
+            End Try
+            Using lBearerResponse
+                Assert.Equal(HttpStatusCode.Unauthorized, lBearerResponse.StatusCode)
+            End Using
         End Sub
 
         <Fact>
@@ -48,6 +61,8 @@ Namespace Web
             Dim lFailed As String = WebHost.mText(WebHost.mPostBack("grpForm$btnSave$btnSavebtn"))
             Assert.Matches("id=""grpForm_txtName""[^>]*invalid=""1""", lFailed)
             Assert.Contains("sMessageDescription"">Fill in the required fields.<", lFailed)
+            ' The group's worked-out classes are not kept over the postback.
+            Assert.Contains("id=""grpForm_grpFormContent"" class=""sGroup sGroupForm """, lFailed)
 
             Dim lSaved As String = WebHost.mText(WebHost.mPostBack("grpForm$btnSave$btnSavebtn", "grpForm$txtName-content-visible=Apple", "grpForm$numPrice-field=2.5"))
             Assert.Matches("id=""grpForm_txtName""[^>]*invalid=""0""", lSaved)
