@@ -129,6 +129,11 @@ Namespace Server
                 Assert.Equal(EResponseState.OK, lWeight.pState)
                 Assert.Equal({0D, lWeight.pWeightGross.Value}, {lWeight.pWeightTare.Value, lWeight.pWeightNet.Value})
                 Assert.InRange(lWeight.pWeightGross.Value, 0.1D, 319.9D)
+
+                ' A reading weeks old fails and keeps its time.
+                Dim lOld As New NWeighMeasurement.NModels.Response(New NData.NModels.WeighMeasurement With {.pDateTime = Date.Now.AddDays(-30)})
+                Assert.Equal(EResponseState.FAILED, lOld.pState)
+                Assert.True(lOld.pDateTime.HasValue)
             Finally
                 lScale.Kill()
             End Try
@@ -224,6 +229,9 @@ Namespace Server
             Dim lNotOne As New DB.NRequest.WhereCondition With {.pColumn = lColumns(0), .pCompareType = NDatabaseExecute.NEnums.EWhereConditionCompareType.NOT_EQUAL, .pValue = 1}
             Dim lRead = lExecute({New DB.NRequest.ActionTableToClient With {.pActionType = NDatabaseExecute.NEnums.EActionType.TABLE_TO_CLIENT, .pTableName = lTable, .pColumns = lColumns, .pWhereConditions = {lNotOne}}})
             Assert.Equal({"TWO", "three"}, CType(lRead.pActions.Single, DB.NResponse.ActionTableToClient).pRows.Select(Function(q) CStr(q.pTableCells(1).Value)).ToArray)
+
+            ' A password holding a semicolon still connects.
+            Assert.Equal(EResponseState.OK, _index.mDatabaseExecute(_server.mSign(New DB.Request With {.pOdbcName = "BrightTest", .pUserName = "user", .pUserPassword = "pa;ss", .pActions = {New DB.NRequest.ActionTableToClient With {.pActionType = NDatabaseExecute.NEnums.EActionType.TABLE_TO_CLIENT, .pTableName = lTable, .pColumns = lColumns}}})).pState)
         End Sub
 
         <Fact>
