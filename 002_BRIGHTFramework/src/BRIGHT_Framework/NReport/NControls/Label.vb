@@ -239,14 +239,14 @@ Namespace BRIGHT_Framework.NReport.NControls
             ' With a width of 100 and a row 40 wide, CENTER starts at 30 and RIGHT at 60. Without
             ' a width, the row is centred on, or ends at, the left edge.
             If pSize.pWidth > 0 Then
-              __positionLeft = CType(CType(pSize.pWidth, Double) - __key.Key.Width, Double) / 2 + CType(__positionLeft, Double)
+              __positionLeft = (CType(pSize.pWidth, Double) - __key.Key.Width) / 2 + CType(__positionLeft, Double)
             Else
               __positionLeft -= CType(__key.Key.Width, Double) / 2
             End If
 
           Case EAlignHorizontal.RIGHT
             If pSize.pWidth > 0 Then
-              __positionLeft = CType(CType(pSize.pWidth, Double) - __key.Key.Width, Double) + CType(__positionLeft, Double)
+              __positionLeft = (CType(pSize.pWidth, Double) - __key.Key.Width) + CType(__positionLeft, Double)
             Else
               __positionLeft -= CType(__key.Key.Width, Double)
             End If

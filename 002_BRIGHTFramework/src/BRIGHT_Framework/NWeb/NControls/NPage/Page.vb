@@ -553,7 +553,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NPage
             If _hdfPostbacks.Value.Length > 0 Then _hdfPostbacks.Value = CInt(_hdfPostbacks.Value) + 1
 
             '[First postback cycle].
-            If _hdfPostbacks.Value.Length = 0 Then _hdfPostbacks.Value = CInt(0)
+            If _hdfPostbacks.Value.Length = 0 Then _hdfPostbacks.Value = "0"
         End Sub
 
         Private Sub mUpdateRefresh()
