@@ -740,19 +740,19 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGridview
             iJson.WritePropertyName("HeaderAscending")
             ' Removing "~" turns an app-relative path such as "~/img/up.png" into "/img/up.png".
             ' Unset icons are sent as "".
-            iJson.WriteValue(If(Me._iconAscending IsNot Nothing, If(Me._iconAscending.StartsWith("~/"), System.Web.VirtualPathUtility.ToAbsolute(Me._iconAscending), Me._iconAscending.Replace("~", "")), ""))
+            iJson.WriteValue(If(Me._iconAscending IsNot Nothing, If(Me._iconAscending.StartsWith("~/"), NNavigation.NMenu.NModels.Item.mResolvePath(Me._iconAscending), Me._iconAscending.Replace("~", "")), ""))
 
             iJson.WritePropertyName("HeaderDescending")
-            iJson.WriteValue(If(Me._iconDescending IsNot Nothing, If(Me._iconDescending.StartsWith("~/"), System.Web.VirtualPathUtility.ToAbsolute(Me._iconDescending), Me._iconDescending.Replace("~", "")), ""))
+            iJson.WriteValue(If(Me._iconDescending IsNot Nothing, If(Me._iconDescending.StartsWith("~/"), NNavigation.NMenu.NModels.Item.mResolvePath(Me._iconDescending), Me._iconDescending.Replace("~", "")), ""))
 
             iJson.WritePropertyName("GroupExpand")
-            iJson.WriteValue(If(Me._iconExpand IsNot Nothing, If(Me._iconExpand.StartsWith("~/"), System.Web.VirtualPathUtility.ToAbsolute(Me._iconExpand), Me._iconExpand.Replace("~", "")), ""))
+            iJson.WriteValue(If(Me._iconExpand IsNot Nothing, If(Me._iconExpand.StartsWith("~/"), NNavigation.NMenu.NModels.Item.mResolvePath(Me._iconExpand), Me._iconExpand.Replace("~", "")), ""))
 
             iJson.WritePropertyName("GroupCollapse")
-            iJson.WriteValue(If(Me._iconCollapse IsNot Nothing, If(Me._iconCollapse.StartsWith("~/"), System.Web.VirtualPathUtility.ToAbsolute(Me._iconCollapse), Me._iconCollapse.Replace("~", "")), ""))
+            iJson.WriteValue(If(Me._iconCollapse IsNot Nothing, If(Me._iconCollapse.StartsWith("~/"), NNavigation.NMenu.NModels.Item.mResolvePath(Me._iconCollapse), Me._iconCollapse.Replace("~", "")), ""))
 
             iJson.WritePropertyName("FilterMagnifying")
-            iJson.WriteValue(If(Me._iconMagnifying IsNot Nothing, If(Me._iconMagnifying.StartsWith("~/"), System.Web.VirtualPathUtility.ToAbsolute(Me._iconMagnifying), Me._iconMagnifying.Replace("~", "")), ""))
+            iJson.WriteValue(If(Me._iconMagnifying IsNot Nothing, If(Me._iconMagnifying.StartsWith("~/"), NNavigation.NMenu.NModels.Item.mResolvePath(Me._iconMagnifying), Me._iconMagnifying.Replace("~", "")), ""))
 
             iJson.WriteEndObject()
 

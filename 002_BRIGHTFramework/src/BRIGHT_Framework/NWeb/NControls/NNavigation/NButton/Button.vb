@@ -189,7 +189,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NButton
             Me.Attributes.Add("bs-settings-navigate-target", _navigateTarget)
             ' A leading "~" is dropped without resolving the application path: "~/Home.aspx"
             ' becomes "/Home.aspx".
-            Me.Attributes.Add("bs-settings-navigate-url", If(_navigateUrl IsNot Nothing AndAlso _navigateUrl.StartsWith("~/"), System.Web.VirtualPathUtility.ToAbsolute(_navigateUrl), If(_navigateUrl IsNot Nothing AndAlso _navigateUrl(0) = "~", _navigateUrl.Substring(1), _navigateUrl)))
+            Me.Attributes.Add("bs-settings-navigate-url", If(_navigateUrl IsNot Nothing AndAlso _navigateUrl(0) = "~", NMenu.NModels.Item.mResolvePath(_navigateUrl), _navigateUrl))
             Me.Attributes.Add("bs-settings-tabstop", If(_tabStopYN, "true", "false"))
             Me.Attributes.Add("bs-settings-focus", If(_focus, "true", "false"))
             ' Rendered as a number, and 0 when never set.

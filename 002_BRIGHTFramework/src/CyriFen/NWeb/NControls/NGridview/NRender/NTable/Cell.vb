@@ -292,7 +292,7 @@ Public Class Cell
                 If (_contentIcon IsNot Nothing) Then
                     'IMAGE
                     If (_contentIcon.StartsWith("~")) Then
-                        _contentIcon = If(_contentIcon.StartsWith("~/"), System.Web.VirtualPathUtility.AppendTrailingSlash(If(System.Web.HttpRuntime.AppDomainAppVirtualPath, "/")) & _contentIcon.Substring(2), _contentIcon.Substring(1))
+                        _contentIcon = NNavigation.NMenu.NModels.Item.mResolvePath(_contentIcon)
                     End If
                 End If
             End If

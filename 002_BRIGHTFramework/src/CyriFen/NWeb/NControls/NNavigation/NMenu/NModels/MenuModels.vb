@@ -184,7 +184,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NMenu.NModels
       Return vIsVisible
     End Function
 
-    Private Shared Function mResolvePath(iPath As String) As String
+    Friend Shared Function mResolvePath(iPath As String) As String
       If Not iPath.StartsWith("~") Then Return iPath
       If iPath.StartsWith("~/") Then Return VirtualPathUtility.AppendTrailingSlash(If(HttpRuntime.AppDomainAppVirtualPath, "/")) & iPath.Substring(2)
       Return iPath.Substring(1)

@@ -80,7 +80,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NNavigation.NRibbon.NModels
     End Sub
     Private Sub mUpdateItem()
       ' "~" is removed rather than resolved, so "~/img/a.png" becomes "/img/a.png".
-      If _iconPath IsNot Nothing Then _pnlIcon.Style.Add("background-image", "url('" & If(_iconPath.StartsWith("~/"), System.Web.VirtualPathUtility.ToAbsolute(_iconPath), _iconPath.Replace("~", "")) & "')")
+      If _iconPath IsNot Nothing Then _pnlIcon.Style.Add("background-image", "url('" & If(_iconPath.StartsWith("~/"), NMenu.NModels.Item.mResolvePath(_iconPath), _iconPath.Replace("~", "")) & "')")
 
       _lblText.Text = _titleCustom
       ' The tooltip always mirrors the label text.
