@@ -33,8 +33,6 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup
         Private _marginTop As Integer
         Private _marginBottom As Integer
         Private _printHide As Boolean
-        Private _cssClassDeclared As String
-        Private _widthDeclared As System.Web.UI.WebControls.Unit
         Private _cssClassRendered As String
         Private _widthRendered As System.Web.UI.WebControls.Unit
 
@@ -64,8 +62,8 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup
         ''' must do so before calling this method.
         ''' </summary>
         Protected Overrides Sub OnPreRender(e As EventArgs)
-            _cssClassDeclared = CssClass
-            _widthDeclared = Me.Width
+            Dim lCssClassDeclared As String = CssClass
+            Dim lWidthDeclared As System.Web.UI.WebControls.Unit = Me.Width
             mUpdateAttributes()
             mUpdatePopup()
             mUpdateMain()
@@ -96,7 +94,7 @@ Namespace BRIGHT_Framework.NWeb.NControls.NGroup
             ' The css class and width worked out above are for this render only: view state keeps
             ' the values they had before, and Render puts the worked-out ones back.
             _cssClassRendered = CssClass : _widthRendered = Me.Width
-            CssClass = _cssClassDeclared : Me.Width = _widthDeclared
+            CssClass = lCssClassDeclared : Me.Width = lWidthDeclared
         End Sub
 
         ''' <summary>
