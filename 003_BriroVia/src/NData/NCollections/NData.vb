@@ -838,15 +838,15 @@ Namespace NData.NModels
                 _tcpClient.Connect(_address, _port)
             End If
 
-            Using niStream As IO.Stream = _tcpClient.GetStream()
-                ' ASCII encoding turns any non-ASCII character left in the template or in a
-                ' barcode value into "?". A form feed (character 12) is appended after the filled
-                ' template.
-                Dim niBytes As Byte() = Encoding.ASCII.GetBytes(niTemplate & Chr(12))
+            ' The stream is not disposed: that would close the socket of the kept client.
+            Dim niStream As IO.Stream = _tcpClient.GetStream()
+            ' ASCII encoding turns any non-ASCII character left in the template or in a
+            ' barcode value into "?". A form feed (character 12) is appended after the filled
+            ' template.
+            Dim niBytes As Byte() = Encoding.ASCII.GetBytes(niTemplate & Chr(12))
 
-                niStream.Write(niBytes, 0, niBytes.Length)
-                niStream.Flush()
-            End Using
+            niStream.Write(niBytes, 0, niBytes.Length)
+            niStream.Flush()
 
             Return True
         End Function
