@@ -152,6 +152,15 @@ Namespace Framework
         End Sub
 
         <Fact>
+        Public Sub UnitsOfOneTypeAddUpIntoANewUnit()
+            Dim lLeft = NControls.NBase.NModels.Unit.mPixel(10)
+            Dim lSum = lLeft + NControls.NBase.NModels.Unit.mPixel(5)
+            Assert.Equal(15, lSum.pValue)
+            Assert.Equal(10, lLeft.pValue)
+            Assert.Equal(15, (lSum + NControls.NBase.NModels.Unit.mPercentage(50)).pValue)
+        End Sub
+
+        <Fact>
         Public Sub BsToolsKeepStatesFilesAndVersions()
             Dim lStates = Application.pApplicationStates
             Assert.True(IO.Directory.Exists(lStates))

@@ -62,9 +62,9 @@ Namespace BRIGHT_Framework.NControls.NBase.NModels
         End Operator
 
         Public Overloads Shared Operator +(iUnit1 As Unit, iUnit2 As Unit) As Unit
-            Dim lResult As Unit = iUnit1
-            ' Only units of the same type are summed. On a mismatch the left unit comes back with
-            ' its value unchanged.
+            Dim lResult As Unit = New Unit(iUnit1.pType, iUnit1.pValue)
+            ' Only units of the same type are summed, into a new unit. On a mismatch the result
+            ' has the left unit's type and value.
             If (lResult.pType = iUnit2.pType) Then
                 lResult.pValue += iUnit2.pValue
             End If
