@@ -40,8 +40,9 @@ Namespace WinForms
                                          lOpenAfterFirstYes = lMessage.Visible
                                          Ui.Find(Of C.Button)(lMessage, "wBtnYes").mClick(False)
                                      End Sub)
-                       Assert.Equal(T.Message.EResult.YES, lHost.mMessage(T.Message.EMode.CONFIRMATION_DOUBLE, "Delete the device?"))
-                       Assert.Equal("Delete the device?", lText)
+                       Assert.Equal(T.Message.EResult.YES, lHost.mMessage(T.Message.EMode.CONFIRMATION_DOUBLE, "Delete the device ""Zebra""?"))
+                       ' Quotes inside the text stay, with its first and last characters.
+                       Assert.Equal("Delete the device ""Zebra""?", lText)
                        Assert.True(lOpenAfterFirstYes)
                        ' A timeout closes the message without a choice.
                        Assert.Equal(T.Message.EResult.NOTSET, lHost.mMessage(T.Message.EMode.INFORMATION, "Saved", 300))

@@ -313,14 +313,13 @@ Public Class Message
         Set(ByVal value As String)
             _message = value
 
-            ' When the text holds at least two double quotes, the first and last characters are
-            ' removed whatever they are, and doubled quotes collapse. For example, "He said
-            ' ""no""" becomes He said "no".
+            ' When the text begins and ends with a double quote, those two quotes are removed
+            ' and doubled quotes collapse. For example, "He said ""no""" becomes He said "no".
             If _message IsNot Nothing Then
                 Dim iIndex As Integer = _message.IndexOf(""""c)
                 Dim iIndexLast As Integer = _message.LastIndexOf(""""c)
 
-                If iIndex <> -1 AndAlso iIndexLast <> -1 AndAlso iIndex <> iIndexLast Then
+                If iIndex = 0 AndAlso iIndexLast = _message.Length - 1 AndAlso iIndex <> iIndexLast Then
                     _message = _message.Substring(1, _message.Length - 2)
                     _message = _message.Replace("""""", """")
                 End If
