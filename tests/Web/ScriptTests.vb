@@ -8,6 +8,16 @@ Namespace Web
     Public Class ScriptTests
 
         <Fact>
+        Public Sub ScriptUrlsKeepTheBundleBeforeASignalrFile()
+            Dim lUrls = BRIGHT_Framework.NWeb.NControls.NPage.NHandler.ScriptHandler.mGetWebResourceUrls(BRIGHT_Framework.NWeb.NControls.NPage.NHandler.ScriptHandler.EScriptType.JS, True,
+                New BRIGHT_Framework.NWeb.NControls.NPage.NHandler.ScriptHandler.SScriptFile With {.FileName = "Page.js", .Type = GetType(BRIGHT_Framework.NWeb.NControls.NPage.NRender.ClientScript)},
+                New BRIGHT_Framework.NWeb.NControls.NPage.NHandler.ScriptHandler.SScriptFile With {.FileName = "/signalr/hubs"})
+            Assert.Equal(2, lUrls.Length)
+            Assert.StartsWith("/Script.bs?d=", lUrls(0))
+            Assert.Equal("/signalr/hubs", lUrls(1))
+        End Sub
+
+        <Fact>
         Public Sub GridHandlerFiltersWhateverTheCase()
             Dim lPage As String = WebHost.mText(WebHost.mRequest("/Default.aspx", "demo:demo"))
             Dim lGuid As String = Text.RegularExpressions.Regex.Match(lPage, "bs-class=""Gridview"" bs-settings-guid=""([^""]+)""").Groups(1).Value

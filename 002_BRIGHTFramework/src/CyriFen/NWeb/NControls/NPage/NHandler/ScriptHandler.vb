@@ -145,6 +145,10 @@ Public Class ScriptHandler
 
                 If (lNextWebResourceLink IsNot Nothing AndAlso mEncryptWebResourceIdentifier(lSB.ToString).Length > 1800) OrElse (lNextWebResourceLink IsNot Nothing AndAlso Not iCompressEnabled) OrElse (lSpecialResourceHack) Then
                     If lSpecialResourceHack Then
+                        ' The files bundled before this one keep their url, ahead of it.
+                        If lNextWebResourceLink IsNot Nothing Then
+                            lResultUrls.Add(String.Format("/Script.bs?{2}d={0}&t={1}", lNextWebResourceLink, lFileTimeStamp.Ticks, If(Not iCompressEnabled, "f=" + lFileNameDisplay + "&", "")))
+                        End If
                         lResultUrls.Add(String.Format(lFile.FileName))
                         'de current filename kon nog toegevoegd worden, dus dan moet je hem niet meer forceren
                         If Not lFileEnumerator.MoveNext Then
@@ -193,11 +197,11 @@ Public Class ScriptHandler
     Private Shared Sub mGetLatestFileTimeStamp(iScriptFile As SScriptFile, ByRef iFileTimeStamp As DateTime)
         Dim lCurrentFileTimeStamp As DateTime = DateTime.MinValue
         If iScriptFile.Type IsNot Nothing Then
-            lCurrentFileTimeStamp = File.GetCreationTime(iScriptFile.Type.Assembly.Location)
+            lCurrentFileTimeStamp = File.GetLastWriteTime(iScriptFile.Type.Assembly.Location)
         End If
         If iScriptFile.Type Is Nothing Then
             Dim lFilePath As String = HttpContext.Current.Server.MapPath(iScriptFile.FileName)
-            lCurrentFileTimeStamp = If(lFilePath IsNot Nothing, IO.File.GetCreationTime(lFilePath), DateTime.MinValue)
+            lCurrentFileTimeStamp = If(lFilePath IsNot Nothing, IO.File.GetLastWriteTime(lFilePath), DateTime.MinValue)
         End If
 
         If lCurrentFileTimeStamp > iFileTimeStamp Then
