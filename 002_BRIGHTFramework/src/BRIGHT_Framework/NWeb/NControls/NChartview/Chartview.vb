@@ -49,11 +49,12 @@ Namespace BRIGHT_Framework.NWeb.NControls.NChartview
                 Dim aRender As New NRender.Chart(aSettings)
                 aRender.Width = 100
                 If iContext.Request.QueryString.AllKeys.Contains("width") AndAlso IsNumeric(iContext.Request.QueryString("width")) AndAlso CInt(iContext.Request.QueryString("width")) > 100 Then
-                    aRender.Width = CInt(iContext.Request.QueryString("width"))
+                    ' At most 4096 pixels a side, so the picture stays within what a screen shows.
+                    aRender.Width = Math.Min(CInt(iContext.Request.QueryString("width")), 4096)
                 End If
                 aRender.Height = 100
                 If iContext.Request.QueryString.AllKeys.Contains("height") AndAlso IsNumeric(iContext.Request.QueryString("height")) AndAlso CInt(iContext.Request.QueryString("height")) > 100 Then
-                    aRender.Height = CInt(iContext.Request.QueryString("height"))
+                    aRender.Height = Math.Min(CInt(iContext.Request.QueryString("height")), 4096)
                 End If
                 If aRender.Width.Value < aRender.Height.Value Then aRender.Width = CInt(aRender.Height.Value)
 
