@@ -297,10 +297,13 @@ Public Class Textbox
         Dim value = _value
         If _mode = EMode.PASSWORD AndAlso value IsNot Nothing AndAlso Me._enablePasswordFilled Then value = New String("*"c, value.Length())
 
+        'The editor's markup is shown as HTML, so it is sanitised first
+        Dim lEditorValue = If(_mode = EMode.EDITOR AndAlso value IsNot Nothing, New Ganss.Xss.HtmlSanitizer().Sanitize(value), value)
+
         'Set current value
         _txtContent.Text = value 'Textbox (visible)
-        _lblContent.Text = If(_mode = EMode.EDITOR, value, System.Web.HttpUtility.HtmlEncode(If(_mode = EMode.PASSWORD AndAlso value IsNot Nothing, New String("*"c, value.Length()), value))) 'Label (show if enabled = false)
-        _pnlContentHolder.Controls.Add(New Literal() With {.Text = value}) 'Editor
+        _lblContent.Text = If(_mode = EMode.EDITOR, lEditorValue, System.Web.HttpUtility.HtmlEncode(If(_mode = EMode.PASSWORD AndAlso value IsNot Nothing, New String("*"c, value.Length()), value))) 'Label (show if enabled = false)
+        _pnlContentHolder.Controls.Add(New Literal() With {.Text = lEditorValue}) 'Editor
 
         'Apply character max
         If _maxLength.HasValue Then _txtContent.MaxLength = _maxLength.Value
